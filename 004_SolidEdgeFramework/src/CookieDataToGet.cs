@@ -1,0 +1,10 @@
+namespace SolidEdgeFramework
+{
+    public enum CookieDataToGet
+    {
+        /// <summary>
+        /// The single member has the implicit value zero.
+        /// </summary>
+        GET_REVISION_RULE
+    }
+}

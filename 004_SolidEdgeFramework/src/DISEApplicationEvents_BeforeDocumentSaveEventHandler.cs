@@ -1,0 +1,10 @@
+namespace SolidEdgeFramework
+{
+    using System.Runtime.InteropServices;
+
+    /// <summary>
+    /// The signature matches BeforeDocumentSave.
+    /// </summary>
+    [ComVisible(false)]
+    public delegate void DISEApplicationEvents_BeforeDocumentSaveEventHandler([In, MarshalAs(UnmanagedType.IDispatch)] object theDocument);
+}

@@ -1,0 +1,49 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Friend Class frmAssembly
+
+    Private Sub cmdBrowse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBrowse.Click
+        Dim Revision As Object
+        cmnBrowseOpen.ShowReadOnly = False
+        cmnBrowseOpen.ShowDialog()
+        If Not cmnBrowseOpen.FileName = "" Then
+            lstAssembly.Items.Clear()
+            lblStatus.Text = "Processing"
+            ' The traversal blocks the UI thread, so repaint now or the label will not show until
+            ' it ends.
+            lblStatus.Refresh()
+            Revision = CreateObject("RevisionManager.Application")
+            lstAssembly.Items.Add(cmnBrowseOpen.FileName)
+            ShowAssemblyStructure(Revision.Open(cmnBrowseOpen.FileName), 1)
+            Revision = Nothing
+        End If
+        lblStatus.Text = "Processing Complete"
+        lblStatus.Refresh()
+    End Sub
+
+    Private Sub ShowAssemblyStructure(ByRef Document As Object, ByRef AssemblyDepth As Short)
+        Dim NumberOfAssemblies As Object
+
+        Dim i As Short
+        NumberOfAssemblies = Document.LinkedDocuments
+        For i = 1 To NumberOfAssemblies.Count
+            ' Depth number then three spaces per level, so depth 2 gives "2" and six spaces before
+            ' the name.
+            lstAssembly.Items.Add(AssemblyDepth & Space(3 * AssemblyDepth) & NumberOfAssemblies(i).FullName)
+            If UCase(NumberOfAssemblies(i).fullname.substring(NumberOfAssemblies(i).fullname.length - 3, 3)) = "ASM" Then
+                Try 'Doesn't have it installed
+                    ' Errors opening a sub-assembly are dropped, so its children are left out and
+                    ' the listing goes on.
+                    ShowAssemblyStructure(NumberOfAssemblies(i), CShort(AssemblyDepth + 1))
+                Catch ex As Exception
+                End Try
+            End If
+        Next
+        NumberOfAssemblies = Nothing
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
+        Me.Close()
+    End Sub
+End Class
