@@ -1,0 +1,6 @@
+namespace SolidEdgeFramework
+{
+    public enum SeImageQualityType
+    {
+    }
+}
