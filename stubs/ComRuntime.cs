@@ -1,0 +1,32 @@
+// Stand-in for the COM runtime calls that fail without COM (GetObject, Marshal.GetActiveObject,
+// Marshal.ReleaseComObject/FinalReleaseComObject): they serve the running stand-in CAD and hand
+// real COM objects on to the runtime's own calls.
+using System;
+using Microsoft.VisualBasic.CompilerServices;
+
+[StandardModule]
+public static class ComRuntime
+{
+    public static object GetObject(string PathName = null, string Class = null)
+    {
+        if (Class == "SolidEdge.Application" && string.IsNullOrEmpty(PathName))
+            return StandIn.Application.Attach() ?? throw new Exception("Cannot create ActiveX component.");
+        return Microsoft.VisualBasic.Interaction.GetObject(PathName, Class);
+    }
+}
+
+public static class Marshal
+{
+    public static object GetActiveObject(string progID)
+    {
+        if (progID == "SolidEdge.Application")
+            return StandIn.Application.Attach() ?? throw new System.Runtime.InteropServices.COMException("Operation unavailable", unchecked((int)0x800401E3));
+        return System.Runtime.InteropServices.Marshal.GetActiveObject(progID);
+    }
+
+    public static int ReleaseComObject(object o) =>
+        System.Runtime.InteropServices.Marshal.IsComObject(o) ? System.Runtime.InteropServices.Marshal.ReleaseComObject(o) : 0;
+
+    public static int FinalReleaseComObject(object o) =>
+        System.Runtime.InteropServices.Marshal.IsComObject(o) ? System.Runtime.InteropServices.Marshal.FinalReleaseComObject(o) : 0;
+}
