@@ -8,6 +8,7 @@ Imports SolidEdgeFileProperties
 Imports SolidEdgeConstants
 Imports SolidEdgeAssembly
 Imports DesignManager
+Imports MyMessageFilter
 
 Partial Public Class OpenSave
     Inherits System.Windows.Forms.Form

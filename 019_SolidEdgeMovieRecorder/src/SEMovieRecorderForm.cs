@@ -5,6 +5,7 @@ using System.Windows.Forms;
 using System.Runtime.InteropServices;
 using System.Runtime.InteropServices.ComTypes;
 using SolidEdgeFramework;
+using OleMessageFilter = MyMessageFilter.MessageFilter;
 
 namespace SolidEdgeMovieRecorder
 {
@@ -163,7 +164,7 @@ namespace SolidEdgeMovieRecorder
 
             CleanupAllData();
 
-            OleMessageFilter.Unregister();
+            OleMessageFilter.Revoke();
         }
 
         private void InitializeMovieControls()
