@@ -127,6 +127,7 @@ namespace SolidEdgeFramework
 		igCenterPlaneRelation3d = -890093169,
 		igRigidSetRelation3d = 1917428400,
 		igPathRelation3d = -1356510323,
+		igConnectRelation3d = 1327415090,
 		igPart = -1879909117,
 		igSubAssembly = -1879909116,
 		igDrawingView = 1298446368,

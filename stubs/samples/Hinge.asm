@@ -1,0 +1,4 @@
+<document type="igAssemblyDocument">
+  <occurrence name="Pin.par:1" file="Pin.par" />
+  <occurrence name="Leaf.par:1" file="Leaf.par" />
+</document>
