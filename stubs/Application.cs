@@ -44,6 +44,7 @@ namespace StandIn
 
         public void Quit()
         {
+            Quitting();
             ((Documents)Documents).CloseAll();
             if (Running == this) Running = null;
         }

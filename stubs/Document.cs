@@ -106,6 +106,7 @@ namespace StandIn
 
         public void Close(object SaveChanges = null)
         {
+            Application?.DocumentClosing(this);
             if (SaveChanges is bool save && save) Save();
             ((Documents)Application?.Documents)?.Remove(this);
         }

@@ -14,7 +14,14 @@ namespace StandIn
 
         internal Documents(Application application) { Application = application; }
 
-        internal Document Active { get; set; }
+        private Document m_Active;
+
+        /// <summary>Setting another document raises the application's window and active-document events.</summary>
+        internal Document Active
+        {
+            get => m_Active;
+            set { Document before = m_Active; m_Active = value; if (before != value) Application.ActiveDocumentChanged(before, value); }
+        }
 
         public int Count => m_Documents.Count;
 
@@ -30,7 +37,7 @@ namespace StandIn
 
         public object Open(string Filename)
         {
-            string full = Path.GetFullPath(Filename);
+            string full = Path.GetFullPath(Application.LocalPath(Filename));
             Document doc = m_Documents.Find(d => string.Equals(d.FullName, full, StringComparison.OrdinalIgnoreCase));
             if (doc == null)
             {

@@ -1,0 +1,8 @@
+namespace SolidEdgeFramework
+{
+    public enum seMovieFormatConstants
+    {
+        seMovieFormatAVI = 0,
+        seMovieFormatWMV = 1,
+    }
+}
