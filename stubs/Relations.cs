@@ -12,6 +12,7 @@ using System.Reflection;
 using System.Xml.Linq;
 using SolidEdgeConstants;
 using SolidEdgeFramework;
+using ObjectType = SolidEdgeFramework.ObjectType;
 
 namespace StandIn
 {

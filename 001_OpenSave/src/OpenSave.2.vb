@@ -65,7 +65,7 @@ Partial Public Class OpenSave
             ' The message filter stays registered for the whole run and is revoked at both exits.
             MessageFilter.Register()
         Catch ex As Exception
-            PrintLine("Error registering message filter.")
+            lines = "Error registering message filter."
         End Try
 
         If chkUpdate3DStyles.Checked Then
@@ -324,6 +324,7 @@ Partial Public Class OpenSave
         End Try
 
         PrintLine(FileNum, "Open & Save: " & Today() & ", " & TimeOfDay())
+        If lines <> "" Then PrintLine(FileNum, lines)
         PrintLine(FileNum, "")
         If chkUpdate3DStyles.Checked Then
             PrintLine(FileNum, "Updated 3D Face and View Styles")
@@ -843,7 +844,7 @@ ExitSub:
         Try
             MessageFilter.Revoke()
         Catch ex As Exception
-            PrintLine("Error revoking the message filter.")
+            My.Computer.FileSystem.WriteAllText(txtLogFile.Text, "Error revoking the message filter." & vbCrLf, True)
         End Try
         Return
 
@@ -874,7 +875,7 @@ ErrExit:
         Try
             MessageFilter.Revoke()
         Catch ex As Exception
-            PrintLine("Error revoking the message filter.")
+            My.Computer.FileSystem.WriteAllText(txtLogFile.Text, "Error revoking the message filter." & vbCrLf, True)
         End Try
     End Sub
 

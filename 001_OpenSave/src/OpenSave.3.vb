@@ -171,7 +171,7 @@ Partial Public Class OpenSave
                 MsgBox("Error querying to find list of documents", , "Reset status")
                 End
             End If
-            System.Runtime.InteropServices.Marshal.FinalReleaseComObject(objDesignManager)
+            Marshal.FinalReleaseComObject(objDesignManager)
             modOpenSave.GarbageCollection()
             objDesignManager = Nothing
 

@@ -27,7 +27,7 @@ Partial Class OpenSave
 				If objFeatures(i).status(strStatus) = FeatureStatusConstants.igFeatureFailed Then
 					If Err.Number Then PrintLine(LogFile, "    ******* Skipping status reporting for feature # " & CStr(i) & ": Automation interface not implemented for this feature type.")
 					FailedParts.FailedItems.Add(objFeatures(i).Name & ", " & strStatus)
-				ElseIf objFeatures(i).status(strStatus) = FeatureStatusConstants.igFeatureWarning Then
+				ElseIf objFeatures(i).status(strStatus) = FeatureStatusConstants.igFeatureWarned Then
 					FailedParts.WarnedItems.Add(objFeatures(i).Name & ", " & strStatus)
 				End If
 			Next i

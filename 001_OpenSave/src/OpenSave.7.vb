@@ -202,7 +202,7 @@ Partial Public Class OpenSave
             lstFiles.MultiColumn = True
             ' On first use, with no folder yet, the application's startup folder is used.
             If strFolders(0) = "" Then
-                FolderPath = Application.StartupPath
+                FolderPath = System.Windows.Forms.Application.StartupPath
                 strFolders(0) = FolderPath
                 TopLevelFolder = False
                 ' A folder that ends in "\", such as a drive root, is a top-level folder.
@@ -471,7 +471,7 @@ Partial Public Class OpenSave
         Dim pNewStyle As SolidEdgeFramework.ViewStyle
         Dim NewLightIndex As Integer
 
-        Dim sourceStyleSheet As String = Application.StartupPath & "\SourceStyles.asm"
+        Dim sourceStyleSheet As String = System.Windows.Forms.Application.StartupPath & "\SourceStyles.asm"
 
 
         ' Without SourceStyles.asm next to the program, the document is left unchanged.

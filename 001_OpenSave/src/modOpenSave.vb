@@ -201,18 +201,18 @@ Module modOpenSave
         ' used afterwards.
         If oProp IsNot Nothing Then
             'Release the property COM 
-            Runtime.InteropServices.Marshal.FinalReleaseComObject(oProp)
+            Marshal.FinalReleaseComObject(oProp)
         End If
 
         If propSEDocInfo IsNot Nothing Then
             'Release the properties  COM 
-            Runtime.InteropServices.Marshal.FinalReleaseComObject(propSEDocInfo)
+            Marshal.FinalReleaseComObject(propSEDocInfo)
         End If
 
 
         If propertySets IsNot Nothing Then
             'Release the propertysets  COM 
-            Runtime.InteropServices.Marshal.FinalReleaseComObject(propertySets)
+            Marshal.FinalReleaseComObject(propertySets)
         End If
 
 

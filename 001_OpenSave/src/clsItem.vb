@@ -1,0 +1,3 @@
+Friend Class clsItem
+    Public Name As String
+End Class
