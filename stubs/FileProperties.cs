@@ -1,0 +1,86 @@
+// Stand-in for the CAD's file-property reader (SolidEdgeFileProperties): it reads and writes the
+// <property set=".." name=".." id=".." type="..">value</property> elements of a document file (Document.cs).
+// type is optional: a System.TypeCode name (e.g. Int32), written when a value that is not a string is set; without it a value reads as text.
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+using System.Linq;
+using System.Xml.Linq;
+
+namespace SolidEdgeFileProperties
+{
+    /// <summary>The property sets of one document file: Open reads the file, Item gives a set by name.</summary>
+    public class PropertySets
+    {
+        private XElement m_Root;
+        private string m_FileName;
+
+        public void Open(string Filename)
+        {
+            m_Root = XElement.Load(Filename);
+            m_FileName = Filename;
+        }
+
+        internal XElement Root => m_Root ?? throw new InvalidOperationException("No file is open.");
+
+        public Properties Item(string Name)
+        {
+            if (!Root.Elements("property").Any(p => (string)p.Attribute("set") == Name))
+                throw new ArgumentException("The file " + m_FileName + " holds no property set " + Name + ".");
+            return new Properties(this, Name);
+        }
+
+        internal void Save() => Root.Save(m_FileName);
+
+        public void Close()
+        {
+            m_Root = null;
+            m_FileName = null;
+        }
+    }
+
+    public class PropertySetsClass : PropertySets { }
+
+    /// <summary>One property set: its properties by name or by id; Save writes the file.</summary>
+    public class Properties
+    {
+        private readonly PropertySets m_Sets;
+        public string Name { get; }
+
+        internal Properties(PropertySets sets, string name) { m_Sets = sets; Name = name; }
+
+        private Property Find(string attribute, string value) =>
+            new Property(m_Sets.Root.Elements("property").FirstOrDefault(p => (string)p.Attribute("set") == Name && (string)p.Attribute(attribute) == value)
+                ?? throw new ArgumentException("The property set " + Name + " has no property of " + attribute + " " + value + "."));
+
+        public Property Item(string Name) => Find("name", Name);
+
+        public Property PropertyByID(int PropertyID) => Find("id", PropertyID.ToString(CultureInfo.InvariantCulture));
+
+        public void Save() => m_Sets.Save();
+    }
+
+    public class Property
+    {
+        private readonly XElement m_Element;
+
+        internal Property(XElement element) { m_Element = element; }
+
+        public string Name => (string)m_Element.Attribute("name");
+
+        public object Value
+        {
+            get
+            {
+                string type = (string)m_Element.Attribute("type");
+                if (type == null) return m_Element.Value;
+                return Convert.ChangeType(m_Element.Value, (TypeCode)Enum.Parse(typeof(TypeCode), type), CultureInfo.InvariantCulture);
+            }
+            set
+            {
+                m_Element.Value = Convert.ToString(value, CultureInfo.InvariantCulture);
+                m_Element.SetAttributeValue("type", value is string ? null : Type.GetTypeCode(value.GetType()).ToString());
+            }
+        }
+    }
+}
