@@ -7,11 +7,10 @@ using Microsoft.VisualBasic.CompilerServices;
 [StandardModule]
 public static class ComRuntime
 {
-    [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
     public static object GetObject(string PathName = null, string Class = null)
     {
         if (Class == "SolidEdge.Application" && string.IsNullOrEmpty(PathName))
-            return StandIn.TypeIdentifierProxy.ForCaller(StandIn.Application.Attach() ?? throw new Exception("Cannot create ActiveX component."), System.Reflection.Assembly.GetCallingAssembly());
+            return StandIn.Application.Attach() ?? throw new Exception("Cannot create ActiveX component.");
         return Microsoft.VisualBasic.Interaction.GetObject(PathName, Class);
     }
 
