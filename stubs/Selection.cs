@@ -59,6 +59,9 @@ namespace StandIn
                     case "occurrence": o = new Occurrence(); break;
                     case "relation": o = Relation3d.New(e); break;
                     case "feature": o = new Feature(); break;
+                    case "face": o = new Face(); break;
+                    case "edge": o = new Edge(); break;
+                    case "coordinatesystem": o = new CoordinateSystem(); break;
                     default: o = new Element(); break;
                 }
                 ((Element)o).Document = this;

@@ -6,7 +6,7 @@ namespace SolidEdgeConstants
 {
     public enum FeatureStatusConstants
     {
-        igFeatureOK = 1,
+        igFeatureOK = 1216476310,
         igFeatureFailed = 2,
         igFeatureWarned = 3,
     }
