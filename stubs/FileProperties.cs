@@ -17,7 +17,7 @@ namespace SolidEdgeFileProperties
 
         public void Open(string Filename)
         {
-            m_Root = XElement.Load(Filename);
+            using (var stream = System.IO.File.OpenRead(Filename)) m_Root = XElement.Load(stream);
             m_FileName = Filename;
         }
 

@@ -582,8 +582,8 @@ Public Class Form1
         Dim newCell As Cell = Nothing
 
         ' Check if the worksheet contains a row object with the specified row index. If not, create a new row object.
-        If sheetData.Elements(Of Row)().Where(Function(r) r.RowIndex = rowIndex).Count() <> 0 Then
-            row = sheetData.Elements(Of Row)().Where(Function(r) r.RowIndex = rowIndex).First()
+        If sheetData.Elements(Of Row)().Where(Function(r) r.RowIndex.Value = rowIndex).Count() <> 0 Then
+            row = sheetData.Elements(Of Row)().Where(Function(r) r.RowIndex.Value = rowIndex).First()
         Else
             row = New Row() With {
                 .RowIndex = rowIndex
@@ -2210,7 +2210,7 @@ Public Class Form1
     Private Sub ViewLogBtn_Click(sender As Object, e As EventArgs) Handles ViewLogBtn.Click
         Try
             If System.IO.File.Exists(sOutputLog) = True Then
-                System.Diagnostics.Process.Start("notepad", sOutputLog)
+                System.Diagnostics.Process.Start("notepad", """" & sOutputLog & """")
             Else
                 MsgBox("Could not find the file: " & sOutputLog)
             End If
