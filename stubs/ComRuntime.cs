@@ -7,10 +7,11 @@ using Microsoft.VisualBasic.CompilerServices;
 [StandardModule]
 public static class ComRuntime
 {
+    [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
     public static object GetObject(string PathName = null, string Class = null)
     {
         if (Class == "SolidEdge.Application" && string.IsNullOrEmpty(PathName))
-            return StandIn.Application.Attach() ?? throw new Exception("Cannot create ActiveX component.");
+            return StandIn.TypeIdentifierProxy.ForCaller(StandIn.Application.Attach() ?? throw new Exception("Cannot create ActiveX component."), System.Reflection.Assembly.GetCallingAssembly());
         return Microsoft.VisualBasic.Interaction.GetObject(PathName, Class);
     }
 

@@ -61,6 +61,7 @@ namespace StandIn
                     case "feature": o = new Feature(); break;
                     case "face": o = new Face(); break;
                     case "edge": o = new Edge(); break;
+                    case "coordinatesystem": o = new CoordinateSystem(); break;
                     default: o = new Element(); break;
                 }
                 ((Element)o).Document = this;

@@ -21,6 +21,7 @@ Public Class LinkCheckerTests
         File.SetAttributes(Path.Combine(Dir, "Ro.dft"), FileAttributes.ReadOnly)
         File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(Dir, "sub")).FullName, "Deep.asm"), "<document><occurrence file=""../A.par""/></document>")
         File.WriteAllText(Path.Combine(Dir, "list.txt"), Path.Combine(Dir, "Miss.asm") & vbCrLf & vbCrLf)
+        File.WriteAllText(Path.Combine(Dir, "run.log"), "")
         AddHandler Answer.Tick, Sub()
                                     Dim w As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
                                     Dim text As FieldInfo = w?.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -46,7 +47,7 @@ Public Class LinkCheckerTests
         Form.chkDft.Checked = True
         Assert.Equal({"Miss.asm", "Ok.asm", "Ro.dft"}, Form.filFiles.Items.Cast(Of String)().OrderBy(Function(s) s))
         Form.chkLogFile.Checked = True
-        Assert.Equal({"list.txt"}, Form.filFiles.Items.Cast(Of String)())
+        Assert.Equal({"list.txt", "run.log"}, Form.filFiles.Items.Cast(Of String)())
         Assert.Equal(SelectionMode.One, Form.filFiles.SelectionMode)
     End Sub
 

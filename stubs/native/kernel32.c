@@ -48,16 +48,21 @@ int WaitForSingleObject(int handle, int ms)
 
 int CloseHandle(int handle) { return 1; }
 
-/* LoadLibraryExA of a resource file (as a data file, e.g. a .drx: text lines, see user32.c) maps it below 2 GB and returns
-   its address as the handle, 0 if it cannot be read; FreeLibrary unmaps it. */
+/* LoadLibraryExA of a resource file (as a data file, e.g. a .drx: text lines, see user32.c; backslashes read as '/') maps
+   it below 2 GB and returns its address as the handle, 0 if it cannot be read; FreeLibrary unmaps it. */
 #include <stdio.h>
 #include <sys/mman.h>
 
 int LoadLibraryExA(const char *name, int file, int flags)
 {
-    FILE *f = fopen(name, "rb");
+    char *path = strdup(name), *p;
+    FILE *f;
     long size;
     char *base;
+    for (p = path; *p; p++)
+        if (*p == '\\') *p = '/';
+    f = fopen(path, "rb");
+    free(path);
     if (!f) return 0;
     fseek(f, 0, SEEK_END);
     size = ftell(f);

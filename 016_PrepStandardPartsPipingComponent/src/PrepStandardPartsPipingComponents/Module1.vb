@@ -170,7 +170,7 @@ Module Module1
     ' **************************************************************************************
     Public Sub Garbage_Collect(ByVal obj As Object)
         If Not (obj Is Nothing) Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(obj)
+            Marshal.ReleaseComObject(obj)
         End If
         ' Two rounds are used. Finalizers run in the first can free further objects, which the
         ' second collection reclaims. This blocks the caller until both finish.

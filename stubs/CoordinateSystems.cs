@@ -1,0 +1,54 @@
+// Stand-in for a part's modeling mode and coordinate systems, and for deleting what a select set holds
+// (format of Document.cs):
+//   <document modelingmode="seModelingModeSynchronous">   a ModelingModeConstants name; none: ordered
+//   <coordinatesystem name="INPUT_POINT"/>               its name is both its system name and its edge bar name
+using System;
+using System.Collections;
+using System.Linq;
+using System.Reflection;
+using Microsoft.VisualBasic.CompilerServices;
+using SolidEdgePart;
+
+namespace StandIn
+{
+    public partial class PartDocument
+    {
+        public ModelingModeConstants ModelingMode
+        {
+            get => (ModelingModeConstants)Enum.Parse(typeof(ModelingModeConstants), (string)Root.Attribute("modelingmode") ?? "seModelingModeOrdered");
+            set => Root.SetAttributeValue("modelingmode", value.ToString());
+        }
+
+        public CoordinateSystems CoordinateSystems => new CoordinateSystems(this);
+    }
+
+    [DefaultMember("Item")]
+    public class CoordinateSystems : IEnumerable
+    {
+        private readonly Document m_Document;
+        internal CoordinateSystems(Document document) { m_Document = document; }
+
+        private object[] All => m_Document.Elements("coordinatesystem").Select(m_Document.Wrap).ToArray();
+
+        public int Count => All.Length;
+        public object Item(object Index) => All[Convert.ToInt32(Index) - 1];
+        public IEnumerator GetEnumerator() => All.GetEnumerator();
+    }
+
+    public partial class CoordinateSystem : Element
+    {
+        public string SystemName => Name;
+        public string EdgebarName => Name;
+        public void Delete() => Xml.Remove();
+    }
+
+    public partial class SelectSet
+    {
+        /// <summary>Deletes each selected object from its document; the set is empty afterwards.</summary>
+        public void Delete()
+        {
+            foreach (object o in m_Items) NewLateBinding.LateCall(o, null, "Delete", new object[0], null, null, null, true);
+            m_Items.Clear();
+        }
+    }
+}
