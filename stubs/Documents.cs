@@ -37,7 +37,7 @@ namespace StandIn
 
         public object Open(string Filename)
         {
-            string full = Path.GetFullPath(Filename);
+            string full = Path.GetFullPath(Application.LocalPath(Filename));
             Document doc = m_Documents.Find(d => string.Equals(d.FullName, full, StringComparison.OrdinalIgnoreCase));
             if (doc == null)
             {

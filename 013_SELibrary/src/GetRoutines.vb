@@ -47,7 +47,7 @@ Module GetRoutines
 
         Dim intCount As Short
 
-        strAppPath = System.Windows.Forms.Application.ExecutablePath
+        strAppPath = System.Windows.Forms.Application.ExecutablePath.Replace("/", "\")
 
         ' Walks back to the last backslash to drop the executable name, so "X:\Lib\App.exe"
         ' becomes "X:\Lib".

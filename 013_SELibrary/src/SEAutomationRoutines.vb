@@ -80,6 +80,18 @@ Module SEAutomationRoutines
         Filename = strGlobalPath & SECurrent.ChildName
 
     End Sub
+    ''' <summary>
+    ''' Hooks objFileUIEvents_OnPlacePartUI to the place-part dialog event of objFileUIEvents (True) or unhooks it
+    ''' (False). It sets no error handler, so an error of SEConnect stays in Err.
+    ''' </summary>
+    Sub AddOrRemoveEventHandlers(ByVal bAdd As Boolean)
+        If objFileUIEvents Is Nothing Then Exit Sub
+        If bAdd Then
+            AddHandler objFileUIEvents.OnPlacePartUI, AddressOf objFileUIEvents_OnPlacePartUI
+        Else
+            RemoveHandler objFileUIEvents.OnPlacePartUI, AddressOf objFileUIEvents_OnPlacePartUI
+        End If
+    End Sub
     Function SEBuildPart() As Short
         'this function will create the resulting sub-component in Solid Edge
 
@@ -122,7 +134,7 @@ Module SEAutomationRoutines
         ' The template is copied and only the copy is opened, so the template file itself is never
         ' edited.
         FileCopy(strFilename, strString)
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
             MsgBox("The file: '" & strString & "' could not be created. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
@@ -133,7 +145,7 @@ Module SEAutomationRoutines
         End If
 
         objDoc = objApp.Documents.Open(strString)
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
             MsgBox("The file: '" & strFilename & "' could not be opened in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
@@ -144,13 +156,13 @@ Module SEAutomationRoutines
         End If
 
         objDoc.Save()
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         'hides the document.
         'if the prop form is visible then as document becomes
         'activated, the form is hidden.
         objApp.ActiveWindow.Visible = False
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         frmSELibrary.lblMessage.Text = "Updating the new part, please wait..."
         ' DelayCompute stops a recompute after each variable is set; the model is recomputed once
@@ -195,7 +207,7 @@ Module SEAutomationRoutines
             Else
                 objVar = objVariables.Query(SECurrent.Variables(k))
                 objVar.Item(1).Value = objApp.ActiveDocument.UnitsOfMeasure.ParseUnit(1, dblResult)
-                Application.DoEvents()
+                System.Windows.Forms.Application.DoEvents()
 
                 objVar = Nothing
 
@@ -207,7 +219,7 @@ Module SEAutomationRoutines
         objApp.DelayCompute = False
         objDoc.Models(1).Recompute()
         objDoc.Save()
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
             MsgBox("The file: '" & strString & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
@@ -231,7 +243,7 @@ Module SEAutomationRoutines
 
         'enables the document to be saved.
         objDoc.Save()
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
             MsgBox("The file: '" & strString & "' could not be updated with default properties, add manually.", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
@@ -244,7 +256,7 @@ Module SEAutomationRoutines
         'during the process.
         If frmSELibrary.chkProperties.CheckState = CheckState.Checked Then
             objApp.ActiveWindow.Visible = True
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
             objDoc.Windows.Item(1).View.Fit()
             frmSELibrary.Enabled = False
             frmSELibrary.Visible = False
@@ -258,7 +270,7 @@ Module SEAutomationRoutines
         Err.Clear()
 
         objDoc.Save()
-        Application.DoEvents()
+        System.Windows.Forms.Application.DoEvents()
 
         frmSELibrary.lblMessage.Text = "Saving the new part, please wait..."
         If Err.Number Then

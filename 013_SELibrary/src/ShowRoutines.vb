@@ -136,10 +136,12 @@ Module ShowRoutines
             intError = 5
             frmSELibrary.vwrFile.Visible = False
             frmSELibrary.lblNoGraphic.Text = "Drawing Not Found"
+            frmSELibrary.lblNoGraphic.Visible = True
         Else
             'Assign the filename to the axhsevwr control
             frmSELibrary.vwrFile.Filename = strFileName
             frmSELibrary.vwrFile.Visible = True
+            frmSELibrary.lblNoGraphic.Visible = False
         End If
 
         'Do events to refresh the tab control

@@ -27,7 +27,7 @@ Friend Class frmSELibrary
             Me.OpenFileDialog1.FileName = ""
             Me.OpenFileDialog1.Title = "Define SELibrary.dat file"
             Me.OpenFileDialog1.ShowDialog()
-            strDataFile = Me.OpenFileDialog1.FileName
+            strDataFile = Me.OpenFileDialog1.FileName.Replace("/", "\")
             For intPos = 0 To strDataFile.Length() - 1
                 ' Scans from the end for the last backslash and keeps the folder without a
                 ' trailing backslash, then saves it to the INI file for later runs. A cancelled
@@ -267,7 +267,7 @@ Friend Class frmSELibrary
         Me.OpenFileDialog1.FileName = "SE-Library.dat"
         Me.OpenFileDialog1.ShowDialog()
 
-        strDataFile = Me.OpenFileDialog1.FileName
+        strDataFile = Me.OpenFileDialog1.FileName.Replace("/", "\")
 
         intReturn = CheckValidDat(strDataFile)
         If intReturn = 15 Then
