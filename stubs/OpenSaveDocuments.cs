@@ -52,7 +52,7 @@ namespace StandIn
         internal XmlItem(Document document, XElement xml) { Document = document; Xml = xml; }
 
         public string Name => (string)Xml.Attribute("name");
-        protected string File => Document.Resolve((string)Xml.Attribute("file"));
+        protected string File => Xml.Attribute("file") == null ? null : Document.Resolve((string)Xml.Attribute("file"));
         protected string Text(string name) => (string)Xml.Attribute(name) ?? "";
         protected double Number(string name) => double.Parse((string)Xml.Attribute(name) ?? "0", CultureInfo.InvariantCulture);
         protected void Set(string name, object value) => Xml.SetAttributeValue(name, Convert.ToString(value, CultureInfo.InvariantCulture));
@@ -154,6 +154,7 @@ namespace StandIn
 
         public void UpdateViews()
         {
+            if (!System.IO.File.Exists(File)) return;   // a missing model leaves its views as they were
             XElement model = XElement.Load(File);
             foreach (Sheet sheet in ((DraftDocument)Document).Sheets)
                 foreach (Dimension dim in sheet.Dimensions)

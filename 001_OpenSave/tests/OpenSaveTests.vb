@@ -1,0 +1,196 @@
+Imports System.Diagnostics
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports System.Xml.Linq
+Imports Microsoft.Win32
+Imports Xunit
+
+Public Class OpenSaveTests
+    Implements IDisposable
+    Private Shared ReadOnly Root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
+    Private ReadOnly Messages As New List(Of String)
+    Private WithEvents Answer As New Timer With {.Interval = 200, .Enabled = True}
+
+    ''' <summary>Records and closes each message box; accepts the folder dialog.</summary>
+    Private Sub Answer_Tick(sender As Object, e As EventArgs) Handles Answer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                f.Close()
+            ElseIf f.AcceptButton IsNot Nothing Then
+                f.AcceptButton.PerformClick()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answer.Dispose()
+    End Sub
+
+    ''' <summary>The form as it starts beside a running CAD that has no documents open.</summary>
+    Private Shared Function NewForm() As Global.OpenSave.OpenSave
+        If StandIn.Application.Running IsNot Nothing Then StandIn.Application.Running.Quit()
+        Environment.SetEnvironmentVariable("STANDIN_OPEN_DOCUMENTS", Path.PathSeparator)
+        Dim form As New Global.OpenSave.OpenSave()
+        form.Show()
+        Environment.SetEnvironmentVariable("STANDIN_OPEN_DOCUMENTS", Nothing)
+        Return form
+    End Function
+
+    Private Shared Sub Browse(form As Global.OpenSave.OpenSave, folder As String)
+        form.FolderBrowserDialog1.SelectedPath = folder
+        form.btnBrowse.PerformClick()
+    End Sub
+
+    ''' <summary>A copy of the sample documents, Locked.par read-only.</summary>
+    Private Shared Function Samples() As String
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        For Each f As String In Directory.GetFiles(Path.Combine(Root, "stubs", "samples", "OpenSave"))
+            File.Copy(f, Path.Combine(dir, Path.GetFileName(f)))
+        Next
+        File.SetAttributes(Path.Combine(dir, "Locked.par"), FileAttributes.ReadOnly)
+        Return dir
+    End Function
+
+    Private Shared Function Process(form As Global.OpenSave.OpenSave) As String
+        form.btnProcess.PerformClick()
+        Return File.ReadAllText(form.txtLogFile.Text)
+    End Function
+
+    ''' <summary>Runs the form in a child process; returns the message boxes it printed.</summary>
+    Private Shared Function Child(name As String, value As String, Optional folder As String = "") As String
+        Dim info As New ProcessStartInfo("mono", """" & GetType(OpenSaveTests).Assembly.Location & """ """ & folder & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        info.EnvironmentVariables(name) = value
+        Using p As Diagnostics.Process = Diagnostics.Process.Start(info)
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub StartTicksPartAndSheetMetalAndListsTheProgramFolder()
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Assert.True(form.chkPart.Checked And form.chkSheetmetal.Checked And Not form.chkAssembly.Checked)
+        Assert.Equal(Application.StartupPath, form.lstPath.Items(0))
+        Assert.Equal("No files found, select options or browse to new location", form.txtStatus.Text)
+        form.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub StartEndsWhileTheCadHasDocumentsOpen()
+        Assert.Equal("You must close all open Solid Edge documents before running this utility." & vbLf,
+                     Child("STANDIN_OPEN_DOCUMENTS", Path.Combine(Root, "stubs", "samples", "OpenSave", "Shaft.par")))
+    End Sub
+
+    <Fact>
+    Public Sub StartEndsWithoutTheCadsPath()
+        Assert.Equal("Unable to determine the path for Solid Edge" & vbLf, Child("STANDIN_INSTALL_DIR", Path.GetTempPath() & "none"))
+    End Sub
+
+    <Fact>
+    Public Sub BrowseListsTheTickedTypesOfTheFolderAndThenOfItsSubfolders()
+        Dim dir As String = Samples()
+        Directory.CreateDirectory(Path.Combine(dir, "Old"))
+        File.Copy(Path.Combine(dir, "Shaft.par"), Path.Combine(dir, "Old", "Pin.par"))
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Browse(form, dir)
+        Assert.Equal({"Bracket.par", "Cover.psm", "Locked.par", "Released.par", "Shaft.par"}, form.lstFiles.Items.Cast(Of String)().OrderBy(Function(f) f))
+        form.chkSheetmetal.Checked = False
+        form.chkAssembly.Checked = True
+        Assert.Equal({"Bracket.par", "Frame.asm", "Locked.par", "Released.par", "Shaft.par", "Sub.asm"}, form.lstFiles.Items.Cast(Of String)().OrderBy(Function(f) f))
+        form.optAllFiles.Checked = True
+        Assert.Contains("Old" & Path.DirectorySeparatorChar & "Pin.par", form.lstFiles.Items.Cast(Of String)())
+        form.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ProcessLogsAndSavesEachTypeOfDocument()
+        Dim dir As String = Samples()
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Browse(form, dir)
+        form.chkAssembly.Checked = True
+        form.chkDraft.Checked = True
+        form.chkWeldment.Checked = True
+        form.chkUpdateDV.Checked = True
+        form.chkProcessReleased.Checked = False
+        Dim log As String = Process(form)
+        Assert.Empty(Messages)
+        Assert.Equal("Finished processing.", form.txtStatus.Text)
+        For Each line As String In {"Top Level Assemblies" & vbLf & dir & "\Frame.asm" & vbLf & vbLf,
+                                    "Locked.par" & vbLf & "   The file is read only.",
+                                    "***Document is either released, baselined, or obselete and was not processed. > " & dir & "\Released.par",
+                                    "Bracket.par" & vbLf & "   Number of Failed Features = 1" & vbLf & "     Hole 1, the hole's face is gone" & vbLf &
+                                    "   Number of Warned Features = 1" & vbLf & "     Round 1, an edge of the round changed",
+                                    "Frame.asm" & vbLf & "   Bracket.par:1> Moved or rotated from original position.",
+                                    "Sub.asm" & vbLf & "   Processed Successfully",
+                                    "Broken Link.  Can not find : " & dir & "/OldFrame.asm" & vbLf & "   Number of Failed Features = 1",
+                                    "The configuration file for '" & dir & "/Sub.asm' is missing.",
+                                    "Document '" & dir & "/Gone.par' referenced by drawing view 'Detail' is not accessible.",
+                                    "Number of dimensions where value changed> 1"}
+            Assert.Contains(line.Replace(vbLf, vbCrLf), log)
+        Next
+        Assert.Contains("override=""**Value Changed**""", File.ReadAllText(Path.Combine(dir, "Frame.dft")))
+    End Sub
+    <Fact>
+    Public Sub UpdateReleasedSavesAReleasedDocumentWithTheSourceStyles()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        File.WriteAllText(Path.Combine(dir, "Released.par"), "<document><property set=""ExtendedSummaryInformation"" name=""Status"">3</property>" &
+                          "<viewstyle name=""Default""><light cone=""2.3561945"" /></viewstyle></document>")
+        Dim app As New StandIn.Application()
+        Dim debug As String = app.RegistryPath & "\Debug"
+        app.Quit()
+        Dim log As String = Child("STANDIN_OPEN_DOCUMENTS", Path.PathSeparator, dir)
+        Assert.Contains("Released/baselined/obselete/in work document was saved > " & dir & "\Released.par", log)
+        Dim doc As XElement = XElement.Load(Path.Combine(dir, "Released.par"))
+        Assert.Equal({"Default", "High Quality", "Rendering"}, doc.Elements("viewstyle").Select(Function(v) CStr(v.Attribute("name"))))
+        Assert.Equal("0.4", CStr(doc.Elements("viewstyle").First().Attribute("ambientred")))
+        Assert.Equal({"0.53", "0.9"}, doc.Elements("viewstyle").First().Elements("light").Select(Function(l) CStr(l.Attribute("red"))))
+        ' The override that let the released document open is taken back at the end.
+        Assert.Null(Registry.CurrentUser.OpenSubKey(debug).GetValue("DocMgmt_OverrideStatusCheckForFileAccess"))
+    End Sub
+
+    <Fact>
+    Public Sub TopLevelAssembliesAreTheOnesNoListedAssemblyUses()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        File.WriteAllText(Path.Combine(dir, "A.asm"), "<document><occurrence name=""B.asm:1"" file=""B.asm"" /></document>")
+        File.WriteAllText(Path.Combine(dir, "B.asm"), "<document><occurrence name=""C.asm:1"" file=""C.asm"" /></document>")
+        File.WriteAllText(Path.Combine(dir, "C.asm"), "<document />")
+        File.WriteAllText(Path.Combine(dir, "D.asm"), "<document />")
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Dim args As Object() = {{"C", "A", "D", "B"}.Select(Function(n) dir & "\" & n & ".asm").ToArray(), 3}
+        form.GetType().GetMethod("CleanAssemblyList", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, args)
+        Assert.Equal(1, args(1))
+        Assert.Equal({dir & "\A.asm", dir & "\D.asm"}, CType(args(0), String()).Take(2))
+        form.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub InsightListsAndProcessesTheVaultDocumentsOfTheSearchScope()
+        Dim vault As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim library As String = Directory.CreateDirectory(Path.Combine(vault, "pdm", "Library")).FullName
+        File.Copy(Path.Combine(Root, "stubs", "samples", "OpenSave", "Shaft.par"), Path.Combine(library, "Shaft.par"))
+        File.WriteAllLines(Path.Combine(vault, "SearchScope.txt"), {"[Scope]", "http://pdm/Library"})
+        Environment.SetEnvironmentVariable("STANDIN_VAULT_DIR", vault)
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Registry.CurrentUser.CreateSubKey(StandIn.Application.Running.RegistryPath & "\Global").SetValue("Searchscope", Path.Combine(vault, "SearchScope.txt"))
+        form.chkInsight.Checked = True
+        Assert.Equal({"http://pdm/Library"}, form.lstPath.Items.Cast(Of String)())
+        Assert.Equal({Path.Combine(library, "Shaft.par")}, form.lstFiles.Items.Cast(Of String)())
+        Assert.Contains("Part/Sheetmetal Document> " & Path.Combine(library, "Shaft.par"), Process(form))
+        Environment.SetEnvironmentVariable("STANDIN_VAULT_DIR", Nothing)
+    End Sub
+
+    <Fact>
+    Public Sub StopEndsTheRunAfterTheCurrentFile()
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Browse(form, Samples())
+        Dim t As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler t.Tick, Sub() If form.btnExit.Text = "Stop" Then t.Stop() : form.btnExit.PerformClick()
+        Dim log As String = Process(form)
+        Assert.Equal({"Processing aborted."}, Messages)
+        Assert.Equal("Exit", form.btnExit.Text)
+        Assert.InRange(log.Split({"Document> "}, StringSplitOptions.None).Length - 1, 0, 3)
+    End Sub
+End Class
