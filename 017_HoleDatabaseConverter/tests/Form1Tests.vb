@@ -31,9 +31,11 @@ Public Class Form1Tests
         Start()
     End Sub
 
+    ' The log goes to the test's folder, not beside the test host.
     Private Sub Start()
         Form = New Form1()
         Form.Show()
+        GetType(Form1).GetField("sOutputLog", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Form, Path.Combine(Dir, "Output_Log.txt"))
     End Sub
 
     Private Function Dialog(name As String) As ComboBox
@@ -58,7 +60,7 @@ Public Class Form1Tests
     End Function
 
     Private Function Log() As String
-        Return IO.File.ReadAllText(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "Output_Log.txt"))
+        Return IO.File.ReadAllText(Path.Combine(Dir, "Output_Log.txt"))
     End Function
 
     <Fact>
@@ -155,7 +157,7 @@ Public Class Form1Tests
         Form.ViewLogBtn.PerformClick()
         Dim viewer As Diagnostics.Process = Nothing
         For i As Integer = 1 To 50
-            viewer = Diagnostics.Process.GetProcesses().FirstOrDefault(Function(p) Viewing(p.Id))
+            viewer = Diagnostics.Process.GetProcesses().FirstOrDefault(Function(p) Viewing(p.Id, Path.Combine(Dir, "Output_Log.txt")))
             If viewer IsNot Nothing Then Exit For
             Threading.Thread.Sleep(100)
         Next
@@ -163,11 +165,11 @@ Public Class Form1Tests
         viewer.Kill()
     End Sub
 
-    ' Whether the process is the notepad stand-in's viewer showing this program's log.
-    Private Shared Function Viewing(id As Integer) As Boolean
+    ' Whether the process is the notepad stand-in's viewer showing the file.
+    Private Shared Function Viewing(id As Integer, file As String) As Boolean
         Try
             Dim args As String() = IO.File.ReadAllText("/proc/" & id & "/cmdline").Split(ChrW(0))
-            Return args(0).EndsWith("xmessage") AndAlso args.Contains(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "Output_Log.txt"))
+            Return args(0).EndsWith("xmessage") AndAlso args.Contains(file)
         Catch ex As IOException
             Return False
         End Try
