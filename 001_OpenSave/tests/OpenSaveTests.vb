@@ -115,6 +115,7 @@ Public Class OpenSaveTests
         form.chkWeldment.Checked = True
         form.chkUpdateDV.Checked = True
         form.chkProcessReleased.Checked = False
+        form.chkGroundParts.Checked = True
         Dim log As String = Process(form)
         Assert.Empty(Messages)
         Assert.Equal("Finished processing.", form.txtStatus.Text)
@@ -123,7 +124,8 @@ Public Class OpenSaveTests
                                     "***Document is either released, baselined, or obselete and was not processed. > " & dir & "\Released.par",
                                     "Bracket.par" & vbLf & "   Number of Failed Features = 1" & vbLf & "     Hole 1, the hole's face is gone" & vbLf &
                                     "   Number of Warned Features = 1" & vbLf & "     Round 1, an edge of the round changed",
-                                    "Frame.asm" & vbLf & "   Bracket.par:1> Moved or rotated from original position.",
+                                    "Frame.asm" & vbLf & "   Bracket.par:1> Moved or rotated from original position." & vbLf &
+                                    Space(18) & "Part's existing relationships have been deleted and ",
                                     "Sub.asm" & vbLf & "   Processed Successfully",
                                     "Broken Link.  Can not find : " & dir & "/OldFrame.asm" & vbLf & "   Number of Failed Features = 1",
                                     "The configuration file for '" & dir & "/Sub.asm' is missing.",
@@ -132,6 +134,9 @@ Public Class OpenSaveTests
             Assert.Contains(line.Replace(vbLf, vbCrLf), log)
         Next
         Assert.Contains("override=""**Value Changed**""", File.ReadAllText(Path.Combine(dir, "Frame.dft")))
+        Dim frame As XElement = XElement.Load(Path.Combine(dir, "Frame.asm"))
+        Assert.Equal({"Ground 1", "Ground 2", "Ground 3"}, frame.Elements("relation").Select(Function(r) CStr(r.Attribute("name"))))
+        Assert.Equal("Bracket.par:1", CStr(frame.Elements("relation").Last().Attribute("occurrence")))
     End Sub
     <Fact>
     Public Sub UpdateReleasedSavesAReleasedDocumentWithTheSourceStyles()
