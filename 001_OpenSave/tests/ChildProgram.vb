@@ -2,8 +2,8 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Run as "mono OpenSave.Tests.exe [folder]": starts the program's form, prints the text of each message box and closes
-''' it (End ends this process). With a folder: browses to it, processes its parts with the 3D styles beside this program
+''' Run as "mono OpenSave.Tests.exe [folder|exit]": starts the program's form, prints the text of each message box and
+''' closes it (End ends this process); exit presses Exit. With a folder: browses to it, processes its parts with the 3D styles beside this program
 ''' and prints the log.
 ''' </summary>
 Module ChildProgram
@@ -20,7 +20,9 @@ Module ChildProgram
                                    End If
                                Next
                            End Sub
-        If args.Length > 0 AndAlso args(0) <> "" Then
+        If args.Length > 0 AndAlso args(0) = "exit" Then
+            AddHandler form.Shown, Sub() form.btnExit.PerformClick()
+        ElseIf args.Length > 0 AndAlso args(0) <> "" Then
             AddHandler form.Shown, Sub()
                                        form.FolderBrowserDialog1.SelectedPath = args(0)
                                        form.btnBrowse.PerformClick()

@@ -90,6 +90,11 @@ Public Class OpenSaveTests
     End Sub
 
     <Fact>
+    Public Sub ExitEndsTheProgram()
+        Assert.Equal("", Child("STANDIN_OPEN_DOCUMENTS", Path.PathSeparator, "exit"))
+    End Sub
+
+    <Fact>
     Public Sub BrowseListsTheTickedTypesOfTheFolderAndThenOfItsSubfolders()
         Dim dir As String = Samples()
         Directory.CreateDirectory(Path.Combine(dir, "Old"))
@@ -138,6 +143,25 @@ Public Class OpenSaveTests
         Assert.Equal({"Ground 1", "Ground 2", "Ground 3"}, frame.Elements("relation").Select(Function(r) CStr(r.Attribute("name"))))
         Assert.Equal("Bracket.par:1", CStr(frame.Elements("relation").Last().Attribute("occurrence")))
     End Sub
+    <Fact>
+    Public Sub ProcessStopsBeforeAnyFileWhenTheStylesAreMissingTheLogIsKeptOrCannotBeWritten()
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Browse(form, Samples())
+        form.chkUpdate3DStyles.Checked = True
+        form.btnProcess.PerformClick()
+        form.chkUpdate3DStyles.Checked = False
+        File.WriteAllText(form.txtLogFile.Text, "kept")
+        form.btnProcess.PerformClick()
+        Dim kept As String = form.txtLogFile.Text
+        form.txtLogFile.Text = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "x.log")
+        form.btnProcess.PerformClick()
+        Assert.Equal({Application.StartupPath & "\SourceStyles.asm: File missing, cannot update 3D Styles.",
+                      kept & " exists.  Do you want to overwrite it?",
+                      "Error opening specified logfile: '" & form.txtLogFile.Text & "'" & vbCr & "Make sure you have write access"}, Messages)
+        Assert.Equal("kept", File.ReadAllText(kept))
+        form.Dispose()
+    End Sub
+
     <Fact>
     Public Sub UpdateReleasedSavesAReleasedDocumentWithTheSourceStyles()
         Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
