@@ -24,8 +24,8 @@ Module ShowRoutines
         intNumTabs = frmSELibrary.tabData.TabPages.Count
 
         'Destory any tabs is one exists
-        If intNumTabs > intTotalTabs Then
-            ' Runs only when there are more pages than categories, and leaves only the first page.
+        If intNumTabs > 1 Then
+            ' Leaves only the first page; the loop below adds the others again.
             For intTab = 1 To intNumTabs - 1
                 ' Disposing a page removes it from the collection, so index 1 is always the next
                 ' page; the first page is kept and reused.

@@ -177,10 +177,12 @@ Public Class SELibraryTests
         File.Copy(Path.Combine(Dir, "HexNut.par"), Path.Combine(other, "Washer.par"))
         File.Copy(Path.Combine(Dir, "HexNut.dft"), Path.Combine(other, "Washer.dft"))
         File.WriteAllLines(Path.Combine(other, "Washers.dat"), {"NEW_PART", "PART_TYPE=Washers", "PART_CLASS=Flat Washer", "PART_DRAWING=Washer.dft",
+                                                                "PART_TEMPLATE=Washer.par", "HEADING=NOMINAL,Diameter", "DATA=1/4,1/4", "END_PART",
+                                                                "NEW_PART", "PART_TYPE=Pins", "PART_CLASS=Dowel Pin", "PART_DRAWING=Washer.dft",
                                                                 "PART_TEMPLATE=Washer.par", "HEADING=NOMINAL,Diameter", "DATA=1/4,1/4", "END_PART", "*"})
         Start(Path.Combine(other, "Washers.dat"))
         Form.mnuOpen.PerformClick()
-        Assert.Equal({"Washers"}, Form.tabData.TabPages.Cast(Of TabPage)().Select(Function(p) p.Text))
+        Assert.Equal({"Washers", "Pins"}, Form.tabData.TabPages.Cast(Of TabPage)().Select(Function(p) p.Text))
         Form.cboClasses.SelectedIndex = 0
         Assert.Equal(other.Replace("/", "\") & "\Washer.dft", Form.vwrFile.Filename)
         Assert.Empty(Seen)
