@@ -204,8 +204,13 @@ Public Class OpenSaveTests
         Environment.SetEnvironmentVariable("STANDIN_VAULT_DIR", vault)
         Dim form As Global.OpenSave.OpenSave = NewForm()
         Registry.CurrentUser.CreateSubKey(StandIn.Application.Running.RegistryPath & "\Global").SetValue("Searchscope", Path.Combine(vault, "SearchScope.txt"))
+        File.Copy(Path.Combine(Root, "stubs", "samples", "OpenSave", "Cover.psm"), Path.Combine(library, "Cover.psm"))
         form.chkInsight.Checked = True
         Assert.Equal({"http://pdm/Library"}, form.lstPath.Items.Cast(Of String)())
+        Assert.Equal({Path.Combine(library, "Shaft.par"), Path.Combine(library, "Cover.psm")}, form.lstFiles.Items.Cast(Of String)())
+        form.chkSheetmetal.Checked = False
+        Assert.False(form.btnProcess.Enabled)
+        form.btnUpdateFiles.PerformClick()
         Assert.Equal({Path.Combine(library, "Shaft.par")}, form.lstFiles.Items.Cast(Of String)())
         Assert.Contains("Part/Sheetmetal Document> " & Path.Combine(library, "Shaft.par"), Process(form))
         Environment.SetEnvironmentVariable("STANDIN_VAULT_DIR", Nothing)
