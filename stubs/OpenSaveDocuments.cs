@@ -6,9 +6,10 @@
 //       optional), <dimension sheet=".." name=".." value=".." file="Shaft.par" variable="Length" prefix=".."
 //       suffix=".." override=".."/>; a model link's UpdateViews reads each of its dimensions again from the
 //       model's <variable name=".." value=".."/>.
-//   assembly: <occurrence .. matrix="16 numbers" status="1" solved="16 numbers"/>; solved is where the relations
-//       place the occurrence once its part is loaded active (open mode 2: HKCU\<RegistryPath>\Assembly OpenMode);
-//       in open mode 1 it stays at matrix. A ground relation is <relation type="igGroundRelation3d" occurrence=".."/>.
+//   assembly: <occurrence .. matrix="16 numbers" status="1"/> (translation in numbers 13-15); once the parts load
+//       active (open mode 2: HKCU\<RegistryPath>\Assembly OpenMode) a <relation occurrence1=".." occurrence2=".."
+//       offset="Length"/> places occurrence2 at x = that variable of occurrence1's part; in open mode 1 all stay at
+//       matrix. A ground relation is <relation type="igGroundRelation3d" occurrence=".."/>.
 //   <viewstyle name=".." attribute per setting><light red=".." green=".." blue=".." cone=".." intensity=".."/></viewstyle>,
 //       <facestyle name=".."/>: ImportStyles and ViewStyles.AddFromFile copy them from another document.
 using System;
@@ -180,17 +181,19 @@ namespace StandIn
 
         public void GetMatrix(ref double[] Matrix)
         {
-            string placed = Document.Application?.AssemblyOpenMode == 2 ? (string)Xml.Attribute("solved") : null;
-            double[] m = (placed ?? (string)Xml.Attribute("matrix") ?? "1 0 0 0 0 1 0 0 0 0 1 0 0 0 0 1")
-                .Split(' ').Select(s => double.Parse(s, CultureInfo.InvariantCulture)).ToArray();
+            double[] m = ((string)Xml.Attribute("matrix") ?? "1 0 0 0 0 1 0 0 0 0 1 0 0 0 0 1").Split(' ').Select(s => double.Parse(s, CultureInfo.InvariantCulture)).ToArray();
+            XElement offset = Document.Application?.AssemblyOpenMode == 2
+                ? Document.Elements("relation").FirstOrDefault(r => (string)r.Attribute("occurrence2") == Name && r.Attribute("offset") != null) : null;
+            if (offset != null)
+            {
+                var other = (Document)((Occurrence)Document.Find((string)offset.Attribute("occurrence1"))).OccurrenceDocument;
+                m[12] = (double)other.Elements("variable").First(v => (string)v.Attribute("name") == (string)offset.Attribute("offset")).Attribute("value");
+            }
             Array.Copy(m, Matrix, 16);
         }
 
-        public void PutMatrix(double[] Matrix, bool Replace)
-        {
+        public void PutMatrix(double[] Matrix, bool Replace) =>
             Xml.SetAttributeValue("matrix", string.Join(" ", Matrix.Take(16).Select(d => d.ToString("R", CultureInfo.InvariantCulture))));
-            Xml.SetAttributeValue("solved", null);
-        }
     }
 
     public partial class Relations3d
