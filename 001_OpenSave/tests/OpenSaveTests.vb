@@ -28,10 +28,10 @@ Public Class OpenSaveTests
         Answer.Dispose()
     End Sub
 
-    ''' <summary>The form as it starts beside a running CAD that has no documents open.</summary>
-    Private Shared Function NewForm() As Global.OpenSave.OpenSave
+    ''' <summary>The form as it starts beside a running CAD that has no documents open, or with no CAD running.</summary>
+    Private Shared Function NewForm(Optional running As Boolean = True) As Global.OpenSave.OpenSave
         If StandIn.Application.Running IsNot Nothing Then StandIn.Application.Running.Quit()
-        Environment.SetEnvironmentVariable("STANDIN_OPEN_DOCUMENTS", Path.PathSeparator)
+        If running Then Environment.SetEnvironmentVariable("STANDIN_OPEN_DOCUMENTS", Path.PathSeparator)
         Dim form As New Global.OpenSave.OpenSave()
         form.Show()
         Environment.SetEnvironmentVariable("STANDIN_OPEN_DOCUMENTS", Nothing)
@@ -95,13 +95,18 @@ Public Class OpenSaveTests
     End Sub
 
     <Fact>
-    Public Sub BrowseListsTheTickedTypesOfTheFolderAndThenOfItsSubfolders()
+    Public Sub BrowseListsTheTickedTypesOfTheFolderAndThenOfItsSubfoldersAndASelectionNarrowsTheRun()
         Dim dir As String = Samples()
         Directory.CreateDirectory(Path.Combine(dir, "Old"))
         File.Copy(Path.Combine(dir, "Shaft.par"), Path.Combine(dir, "Old", "Pin.par"))
         Dim form As Global.OpenSave.OpenSave = NewForm()
         Browse(form, dir)
         Assert.Equal({"Bracket.par", "Cover.psm", "Locked.par", "Released.par", "Shaft.par"}, form.lstFiles.Items.Cast(Of String)().OrderBy(Function(f) f))
+        ' Only the selected file is processed.
+        form.lstFiles.SetSelected(form.lstFiles.Items.IndexOf("Cover.psm"), True)
+        Dim log As String = Process(form)
+        Assert.Contains(dir & "/Cover.psm", log)
+        Assert.DoesNotContain("Shaft.par", log)
         form.chkSheetmetal.Checked = False
         form.chkAssembly.Checked = True
         Assert.Equal({"Bracket.par", "Frame.asm", "Locked.par", "Released.par", "Shaft.par", "Sub.asm"}, form.lstFiles.Items.Cast(Of String)().OrderBy(Function(f) f))
@@ -217,8 +222,8 @@ Public Class OpenSaveTests
     End Sub
 
     <Fact>
-    Public Sub StopEndsTheRunAfterTheCurrentFile()
-        Dim form As Global.OpenSave.OpenSave = NewForm()
+    Public Sub StopEndsTheRunAfterTheCurrentFileOfACadStartedForIt()
+        Dim form As Global.OpenSave.OpenSave = NewForm(False)
         Browse(form, Samples())
         Dim t As New Timer With {.Interval = 100, .Enabled = True}
         AddHandler t.Tick, Sub() If form.btnExit.Text = "Stop" Then t.Stop() : form.btnExit.PerformClick()
