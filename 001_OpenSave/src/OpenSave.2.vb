@@ -324,7 +324,7 @@ Partial Public Class OpenSave
         End Try
 
         PrintLine(FileNum, "Open & Save: " & Today() & ", " & TimeOfDay())
-        If lines <> "" Then PrintLine(FileNum, lines)
+        If lines <> "" Then PrintLine(FileNum, lines) : lines = ""
         PrintLine(FileNum, "")
         If chkUpdate3DStyles.Checked Then
             PrintLine(FileNum, "Updated 3D Face and View Styles")
