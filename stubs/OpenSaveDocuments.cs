@@ -90,7 +90,14 @@ namespace StandIn
 
     public partial class Models
     {
-        internal Models(Document document) { m_Items = new[] { new Model { Document = document } }; }
+        private readonly Document m_Document;
+
+        /// <summary>A part holds its model once anything is modelled in it: a document holding only its properties has none.</summary>
+        internal Models(Document document)
+        {
+            m_Document = document;
+            m_Items = document.Root.Elements().Any(e => e.Name != "property") ? new[] { new Model { Document = document } } : new Model[0];
+        }
     }
 
     public partial class Model

@@ -43,13 +43,13 @@ namespace StandIn
         /// <summary>Copies the file's faces, edges and body into the model as a copied part, which fails when the file holds no faces.</summary>
         public SolidEdgePart.Model AddCopiedPart(string FileName, int Option1, int Option2, int Option3, object RefPlane, bool Flag)
         {
-            Document doc = m_Items[0].Document;
+            Document doc = m_Document;
             XElement source = File.Exists(FileName) ? XElement.Load(FileName) : null;
             bool ok = source != null && source.Elements("face").Any();
             doc.Root.Add(new XElement("feature", new XAttribute("name", "Copied Part " + (doc.Elements("feature").Count(f => (string)f.Attribute("type") == "CopiedPart") + 1)),
                 new XAttribute("type", "CopiedPart"), new XAttribute("status", ok ? "igFeatureOK" : "igFeatureFailed"), new XAttribute("file", FileName)));
             if (ok) doc.Root.Add(source.Elements().Where(e => e.Name == "face" || e.Name == "edge" || e.Name == "body").Select(e => new XElement(e)));
-            return m_Items[0];
+            return new Model { Document = doc };
         }
     }
 

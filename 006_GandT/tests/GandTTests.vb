@@ -76,8 +76,9 @@ Public Class GandTTests
     End Sub
 
     <Fact>
-    Public Sub APartWithoutABodyCannotBeFlattened()
-        Dim result = Run("<document/>")
+    Public Sub APartWithoutAModelOrWithoutABodyIsNotDumped()
+        Assert.Equal({"The Sheet Metal document must contain a part."}, Run("<document/>").Messages)
+        Dim result = Run("<document><feature name=""Protrusion 1"" type=""Protrusion""/></document>")
         Assert.Equal({"The Sheet Metal part could not be flattened."}, result.Messages)
         Assert.Null(result.Dump)
     End Sub
