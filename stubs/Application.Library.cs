@@ -57,21 +57,10 @@ namespace StandIn
 
     public partial class Document
     {
-        public object Windows => new Windows(Window);
+        public object Windows => new Items(new[] { Window });
 
         /// <summary>The properties dialog: the user closes it without changes.</summary>
         public void EditProperties() { }
-    }
-
-    [DefaultMember("Item")]
-    public class Windows : IEnumerable
-    {
-        private readonly Window[] m_Items;
-        internal Windows(Window window) { m_Items = new[] { window }; }
-
-        public int Count => m_Items.Length;
-        public Window Item(int Index) => m_Items[Index - 1];
-        public IEnumerator GetEnumerator() => m_Items.GetEnumerator();
     }
 
     public partial class Occurrences

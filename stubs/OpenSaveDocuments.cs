@@ -46,13 +46,10 @@ namespace StandIn
     }
 
     /// <summary>An element of a document whose values are its attributes.</summary>
-    public class XmlItem
+    public class XmlItem : Element
     {
-        internal Document Document;
-        internal XElement Xml;
         internal XmlItem(Document document, XElement xml) { Document = document; Xml = xml; }
 
-        public string Name => (string)Xml.Attribute("name");
         protected string File => Xml.Attribute("file") == null ? null : Document.Resolve((string)Xml.Attribute("file"));
         protected string Text(string name) => (string)Xml.Attribute(name) ?? "";
         protected double Number(string name) => double.Parse((string)Xml.Attribute(name) ?? "0", CultureInfo.InvariantCulture);

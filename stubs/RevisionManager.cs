@@ -15,8 +15,7 @@ namespace StandIn
     {
         public RevisionManager.Document Open(string Filename)
         {
-            // The callers build paths with "\", the separator where the CAD runs.
-            string full = System.IO.Path.GetFullPath(Filename.Replace('\\', System.IO.Path.DirectorySeparatorChar));
+            string full = System.IO.Path.GetFullPath(StandIn.Application.LocalPath(Filename));
             if (!File.Exists(full)) throw new FileNotFoundException("The file does not exist.", full);
             return new RevisionDocument(full);
         }
