@@ -32,10 +32,10 @@ namespace StandIn
     {
         private Document m_OccurrenceDocument;
 
-        public string OccurrenceFileName => Document.Resolve((string)Xml.Attribute("file"));
-        public bool Subassembly => Document.TypeOfExtension(OccurrenceFileName) == SolidEdgeConstants.DocumentTypeConstants.igAssemblyDocument;
+        public string PartFileName => Document.Resolve((string)Xml.Attribute("file"));
+        public bool Subassembly => Document.TypeOfExtension(PartFileName) == SolidEdgeConstants.DocumentTypeConstants.igAssemblyDocument;
 
         /// <summary>The occurrence's file, read once and kept in memory as the CAD keeps it.</summary>
-        public object OccurrenceDocument => m_OccurrenceDocument ?? (m_OccurrenceDocument = Document.Load(OccurrenceFileName, Document.Application));
+        public object OccurrenceDocument => m_OccurrenceDocument ?? (m_OccurrenceDocument = Document.Load(PartFileName, Document.Application));
     }
 }

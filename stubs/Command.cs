@@ -19,7 +19,7 @@ namespace StandIn
         /// <summary>Nothing waits for idle time here.</summary>
         public void DoIdle() { }
 
-        public Command CreateCommand(int CmdFlags) => new Command(this, CmdFlags);
+        public Command CreateCommand(int CmdFlags) => new Command(this);
 
         public void GetGlobalParameter(int Parameter, ref object Value) =>
             Value = Parameter == InstalledLanguage ? CultureInfo.InstalledUICulture.LCID : throw new ArgumentException("No global parameter " + Parameter);
@@ -30,9 +30,8 @@ namespace StandIn
         private readonly Application m_Application;
         private bool m_Done;
 
-        internal Command(Application application, int flags) { m_Application = application; Flags = flags; }
+        internal Command(Application application) { m_Application = application; }
 
-        public int Flags { get; }
         public Mouse Mouse { get; } = new Mouse();
 
         public void Start() => m_Application.ActiveCommand = this;

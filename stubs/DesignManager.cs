@@ -20,7 +20,7 @@ namespace StandIn
             bool Assembly, bool Draft, bool Weldment, bool Recursive, bool Silent)
         {
             var types = new Dictionary<string, bool> { [".par"] = Part, [".psm"] = SheetMetal, [".asm"] = Assembly, [".dft"] = Draft, [".pwd"] = Weldment };
-            var broken = new List<string>();
+            int broken = 0;
             var seen = new HashSet<string>();
             var todo = new Queue<string>(((Array)FileNames).OfType<string>().Where(f => f != "").Select(Path.GetFullPath));
             while (todo.Count > 0)
@@ -30,12 +30,11 @@ namespace StandIn
                 foreach (XElement e in XElement.Load(file).Elements().Where(e => e.Name == "link" || e.Name == "occurrence"))
                 {
                     string target = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(file), (string)e.Attribute("file")));
-                    if (!File.Exists(target)) broken.Add(file + " > " + target);
+                    if (!File.Exists(target)) broken++;
                     else if (Recursive) todo.Enqueue(target);
                 }
             }
-            if (ReportFile is string report && report != "") File.WriteAllLines(report, broken);
-            return broken.Count;
+            return broken;
         }
 
         public int SearchDocuments(bool IncludeBasicScope, string Scope, bool LatestOnly, ref object Documents, ref long DocumentCount,

@@ -24,7 +24,6 @@ namespace StandIn
 
         public string Name => System.IO.Path.GetFileName(FullName);
         public string Path => System.IO.Path.GetDirectoryName(FullName);
-        public bool ReadOnly => File.Exists(FullName) && new FileInfo(FullName).IsReadOnly;
 
         public DocumentTypeConstants Type
         {
@@ -95,12 +94,6 @@ namespace StandIn
         public void Save()
         {
             if (string.IsNullOrEmpty(FullName)) throw new InvalidOperationException("The document has never been saved: use SaveAs.");
-            Root.Save(FullName);
-        }
-
-        public void SaveAs(string NewName)
-        {
-            FullName = System.IO.Path.GetFullPath(NewName);
             Root.Save(FullName);
         }
 

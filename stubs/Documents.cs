@@ -1,6 +1,5 @@
 // Stand-in for the CAD's document collection: Open reads a document file, Add makes a new one from a template.
 using System;
-using System.Collections;
 using System.Collections.Generic;
 using System.IO;
 using System.Runtime.InteropServices;
@@ -24,16 +23,6 @@ namespace StandIn
         }
 
         public int Count => m_Documents.Count;
-
-        public object Item(object Index)
-        {
-            if (Index is string name)
-                return m_Documents.Find(d => string.Equals(d.Name, name, StringComparison.OrdinalIgnoreCase) || string.Equals(d.FullName, name, StringComparison.OrdinalIgnoreCase))
-                    ?? throw new ArgumentException("No open document " + name);
-            return m_Documents[Convert.ToInt32(Index) - 1];
-        }
-
-        public IEnumerator GetEnumerator() => m_Documents.ToArray().GetEnumerator();
 
         public object Open(string Filename)
         {

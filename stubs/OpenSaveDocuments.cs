@@ -178,7 +178,6 @@ namespace StandIn
     public partial class Occurrence
     {
         public object Parent => new Occurrences(Document);
-        public string PartFileName => OccurrenceFileName;
         public object PartDocument => OccurrenceDocument;
         public int Status => (int?)Xml.Attribute("status") ?? 1;
         public Items Relations3d => new Items(Document.Elements("relation").Where(r => r.Attributes().Any(a => a.Name.LocalName.StartsWith("occurrence") && a.Value == Name)).Select(Document.Wrap));

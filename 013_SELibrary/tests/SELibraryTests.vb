@@ -45,7 +45,7 @@ Public Class SELibraryTests
 
     ''' <summary>The active assembly's occurrences as "name=file name".</summary>
     Private Function Occurrences() As String()
-        Return CType(Cad.Documents.Item("Top.asm"), StandIn.Document).Root.Elements("occurrence").Select(Function(o) o.@name & "=" & Path.GetFileName(o.@file)).ToArray()
+        Return CType(Cad.ActiveDocument, StandIn.Document).Root.Elements("occurrence").Select(Function(o) o.@name & "=" & Path.GetFileName(o.@file)).ToArray()
     End Function
 
     <Fact>

@@ -49,7 +49,6 @@ namespace SolidEdgeAssembly
     public partial interface Occurrence
     {
         string Name { get; }
-        string OccurrenceFileName { get; }
         object OccurrenceDocument { get; }
         bool Subassembly { get; }
     }
