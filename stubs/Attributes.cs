@@ -5,7 +5,6 @@
 //   </feature>
 // An attribute set also answers to its attributes' names as late-bound properties (set.StringAttribute = ...).
 using System;
-using System.Collections;
 using System.Dynamic;
 using System.Linq;
 using System.Reflection;
@@ -27,60 +26,49 @@ namespace StandIn
     public partial class Feature : Element { }
 
     [DefaultMember("Item")]
-    public partial class AttributeSets : SolidEdgeFramework.AttributeSets
+    public partial class AttributeSets
     {
         private readonly XElement m_Owner;
         internal AttributeSets(XElement owner) { m_Owner = owner; }
 
         private XElement[] Sets => m_Owner.Elements("attributeset").ToArray();
 
-        public int Count => Sets.Length;
-        public IEnumerator GetEnumerator() => Sets.Select(e => new AttributeSet(e)).ToArray().GetEnumerator();
-
-        public SolidEdgeFramework.AttributeSet Item(object Index)
+        public AttributeSet Item(object Index)
         {
             XElement e = Index is string name ? Sets.FirstOrDefault(s => (string)s.Attribute("name") == name) : Sets.ElementAtOrDefault(Convert.ToInt32(Index) - 1);
             return e == null ? throw new ArgumentException("No attribute set " + Index) : new AttributeSet(e);
         }
 
-        public SolidEdgeFramework.AttributeSet Add(string Name)
+        public AttributeSet Add(string Name)
         {
             if (Sets.Any(s => (string)s.Attribute("name") == Name)) throw new ArgumentException("The attribute set " + Name + " exists.");
             var e = new XElement("attributeset", new XAttribute("name", Name));
             m_Owner.Add(e);
             return new AttributeSet(e);
         }
-
-        public void Remove(string Name) => Sets.FirstOrDefault(s => (string)s.Attribute("name") == Name)?.Remove();
     }
 
     [DefaultMember("Item")]
-    public partial class AttributeSet : DynamicObject, SolidEdgeFramework.AttributeSet
+    public partial class AttributeSet : DynamicObject
     {
         private readonly XElement m_Set;
         internal AttributeSet(XElement set) { m_Set = set; }
 
         private XElement Find(string name) => m_Set.Elements("attribute").FirstOrDefault(a => string.Equals((string)a.Attribute("name"), name, StringComparison.OrdinalIgnoreCase));
 
-        public string SetName => (string)m_Set.Attribute("name");
-        public int Count => m_Set.Elements("attribute").Count();
-        public IEnumerator GetEnumerator() => m_Set.Elements("attribute").Select(a => new Attribute(a)).ToArray().GetEnumerator();
-
-        public SolidEdgeFramework.Attribute Item(object Index)
+        public Attribute Item(object Index)
         {
             XElement a = Index is string name ? Find(name) : m_Set.Elements("attribute").ElementAtOrDefault(Convert.ToInt32(Index) - 1);
             return a == null ? throw new ArgumentException("No attribute " + Index) : new Attribute(a);
         }
 
-        public SolidEdgeFramework.Attribute Add(string Name, SolidEdgeFramework.AttributeTypeConstants Type)
+        public Attribute Add(string Name, SolidEdgeFramework.AttributeTypeConstants Type)
         {
             if (Find(Name) != null) throw new ArgumentException("The attribute " + Name + " exists.");
             var a = new XElement("attribute", new XAttribute("name", Name), new XAttribute("type", (int)Type));
             m_Set.Add(a);
             return new Attribute(a);
         }
-
-        public void Remove(string Name) => Find(Name)?.Remove();
 
         public override bool TryGetMember(GetMemberBinder binder, out object result)
         {
@@ -97,13 +85,10 @@ namespace StandIn
         }
     }
 
-    public partial class Attribute : SolidEdgeFramework.Attribute
+    public partial class Attribute
     {
         private readonly XElement m_Attribute;
         internal Attribute(XElement attribute) { m_Attribute = attribute; }
-
-        public string Name => (string)m_Attribute.Attribute("name");
-        public SolidEdgeFramework.AttributeTypeConstants Type => (SolidEdgeFramework.AttributeTypeConstants)(int)m_Attribute.Attribute("type");
 
         /// <summary>Kept as text (the callers keep strings).</summary>
         public object Value

@@ -70,17 +70,22 @@ namespace SolidEdgeFileProperties
 
         public object Value
         {
-            get
-            {
-                string type = (string)m_Element.Attribute("type");
-                if (type == null) return m_Element.Value;
-                return Convert.ChangeType(m_Element.Value, (TypeCode)Enum.Parse(typeof(TypeCode), type), CultureInfo.InvariantCulture);
-            }
-            set
-            {
-                m_Element.Value = Convert.ToString(value, CultureInfo.InvariantCulture);
-                m_Element.SetAttributeValue("type", value is string ? null : Type.GetTypeCode(value.GetType()).ToString());
-            }
+            get => Read(m_Element);
+            set => Write(m_Element, value);
+        }
+
+        /// <summary>A property element's value, of the type its type attribute names (also for the CAD's document properties).</summary>
+        internal static object Read(XElement element)
+        {
+            string type = (string)element.Attribute("type");
+            if (type == null) return element.Value;
+            return Convert.ChangeType(element.Value, (TypeCode)Enum.Parse(typeof(TypeCode), type), CultureInfo.InvariantCulture);
+        }
+
+        internal static void Write(XElement element, object value)
+        {
+            element.Value = Convert.ToString(value, CultureInfo.InvariantCulture);
+            element.SetAttributeValue("type", value is string ? null : Type.GetTypeCode(value.GetType()).ToString());
         }
     }
 }
