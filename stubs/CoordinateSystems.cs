@@ -3,9 +3,7 @@
 //   <document modelingmode="seModelingModeSynchronous">   a ModelingModeConstants name; none: ordered
 //   <coordinatesystem name="INPUT_POINT"/>               its name is both its system name and its edge bar name
 using System;
-using System.Collections;
 using System.Linq;
-using System.Reflection;
 using Microsoft.VisualBasic.CompilerServices;
 using SolidEdgePart;
 
@@ -22,17 +20,9 @@ namespace StandIn
         public CoordinateSystems CoordinateSystems => new CoordinateSystems(this);
     }
 
-    [DefaultMember("Item")]
-    public class CoordinateSystems : IEnumerable
+    public class CoordinateSystems : Items
     {
-        private readonly Document m_Document;
-        internal CoordinateSystems(Document document) { m_Document = document; }
-
-        private object[] All => m_Document.Elements("coordinatesystem").Select(m_Document.Wrap).ToArray();
-
-        public int Count => All.Length;
-        public object Item(object Index) => All[Convert.ToInt32(Index) - 1];
-        public IEnumerator GetEnumerator() => All.GetEnumerator();
+        internal CoordinateSystems(Document document) : base(document.Elements("coordinatesystem").Select(document.Wrap)) { }
     }
 
     public partial class CoordinateSystem : Element

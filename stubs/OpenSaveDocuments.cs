@@ -33,16 +33,17 @@ namespace StandIn
         internal int AssemblyOpenMode => Convert.ToInt32(Registry.CurrentUser.OpenSubKey(RegistryPath + @"\Assembly")?.GetValue("OpenMode") ?? 2);
     }
 
-    /// <summary>A 1-based collection of objects, as the CAD's collections are.</summary>
+    /// <summary>A 1-based collection of objects, as the CAD's collections are; it reads its source anew at each call.</summary>
     [DefaultMember("Item")]
     public class Items : IEnumerable
     {
-        private readonly object[] m_Items;
-        internal Items(IEnumerable items) { m_Items = items.Cast<object>().ToArray(); }
+        private readonly IEnumerable m_Source;
+        internal Items(IEnumerable items) { m_Source = items; }
 
-        public int Count => m_Items.Length;
-        public object Item(object Index) => m_Items[Convert.ToInt32(Index) - 1];
-        public IEnumerator GetEnumerator() => m_Items.GetEnumerator();
+        private object[] All => m_Source.Cast<object>().ToArray();
+        public int Count => All.Length;
+        public object Item(object Index) => All[Convert.ToInt32(Index) - 1];
+        public IEnumerator GetEnumerator() => All.GetEnumerator();
     }
 
     /// <summary>An element of a document whose values are its attributes.</summary>

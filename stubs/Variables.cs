@@ -33,15 +33,9 @@ namespace StandIn
             new VariableList(m_Document.Elements("variable").Where(v => string.Equals((string)v.Attribute("name"), Criteria, StringComparison.OrdinalIgnoreCase)).Select(v => new Variable(v)).ToArray());
     }
 
-    [DefaultMember("Item")]
-    public class VariableList : IEnumerable
+    public class VariableList : Items
     {
-        private readonly Variable[] m_Items;
-        internal VariableList(Variable[] items) { m_Items = items; }
-
-        public int Count => m_Items.Length;
-        public Variable Item(int Index) => m_Items[Index - 1];
-        public IEnumerator GetEnumerator() => m_Items.GetEnumerator();
+        internal VariableList(Variable[] items) : base(items) { }
     }
 
     public class Variable
