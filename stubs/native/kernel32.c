@@ -2,8 +2,10 @@
    process handle is the process id), WaitForSingleObject on such a handle, CloseHandle and Sleep. */
 #include <errno.h>
 #include <spawn.h>
+#include <stdio.h>
 #include <string.h>
 #include <stdlib.h>
+#include <sys/mman.h>
 #include <sys/wait.h>
 #include <time.h>
 
@@ -50,9 +52,6 @@ int CloseHandle(int handle) { return 1; }
 
 /* LoadLibraryExA of a resource file (as a data file, e.g. a .drx: text lines, see user32.c; backslashes read as '/') maps
    it below 2 GB and returns its address as the handle, 0 if it cannot be read; FreeLibrary unmaps it. */
-#include <stdio.h>
-#include <sys/mman.h>
-
 int LoadLibraryExA(const char *name, int file, int flags)
 {
     char *path = strdup(name), *p;
