@@ -27,7 +27,7 @@ Public Class GandTTests
         "<edge id=""1"" type=""line"" start=""0 0 0.001"" end=""0.04 0 0.001""/><edge id=""2"" type=""line"" start=""0.04 0 0.001"" end=""0.04 0.05 0.001""/>" &
         "<edge id=""3"" type=""circle"" center=""0.02 0.05 0.001"" axis=""0 0 -1"" radius=""0.01"" start=""0.01 0.05 0.001"" end=""0.02 0.06 0.001""/>" &
         "<edge id=""4"" type=""line"" start=""0.04 0 0.001"" end=""0.06 0 0.001""/></document>"
-    Private Shared ReadOnly Dump As New Lazy(Of String())(Function() Run(Sheet).Dump)
+    Private Shared ReadOnly SheetRun As New Lazy(Of (Messages As String(), Dump As String()))(Function() Run(Sheet))
 
     ''' <summary>GandT's message boxes and SEDump.txt, with the document open in the running CAD (Nothing: none runs).</summary>
     Private Shared Function Run(document As String) As (Messages As String(), Dump As String())
@@ -48,7 +48,7 @@ Public Class GandTTests
 
     <Fact>
     Public Sub WritesTheTopFaceCurvesOfTheFlattenedPart()
-        Dim result = Run(Sheet)
+        Dim result = SheetRun.Value
         Assert.Equal(1, result.Messages.Length)
         Assert.Matches("^Data file written to '.*SEDump.txt'$", result.Messages(0))
         Assert.Contains("Edge curves ------------------------", result.Dump)
@@ -57,14 +57,14 @@ Public Class GandTTests
 
     <Fact>
     Public Sub AnEdgeBetweenTwoTopFacesIsABendLineAndTheOthersAreEdges()
-        Dim ids = Dump.Value.Where(Function(l) l.Contains("ID=") OrElse l.Contains("---")).Select(Function(l) l.Trim()).ToArray()
+        Dim ids = SheetRun.Value.Dump.Where(Function(l) l.Contains("ID=") OrElse l.Contains("---")).Select(Function(l) l.Trim()).ToArray()
         Assert.Equal({"Edge curves ------------------------", "Line ID=1", "Arc ID=3", "Line ID=4",
                       "Bend line curves ------------------------", "Line ID=2"}, ids)
     End Sub
 
     <Fact>
     Public Sub AnArcRunsCounterClockwiseSeenFromTheTopWithItsStartBearing()
-        Dim arc = Dump.Value.SkipWhile(Function(l) l.Trim() <> "Arc ID=3").Skip(1).Take(6).Select(Function(l) l.Trim()).ToArray()
+        Dim arc = SheetRun.Value.Dump.SkipWhile(Function(l) l.Trim() <> "Arc ID=3").Skip(1).Take(6).Select(Function(l) l.Trim()).ToArray()
         Assert.Equal({"Centerpoint: 0.02000000, 0.05000000, 0.00100000", "Startpoint: 0.02000000, 0.06000000, 0.00100000",
                       "Endpoint: 0.01000000, 0.05000000, 0.00100000", "Start Angle: 1.57079633", "Sweep Angle: 1.57079633",
                       "Radius: 0.01000000"}, arc)
