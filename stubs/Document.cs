@@ -93,7 +93,7 @@ namespace StandIn
 
         public void Save()
         {
-            if (string.IsNullOrEmpty(FullName)) throw new InvalidOperationException("The document has never been saved: use SaveAs.");
+            if (string.IsNullOrEmpty(FullName)) throw new InvalidOperationException("The document has no file to save to.");
             Root.Save(FullName);
         }
 
