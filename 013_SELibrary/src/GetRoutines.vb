@@ -180,7 +180,7 @@ ErrorHandler:
                 intVarCount = 0
                 nIndex = 0
 
-                Do Until EOF(1) = True
+                Do
 
                     ' Blank and "*" lines are skipped; on the first pass the NEW_PART line itself
                     ' matches no branch.
@@ -354,6 +354,7 @@ ErrorHandler:
                         Exit Do
 
                     End If
+                    If EOF(1) Then Exit Do
                     strTest = LineInput(1)
                 Loop
             End If

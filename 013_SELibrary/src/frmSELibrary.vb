@@ -326,13 +326,6 @@ Friend Class frmSELibrary
 
         Sleep(1000)
 
-        GetSEVersion()
-
-        If intVersion < "102" Then
-            MsgBox("This part library requires at least Solid Edge version 102.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            Exit Sub
-        End If
-
         Sleep(1000)
 
         ' SEConnect returns 17 when Solid Edge is not in the Assembly environment and 1 when no
@@ -346,6 +339,13 @@ Friend Class frmSELibrary
         If intReturn = 1 Then
             MsgBox("Solid Edge Assembly must be running and an assembly loaded. Please start Solid Edge and load an assembly.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
+
+        GetSEVersion()
+
+        If intVersion < "102" Then
+            MsgBox("This part library requires at least Solid Edge version 102.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Exit Sub
         End If
 
@@ -413,13 +413,6 @@ Friend Class frmSELibrary
 
         intReturn = SEConnect()
 
-        GetSEVersion()
-
-        If intVersion < "102" Then
-            MsgBox("This part library requires at least Solid Edge version 102.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            Exit Sub
-        End If
-
         If intReturn = 17 Then
             MsgBox("This library must be run from the Assembly environment.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Cursor.Current = Cursors.Default
@@ -429,6 +422,13 @@ Friend Class frmSELibrary
         If intReturn = 1 Then
             MsgBox("Solid Edge Assembly must be running and an assembly loaded. Please start Solid Edge and load an assembly.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
+
+        GetSEVersion()
+
+        If intVersion < "102" Then
+            MsgBox("This part library requires at least Solid Edge version 102.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Exit Sub
         End If
 

@@ -120,12 +120,14 @@ Public Class SELibraryTests
         Start()
         Form.cboClasses.SelectedIndex = 0
         PickRow(0)
-        Cad.Documents.Open(Path.Combine(Dir, "Old.par"))
-        Form.btnAdd.PerformClick()
+        intVersion = 0 ' as the program starts: no CAD has told its version yet
         StandIn.Application.Running = Nothing
         Form.btnAdd.PerformClick()
-        Assert.Equal({"This library must be run from the Assembly environment.",
-                      "Solid Edge Assembly must be running and an assembly loaded. Please start Solid Edge and load an assembly."}, Seen)
+        StandIn.Application.Running = Cad
+        Cad.Documents.Open(Path.Combine(Dir, "Old.par"))
+        Form.btnAdd.PerformClick()
+        Assert.Equal({"Solid Edge Assembly must be running and an assembly loaded. Please start Solid Edge and load an assembly.",
+                      "This library must be run from the Assembly environment."}, Seen)
         Assert.False(File.Exists(Path.Combine(Dir, "HexBolt_1l4-20 x 1.PAR")))
     End Sub
 
@@ -179,12 +181,15 @@ Public Class SELibraryTests
         File.WriteAllLines(Path.Combine(other, "Washers.dat"), {"NEW_PART", "PART_TYPE=Washers", "PART_CLASS=Flat Washer", "PART_DRAWING=Washer.dft",
                                                                 "PART_TEMPLATE=Washer.par", "HEADING=NOMINAL,Diameter", "DATA=1/4,1/4", "END_PART",
                                                                 "NEW_PART", "PART_TYPE=Pins", "PART_CLASS=Dowel Pin", "PART_DRAWING=Washer.dft",
-                                                                "PART_TEMPLATE=Washer.par", "HEADING=NOMINAL,Diameter", "DATA=1/4,1/4", "END_PART", "*"})
+                                                                "PART_TEMPLATE=Washer.par", "HEADING=NOMINAL,Diameter", "DATA=3/8,3/8", "END_PART"})
         Start(Path.Combine(other, "Washers.dat"))
         Form.mnuOpen.PerformClick()
         Assert.Equal({"Washers", "Pins"}, Form.tabData.TabPages.Cast(Of TabPage)().Select(Function(p) p.Text))
         Form.cboClasses.SelectedIndex = 0
         Assert.Equal(other.Replace("/", "\") & "\Washer.dft", Form.vwrFile.Filename)
+        PickTab(1)
+        Form.cboClasses.SelectedIndex = 0
+        Assert.Equal({"3/8", "3/8"}, Form.grdData.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))
         Assert.Empty(Seen)
     End Sub
 
