@@ -163,7 +163,7 @@ Public Class LinkChecker
     Private Sub SetFilters()
         'Based on the checkbox state(s), define the filters to found each matching file, and add those files to the listbox filelist
         ' check each check box.  If it is checked, a filter sequence is added to the filter list
-        Dim filter() As String = New String(4) {"*.asm", "*.par", "*.psm", "*dft", "*.pwd"}
+        Dim filter() As String = New String(4) {"*.asm", "*.par", "*.psm", "*.dft", "*.pwd"}
         Dim path As String
         Dim i As Integer
         path = ""
@@ -193,7 +193,8 @@ Public Class LinkChecker
         For i = 0 To nFilters
             FileList(FolderPath, Filters(i))
         Next
-        If filFiles.Items.Count > 0 Then
+        ' The subdirectories option may find files though this folder lists none.
+        If filFiles.Items.Count > 0 Or optAllFiles.Checked Then
             btnProcess.Enabled = True
         Else
             btnProcess.Enabled = False
@@ -220,7 +221,6 @@ Public Class LinkChecker
         Next
     End Sub
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
-        Dim i As Int16
         'Browse to the file folder and set instructions for the user
         If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then
             Exit Sub
@@ -239,12 +239,7 @@ Public Class LinkChecker
         chkLogFile.Enabled = True
         ' After a folder change the list is refilled with the file types already chosen, so
         ' earlier checkbox choices carry over.
-        If nFilters > -1 Then
-            filFiles.Items.Clear()
-            For i = 0 To nFilters
-                FileList(FolderPath, Filters(i))
-            Next
-        End If
+        If nFilters > -1 Then SetFilters()
     End Sub
     ''' <summary>
     ''' End stops the application at once, without the usual form closing events.
@@ -522,5 +517,7 @@ ErrorExit:
     Private Sub optAllFiles_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAllFiles.CheckedChanged
         lblInstructions.Text = "Click Process button or change Files to Process option"
         lblInstructions.Update()
+        ' The file type checkboxes are enabled once a folder is chosen, outside logfile mode.
+        If chkAsm.Enabled Then SetFilters()
     End Sub
 End Class

@@ -11,15 +11,16 @@ Public Class LinkCheckerTests
     Private ReadOnly Answer As New Timer With {.Interval = 200, .Enabled = True}
 
     ' Ok.asm links A.par; Miss.asm links A.par and the missing Gone.par; A.par has no links; Ro.dft is read-only
-    ' and links A.par; sub/Deep.asm links A.par. The timer answers the modal windows: a dialog's accept button,
-    ' a message box closed with its text kept.
+    ' and links A.par; sub/deeper/Deep.asm links A.par; notes_dft is no drawing. The timer answers the modal windows:
+    ' a dialog's accept button, a message box closed with its text kept.
     Public Sub New()
         File.WriteAllText(Path.Combine(Dir, "Ok.asm"), "<document><occurrence file=""A.par""/></document>")
         File.WriteAllText(Path.Combine(Dir, "Miss.asm"), "<document><occurrence file=""A.par""/><occurrence file=""Gone.par""/></document>")
         File.WriteAllText(Path.Combine(Dir, "A.par"), "<document/>")
         File.WriteAllText(Path.Combine(Dir, "Ro.dft"), "<document><link file=""A.par""/></document>")
         File.SetAttributes(Path.Combine(Dir, "Ro.dft"), FileAttributes.ReadOnly)
-        File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(Dir, "sub")).FullName, "Deep.asm"), "<document><occurrence file=""../A.par""/></document>")
+        File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(Dir, "sub", "deeper")).FullName, "Deep.asm"), "<document><occurrence file=""../../A.par""/></document>")
+        File.WriteAllText(Path.Combine(Dir, "notes_dft"), "")
         File.WriteAllText(Path.Combine(Dir, "list.txt"), Path.Combine(Dir, "Miss.asm") & vbCrLf & vbCrLf)
         File.WriteAllText(Path.Combine(Dir, "run.log"), "")
         AddHandler Answer.Tick, Sub()
@@ -82,9 +83,12 @@ Public Class LinkCheckerTests
     <Fact>
     Public Sub ProcessAllFilesWalksTheSubfolders()
         Form.chkAsm.Checked = True
+        Form.FolderBrowserDialog1.SelectedPath = Path.Combine(Dir, "sub")
+        Form.btnBrowse.PerformClick()
+        Assert.False(Form.btnProcess.Enabled)
         Form.optAllFiles.Checked = True
         Form.btnProcess.PerformClick()
-        Assert.Contains(Path.Combine(Dir, "sub", "Deep.asm") & "-OK", Results("BatchResults.txt"))
+        Assert.Contains(Path.Combine(Dir, "sub", "deeper", "Deep.asm") & "-OK", Results("BatchResults.txt"))
     End Sub
 
     <Fact>
