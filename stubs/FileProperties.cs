@@ -25,9 +25,7 @@ namespace SolidEdgeFileProperties
 
         public Properties Item(string Name)
         {
-            if (!Root.Elements("property").Any(p => (string)p.Attribute("set") == Name))
-                throw new ArgumentException("The file " + m_FileName + " holds no property set " + Name + ".");
-            return new Properties(this, Name);
+            return Root.Elements("property").Any(p => (string)p.Attribute("set") == Name) ? new Properties(this, Name) : null;
         }
 
         internal void Save() => Root.Save(m_FileName);
@@ -50,8 +48,7 @@ namespace SolidEdgeFileProperties
         internal Properties(PropertySets sets, string name) { m_Sets = sets; Name = name; }
 
         private Property Find(string attribute, string value) =>
-            new Property(m_Sets.Root.Elements("property").FirstOrDefault(p => (string)p.Attribute("set") == Name && (string)p.Attribute(attribute) == value)
-                ?? throw new ArgumentException("The property set " + Name + " has no property of " + attribute + " " + value + "."));
+            m_Sets.Root.Elements("property").FirstOrDefault(p => (string)p.Attribute("set") == Name && (string)p.Attribute(attribute) == value) is XElement e ? new Property(e) : null;
 
         public Property Item(string Name) => Find("name", Name);
 

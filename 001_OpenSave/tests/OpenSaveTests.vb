@@ -186,17 +186,18 @@ Public Class OpenSaveTests
     End Sub
 
     <Fact>
-    Public Sub TopLevelAssembliesAreTheOnesNoListedAssemblyUses()
+    Public Sub ProcessLeavesOutEachAssemblyThatAnotherUsesAndLogsADocumentWithoutStatus()
         Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-        File.WriteAllText(Path.Combine(dir, "A.asm"), "<document><occurrence name=""B.asm:1"" file=""B.asm"" /></document>")
-        File.WriteAllText(Path.Combine(dir, "B.asm"), "<document><occurrence name=""C.asm:1"" file=""C.asm"" /></document>")
-        File.WriteAllText(Path.Combine(dir, "C.asm"), "<document />")
-        File.WriteAllText(Path.Combine(dir, "D.asm"), "<document />")
+        File.Copy(Path.Combine(Root, "stubs", "samples", "OpenSave", "Sub.asm"), Path.Combine(dir, "Sub.asm"))
+        ' Both occurrences on one line, and no Status property.
+        File.WriteAllText(Path.Combine(dir, "Top.asm"), "<document><occurrence name=""Sub.asm:1"" file=""Sub.asm"" /><occurrence name=""Pin.par:1"" file=""Pin.par"" /></document>")
         Dim form As Global.OpenSave.OpenSave = NewForm()
-        Dim args As Object() = {{"C", "A", "D", "B"}.Select(Function(n) dir & "\" & n & ".asm").ToArray(), 3}
-        form.GetType().GetMethod("CleanAssemblyList", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, args)
-        Assert.Equal(1, args(1))
-        Assert.Equal({dir & "\A.asm", dir & "\D.asm"}, CType(args(0), String()).Take(2))
+        Browse(form, dir)
+        form.chkAssembly.Checked = True
+        Dim log As String = Process(form)
+        Assert.Contains("Top Level Assemblies" & vbCrLf & dir & "\Top.asm" & vbCrLf & vbCrLf, log)
+        Assert.Contains("was not processed. > " & dir & "\Top.asm", log)
+        Assert.Equal("Finished processing.", form.txtStatus.Text)
         form.Dispose()
     End Sub
 
