@@ -26,7 +26,7 @@ namespace StandIn
 {
     public partial class Application
     {
-        public string RegistryPath => @"Software\StandIn\Version " + new InstallData().GetVersion();
+        public string RegistryPath => @"Software\Siemens\Solid Edge\Version " + new InstallData().GetVersion();
 
         public void Activate() { }
 

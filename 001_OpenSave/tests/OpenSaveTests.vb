@@ -118,7 +118,7 @@ Public Class OpenSaveTests
     <Fact>
     Public Sub ProcessLogsAndSavesEachTypeOfDocument()
         Dim dir As String = Samples()
-        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Dim form As Global.OpenSave.OpenSave = NewForm(False)
         Browse(form, dir)
         form.chkAssembly.Checked = True
         form.chkDraft.Checked = True
