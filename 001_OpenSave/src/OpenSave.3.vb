@@ -361,10 +361,7 @@ Partial Public Class OpenSave
             lblPaths.Text = strSearchScopeFile
             lblPaths.Update()
             LoadInsightPaths()
-            ' This runs with the previous FolderPath, before it is replaced by the first entry of
-            ' the loaded scope.
             SetFileList(FolderPath)
-            FolderPath = lstPath.Items(0)
         Else
             FolderBrowserDialog1.ShowDialog()
             FolderPath = FolderBrowserDialog1.SelectedPath

@@ -219,6 +219,18 @@ Public Class OpenSaveTests
         form.btnUpdateFiles.PerformClick()
         Assert.Equal({Path.Combine(library, "Shaft.par")}, form.lstFiles.Items.Cast(Of String)())
         Assert.Contains("Part/Sheetmetal Document> " & Path.Combine(library, "Shaft.par"), Process(form))
+        ' Browse to a scope file of two scopes: Update File List searches both.
+        Dim other As String = Directory.CreateDirectory(Path.Combine(vault, "pdm", "Other")).FullName
+        File.Copy(Path.Combine(library, "Shaft.par"), Path.Combine(other, "Pin.par"))
+        File.WriteAllLines(Path.Combine(vault, "Two.txt"), {"http://pdm/Library", "http://pdm/Other"})
+        Dim name As ComboBox = CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form.OpenFileDialog1), ComboBox)
+        Using t As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler t.Tick, Sub() name.Text = Path.Combine(vault, "Two.txt")
+            form.btnBrowse.PerformClick()
+        End Using
+        form.chkSheetmetal.Checked = True
+        form.btnUpdateFiles.PerformClick()
+        Assert.Equal({Path.Combine(library, "Shaft.par"), Path.Combine(other, "Pin.par"), Path.Combine(library, "Cover.psm")}, form.lstFiles.Items.Cast(Of String)())
         Environment.SetEnvironmentVariable("STANDIN_VAULT_DIR", Nothing)
     End Sub
 
