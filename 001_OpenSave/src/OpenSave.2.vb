@@ -8,7 +8,6 @@ Imports SolidEdgeFileProperties
 Imports SolidEdgeConstants
 Imports SolidEdgeAssembly
 Imports DesignManager
-Imports MyMessageFilter
 
 Partial Public Class OpenSave
     Inherits System.Windows.Forms.Form
