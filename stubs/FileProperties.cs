@@ -9,7 +9,7 @@ using System.Xml.Linq;
 
 namespace SolidEdgeFileProperties
 {
-    /// <summary>The property sets of one document file: Open reads the file, Item gives a set by name.</summary>
+    /// <summary>The property sets of one document file: Open reads the file, Item gives a set by name (null: none).</summary>
     public class PropertySets
     {
         private XElement m_Root;
@@ -23,10 +23,7 @@ namespace SolidEdgeFileProperties
 
         internal XElement Root => m_Root ?? throw new InvalidOperationException("No file is open.");
 
-        public Properties Item(string Name)
-        {
-            return Root.Elements("property").Any(p => (string)p.Attribute("set") == Name) ? new Properties(this, Name) : null;
-        }
+        public Properties Item(string Name) => Root.Elements("property").Any(p => (string)p.Attribute("set") == Name) ? new Properties(this, Name) : null;
 
         internal void Save() => Root.Save(m_FileName);
 
@@ -39,7 +36,7 @@ namespace SolidEdgeFileProperties
 
     public class PropertySetsClass : PropertySets { }
 
-    /// <summary>One property set: its properties by name or by id; Save writes the file.</summary>
+    /// <summary>One property set: its properties by name or by id (null: none); Save writes the file.</summary>
     public class Properties
     {
         private readonly PropertySets m_Sets;
