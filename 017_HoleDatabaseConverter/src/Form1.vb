@@ -42,8 +42,6 @@ Public Class Form1
         Dim nProgressIndex As Integer = 0
         Dim i As Integer = 0
 
-        eCurrentHeader = Header.NotDefined
-
         Dim aArray As New ArrayList
         aArray.Clear()
         Dim bFailed As Boolean = False
@@ -84,6 +82,7 @@ Public Class Form1
 
                 'Process the next file
                 bProcessFile = True
+                eCurrentHeader = Header.NotDefined
                 aArray.Clear()
                 'Read in the file.
                 ReadInFile(ListBox1.Items(nProgressIndex), aArray, False, bFailed)
@@ -211,7 +210,7 @@ Public Class Form1
 
     Private Sub Write_Out_File_Data(sOriginalFile_Name As String, aData As ArrayList, ByRef bFailure As Boolean)
         'Array elements
-        'after split size equals five Straight Pipe Data
+        'after split size equals five Standard or Straight Pipe Data
         'after split size equals eight Taper Pipe Data
 
         Dim sMsg As String = Nothing
@@ -220,7 +219,7 @@ Public Class Form1
         Dim sCheckLine As String = Nothing
         Dim bInchSection As Boolean = False
         Dim bMetricSection As Boolean = False
-        Dim bStraightPipeSection As Boolean = True
+        Dim bStraightPipeSection As Boolean = False
         Dim bTaperPipeSection As Boolean = False
         Dim nFooterRow As Integer
         Dim aSplitLine() As String = Nothing
@@ -289,6 +288,40 @@ Public Class Form1
         nFooterRow = 3
         'aData contains the information to be written out.
 
+        'Writes the standard threads read so far (type 1) and clears them: at a section's end and before a pipe block.
+        Dim Write_Standard_Threads As Action =
+            Sub()
+                If aColumn1.Count > 0 And aColumn1.Count = aColumn2.Count And aColumn1.Count = aColumn3.Count And aColumn1.Count = aColumn4.Count And aColumn1.Count = aColumn5.Count Then
+                    nFooterRow = 3
+                    'do the insert.
+                    'I need to fill out the array for ThreadType - all standard
+                    'I need to fill out the array for SubType - All standard
+                    aColumn14.Clear()
+                    aColumn15.Clear()
+                    For nRow = 0 To aColumn5.Count - 1
+                        aColumn14.Add("1")
+                    Next
+                    For nRow = 0 To aColumn5.Count - 1
+                        aColumn15.Add("Standard Thread")
+                    Next
+
+                    Write_Excel_XLSX(4, sUnit, aColumn14, aColumn15, aColumn5, aColumn4, aColumn1, aColumn2, aColumn3, aBlank, aColumn7, aColumn8,
+                         aColumn9, aColumn10, aColumn11, aColumn12, sOutputFile, nFooterRow, bInchFile, bMetricFile, sMsg)
+                    If sMsg IsNot Nothing Then
+                        Add_Msg_To_Array(aFailed_LogInfo, sOriginalFile_Name & " - failed to be converted.  " & sMsg)
+                        sMsg = Nothing
+                    Else
+                        Add_Msg_To_Array(aPassed_LogInfo, sOriginalFile_Name & " has been converted to " & sOutputFile)
+                    End If
+                    sOutputFile = sFile_Name
+                    aColumn1.Clear()
+                    aColumn2.Clear()
+                    aColumn3.Clear()
+                    aColumn4.Clear()
+                    aColumn5.Clear()
+                End If
+            End Sub
+
         Dim bLastSimpleUnitLine As Boolean = False
         For i = 0 To aData.Count - 1
             sCheckLine = aData(i).ToString.Trim
@@ -296,6 +329,7 @@ Public Class Form1
                 Continue For
             ElseIf sCheckLine.ToLower = "beginstraightpipe" Then
                 bStraightPipeSection = True
+                Write_Standard_Threads()
 
             ElseIf sCheckLine.ToLower = "endstraightpipe" Then
                 bStraightPipeSection = False
@@ -337,6 +371,7 @@ Public Class Form1
 
             ElseIf sCheckLine.ToLower = "begintaperpipe" Then
                 bTaperPipeSection = True
+                Write_Standard_Threads()
             ElseIf sCheckLine.ToLower = "endtaperpipe" Then
                 bTaperPipeSection = False
                 nFooterRow = 3
@@ -392,59 +427,14 @@ Public Class Form1
 
             Else
                 If sCheckLine.ToLower = "endinch" Then
-                    If aColumn1.Count > 0 And aColumn1.Count = aColumn2.Count And aColumn1.Count = aColumn3.Count And aColumn1.Count = aColumn4.Count And aColumn1.Count = aColumn5.Count Then
-                        nFooterRow = 3
-                        'do the insert.
-                        'I need to fill out the array for ThreadType - all standard
-                        'I need to fill out the array for SubType - All standard
-                        aColumn14.Clear()
-                        aColumn15.Clear()
-                        For nRow = 0 To aColumn5.Count - 1
-                            aColumn14.Add("1")
-                        Next
-                        For nRow = 0 To aColumn5.Count - 1
-                            aColumn15.Add("Standard Thread")
-                        Next
-
-                        Write_Excel_XLSX(4, sUnit, aColumn14, aColumn15, aColumn5, aColumn4, aColumn1, aColumn2, aColumn3, aBlank, aColumn7, aColumn8,
-                             aColumn9, aColumn10, aColumn11, aColumn12, sOutputFile, nFooterRow, bInchFile, bMetricFile, sMsg)
-                        If sMsg IsNot Nothing Then
-                            Add_Msg_To_Array(aFailed_LogInfo, sOriginalFile_Name & " - failed to be converted.  " & sMsg)
-                            sMsg = Nothing
-                        Else
-                            Add_Msg_To_Array(aPassed_LogInfo, sOriginalFile_Name & " has been converted to " & sOutputFile)
-                        End If
-                        sOutputFile = sFile_Name
-                    End If
+                    Write_Standard_Threads()
                     If bInchSection Then
                         bInchSection = False
                     End If
                 End If
 
                 If sCheckLine.ToLower = "endmetric" Then
-                    If aColumn1.Count > 0 And aColumn1.Count = aColumn2.Count And aColumn1.Count = aColumn3.Count And aColumn1.Count = aColumn4.Count And aColumn1.Count = aColumn5.Count Then
-                        nFooterRow = 3
-                        'do the insert.
-                        aColumn14.Clear()
-                        aColumn15.Clear()
-                        For nRow = 0 To aColumn5.Count - 1
-                            aColumn14.Add("1")
-                        Next
-                        For nRow = 0 To aColumn5.Count - 1
-                            aColumn15.Add("Standard Thread")
-                        Next
-
-
-                        Write_Excel_XLSX(4, sUnit, aColumn14, aColumn15, aColumn5, aColumn4, aColumn1, aColumn2, aColumn3, aBlank, aColumn7, aColumn8,
-                             aColumn9, aColumn10, aColumn11, aColumn12, sOutputFile, nFooterRow, bInchFile, bMetricFile, sMsg)
-                        If sMsg IsNot Nothing Then
-                            Add_Msg_To_Array(aFailed_LogInfo, sOriginalFile_Name & " - failed to be converted.  " & sMsg)
-                            sMsg = Nothing
-                        Else
-                            Add_Msg_To_Array(aPassed_LogInfo, sOriginalFile_Name & " has been converted to " & sOutputFile)
-                        End If
-                        sOutputFile = sFile_Name
-                    End If
+                    Write_Standard_Threads()
                     If bMetricSection Then
                         bMetricSection = False
                     End If
@@ -471,7 +461,7 @@ Public Class Form1
                     aSplitLine = Split(sCheckLine, ";")
 
                     Try
-                        If bStraightPipeSection Then
+                        If bStraightPipeSection Or Not bTaperPipeSection Then
                             'The string isn't in proper format,  It should be broken into 5 parts.
                             If aSplitLine.Count <> 5 Then
                                 aColumn6.Add(aSplitLine)

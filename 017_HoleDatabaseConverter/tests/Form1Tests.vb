@@ -102,11 +102,12 @@ Public Class Form1Tests
     <Fact>
     Public Sub ConvertWritesTheDatabasesAndNeverOverwrites()
         Form.ListBox1.Items.Add(Input("Threads.txt", "BeginInch", "0.25;0.1887;0.1850;1/4-20;UNC", "EndInch", "BeginMetric", "6;4.917;4.773;M6x1;ISO", "8;6.647;6.466;M8x1.25;ISO", "EndMetric"))
-        Form.ListBox1.Items.Add(Input("Pipes.txt", "BeginInch", "BeginStraightPipe", "0.405;0.3339;0.3339;1/8;NPSC", "EndStraightPipe",
-                                      "BeginTaperPipe", "0.540;0.2639;0.3635;0.2610;0.0401;NPT;NPT;NPTF", "EndTaperPipe", "EndInch"))
+        Form.ListBox1.Items.Add(Input("Pipes.txt", "BeginInch", "BeginTaperPipe", "0.540;0.2639;0.3635;0.2610;0.0401;NPT;NPT;NPTF", "EndTaperPipe",
+                                      "0.25;0.1887;0.1850;1/4-20;UNC", "BeginStraightPipe", "0.405;0.3339;0.3339;1/8;NPSC", "EndStraightPipe", "EndInch",
+                                      "BeginMetric", "6;4.917;4.773;M6x1;ISO", "EndMetric"))
         Form.Output_Directory_TB.Text = Dir
         Form.ProcessBtn.PerformClick()
-        Assert.Equal("Passed: 3" & Environment.NewLine & "Failed: 0", Messages.Last())
+        Assert.Equal("Passed: 4" & Environment.NewLine & "Failed: 0", Messages.Last())
         Using doc As SpreadsheetDocument = SpreadsheetDocument.Open(Path.Combine(Dir, "Threads_Metric.xlsx"), False)
             Assert.Equal({"Information", "Units", "Simple", "Threaded", "Counterbore", "Countersink"}, doc.WorkbookPart.Workbook.Descendants(Of Sheet)().Select(Function(s) s.Name.Value))
             Assert.Equal("mm", Cell(doc, "Units", "A1"))
@@ -115,16 +116,20 @@ Public Class Form1Tests
         End Using
         Using doc As SpreadsheetDocument = SpreadsheetDocument.Open(Path.Combine(Dir, "Pipes_Inch.xlsx"), False)
             Assert.Equal("inch", Cell(doc, "Units", "A1"))
-            Assert.Equal({"2", "Straight Pipe Thread", "3", "Tapered Pipe Thread", "0.54"}, {"A2", "B2", "A3", "B3", "I3"}.Select(Function(r) Cell(doc, "Threaded", r)))
+            Assert.Equal({"3", "Tapered Pipe Thread", "0.54", "1", "Standard Thread", "1/4-20", "2", "Straight Pipe Thread", "1/8"},
+                         {"A2", "B2", "I2", "A3", "B3", "D3", "A4", "B4", "D4"}.Select(Function(r) Cell(doc, "Threaded", r)))
+        End Using
+        Using doc As SpreadsheetDocument = SpreadsheetDocument.Open(Path.Combine(Dir, "Pipes_Metric.xlsx"), False)
+            Assert.Equal({"1", "M6x1"}, {"A2", "D2"}.Select(Function(r) Cell(doc, "Threaded", r)))
         End Using
         Form.ProcessBtn.PerformClick()
-        Assert.Equal("Passed: 0" & Environment.NewLine & "Failed: 3", Messages.Last())
+        Assert.Equal("Passed: 0" & Environment.NewLine & "Failed: 4", Messages.Last())
         Assert.Contains("Threads_Inch.xlsx: File already exists.", Log())
     End Sub
 
     <Fact>
     Public Sub ConvertFailsFilesOfWrongOrderFieldsOrEnd()
-        ' The header state goes on from one file to the next: NoEnd leaves it at BeginMetric.
+        ' Each file is checked from its own start: NoEnd's open BeginMetric does not reach Order.
         Form.ListBox1.Items.Add(Input("NoEnd.txt", "BeginMetric", "6;4.917;4.773;M6x1;ISO"))
         Form.ListBox1.Items.Add(Input("Order.txt", "EndInch"))
         Form.ListBox1.Items.Add(Input("Fields.txt", "0.25 1/4-20 UNC"))
@@ -132,7 +137,7 @@ Public Class Form1Tests
         Form.ProcessBtn.PerformClick()
         Assert.Equal("Passed: 0" & Environment.NewLine & "Failed: 3", Messages.Last())
         Dim text As String = Log()
-        Assert.Contains("Order.txt: File Invalid - There is a EndInch Header after a BeginMetric.", text)
+        Assert.Contains("Order.txt: File Invalid - There is a EndInch at the begining of the file.", text)
         Assert.Contains("Fields.txt: File Invalid - The following line is invalid: 0.25 1/4-20 UNC", text)
         Assert.Contains("NoEnd.txt: File Invalid - It doesn't end with either EndInch or EndMetric.", text)
         Assert.Empty(Directory.GetFiles(Dir, "*.xlsx"))
