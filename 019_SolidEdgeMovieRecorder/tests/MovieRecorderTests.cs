@@ -93,6 +93,7 @@ namespace SolidEdgeMovieRecorder.Tests
 
             XElement m = Movie(movie);
             Assert.Equal(new[] { "WMV", "1280", "720", "60", "Arm", Environment.UserName }, new[] { "format", "width", "height", "framerate", "title", "author" }.Select(a => (string)m.Attribute(a)));
+            Assert.Equal("720", C<TextBox>("HeightTextBox").Text);
             Assert.Equal(new[] { "1", "2", "3", "4" }, m.Elements("frame").Select(f => (string)f.Attribute("timeline")));
             for (int i = 0; i < 50 && !File.Exists(Path.Combine(dir, "played")); i++) System.Threading.Thread.Sleep(100);
             Assert.Equal(movie, File.ReadAllText(Path.Combine(dir, "played")).Trim());
@@ -117,6 +118,23 @@ namespace SolidEdgeMovieRecorder.Tests
             XElement m = Movie(C<TextBox>("FileNameTextBox").Text);
             Assert.Equal(new[] { "AVI", "800", "600", null }, new[] { "format", "width", "height", "bitrate" }.Select(a => (string)m.Attribute(a)));
             Assert.Equal(new[] { "Arm.par:1", "Arm.par:1" }, m.Elements("frame").Select(f => (string)f.Attribute("drag")));
+        }
+
+        [Fact]
+        public void After_a_document_switch_records_the_current_view_size_and_the_shown_frame_rate_and_quality()
+        {
+            Start(Document("Arm.asm", 4, 0));
+            C<TextBox>("FileNameTextBox").Text = Path.Combine(dir, "leg.wmv");
+            C<CheckBox>("PlayCheckBox").Checked = false;
+            C<ComboBox>("ResolutionComboBox").SelectedIndex = 4;
+            C<TrackBar>("FrameRateTrackBar").Value = 12;
+            C<TrackBar>("QualityTrackBar").Value = 50;
+            app.Documents.Open(Document("Leg.asm", 4, 0));
+
+            Record();
+
+            XElement m = Movie(Path.Combine(dir, "leg.wmv"));
+            Assert.Equal(new[] { "Leg.asm", "1024", "768", "12", "50" }, new[] { "document", "width", "height", "framerate", "quality" }.Select(a => (string)m.Attribute(a)));
         }
 
         [Fact]
