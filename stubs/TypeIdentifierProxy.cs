@@ -1,6 +1,7 @@
 // Stand-in for COM's QueryInterface and IDispatch where a caller declares the CAD's interfaces itself ([TypeIdentifier],
 // 016): Mono has no type equivalence, so a stand-in object goes out wrapped in this proxy. It casts to any interface
-// whose name is the name of the stand-in's class or of an interface the class implements; calls through such an
+// whose name is the name of the stand-in's class or of an interface the class implements (a document: the interface
+// of its own type, e.g. SheetMetalDocument for a .psm); calls through such an
 // interface, and VB late-bound calls (IDynamicMetaObjectProvider, as IDispatch would serve them), reach the stand-in's
 // member of that name. Stand-in objects coming back are wrapped again, wrapped arguments unwrapped, the caller's own enum values passed as numbers.
 using System;
@@ -43,7 +44,8 @@ namespace StandIn
 
         public bool CanCastTo(Type fromType, object o) =>
             fromType == typeof(IDynamicMetaObjectProvider) || fromType.IsInstanceOfType(m_Target) ||
-            fromType.IsInterface && m_Target.GetType().GetInterfaces().Concat(new[] { m_Target.GetType() }).Any(t => t.Name == fromType.Name);
+            fromType.IsInterface && (m_Target is Document d ? "ig" + fromType.Name == d.Type.ToString() :
+            m_Target.GetType().GetInterfaces().Concat(new[] { m_Target.GetType() }).Any(t => t.Name == fromType.Name));
 
         public override IMessage Invoke(IMessage msg)
         {
