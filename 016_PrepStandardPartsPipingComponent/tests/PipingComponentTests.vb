@@ -94,8 +94,10 @@ Public Class PipingComponentTests
     End Sub
 
     <Fact>
-    Public Sub AnAssemblyActiveInsteadOfAPartEndsWithTheErrorMessage()
+    Public Sub AnAssemblyOrSheetMetalActiveInsteadOfAPartEndsWithTheErrorMessage()
         Dim output As String = Child(NewPart("<document/>", ".asm"))
+        Assert.StartsWith("Prepare Piping Component stopped on an error:", output)
+        output = Child(NewPart(Part.Replace("igPartDocument", "igSheetMetalDocument"), ".psm"), args:="cancel")
         Assert.StartsWith("Prepare Piping Component stopped on an error:", output)
     End Sub
 End Class
