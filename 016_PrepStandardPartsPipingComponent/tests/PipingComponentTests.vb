@@ -27,10 +27,11 @@ Public Class PipingComponentTests
     End Function
 
     ''' <summary>Runs the form in a child process; returns what it printed.</summary>
-    Private Shared Function Child(document As String, Optional installDir As String = Nothing, Optional args As String = "") As String
+    Private Shared Function Child(document As String, Optional installDir As String = Nothing, Optional args As String = "", Optional registry As String = Nothing) As String
         Dim info As New ProcessStartInfo("mono", """" & GetType(PipingComponentTests).Assembly.Location & """ " & args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         info.EnvironmentVariables("STANDIN_OPEN_DOCUMENTS") = document
         If installDir IsNot Nothing Then info.EnvironmentVariables("STANDIN_INSTALL_DIR") = installDir
+        If registry IsNot Nothing Then info.EnvironmentVariables("MONO_REGISTRY_PATH") = registry
         Using p As Process = Process.Start(info)
             Dim output As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
@@ -99,5 +100,15 @@ Public Class PipingComponentTests
         Assert.StartsWith("Prepare Piping Component stopped on an error:", output)
         output = Child(NewPart(Part.Replace("igPartDocument", "igSheetMetalDocument"), ".psm"), args:="cancel")
         Assert.StartsWith("Prepare Piping Component stopped on an error:", output)
+    End Sub
+
+    <Fact>
+    Public Sub TheInstalledLanguageChoosesTheResourceFolder()
+        ' The CAD's CurrentVersion key holds InstalledLanguage 1031, in a registry of the child's own (Mono's files).
+        Dim registry As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        StandIn.Application.Running?.Quit()
+        Dim key As String = Path.Combine(registry, "LocalMachine", New StandIn.Application().RegistryPath.ToLowerInvariant().Replace("\", "/"), "currentversion")
+        IO.File.WriteAllText(Path.Combine(Directory.CreateDirectory(key).FullName, "values.xml"), "<values><value name='InstalledLanguage' type='int'>1031</value></values>")
+        Assert.Contains("ResDLLs\0007\PreparePipingComponents.drx", Child(NewPart(), args:="cancel", registry:=registry))
     End Sub
 End Class

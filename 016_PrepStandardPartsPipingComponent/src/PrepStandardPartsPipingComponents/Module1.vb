@@ -102,15 +102,15 @@ Module Module1
 
                 strseInstalledLanguage = strSubKey & "\InstalledLanguage"
 
-                ' OpenSubKey gives Nothing for an absent key. Only that existence test uses
-                ' RegKey64.
+                ' OpenSubKey gives Nothing for an absent key; the language is that key's
+                ' InstalledLanguage value.
                 Dim RegKey64 As RegistryKey = rootKey64.OpenSubKey(strSubKey, RegistryKeyPermissionCheck.ReadSubTree)
 
                 ' Check registry key existence
                 If RegKey64 IsNot Nothing Then
 
                     ' Get value specified by registry key - set to default if not found
-                    iLCID = rootKey64.GetValue(strseInstalledLanguage, 1033)
+                    iLCID = RegKey64.GetValue("InstalledLanguage", 1033)
 
                     ' Instantiate new CultureInfo object from registry key value
                     Dim cultureInfo = New CultureInfo(iLCID)
