@@ -77,9 +77,11 @@ Public Class SensorTests
         Dim dist As Double
         Assert.Equal(0, Sensors.MeasureDist(asm.Occurrences.Item(1), asm.Occurrences.Item(2), dist))
         Assert.Equal(30, dist, 9)
+        Dim one As Object = Active("One.asm", "<document><occurrence name=""A"" file=""Box.par""/></document>")
+        Assert.Equal(1, Sensors.MeasureDist(one.Occurrences.Item(1), Nothing, dist))
         Active("Box.par", "<document/>")
         Assert.Equal(1, Sensors.MeasureDist(Nothing, Nothing, dist))
-        Assert.Equal({"This is not an assembly document. Exiting Function."}, Messages)
+        Assert.Equal({"Error executing MinimumDistance Method", "This is not an assembly document. Exiting Function."}, Messages)
     End Sub
 
     <Fact>

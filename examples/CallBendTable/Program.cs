@@ -39,8 +39,9 @@ class Program
 		Console.WriteLine("GetMassFunctionArgs = " + sensors.GetMassFunctionArgs());
 		Console.WriteLine(FormattableString.Invariant($"GetMass = {sensors.GetMass(ref mass)}, MassofPart = {mass}"));
 		Console.WriteLine("MeasureDistFunctionArgs = " + sensors.MeasureDistFunctionArgs(ref types, ref prompts) + ": " + string.Join(", ", prompts) + " (types " + string.Join(", ", types) + ")");
-		// The user locates the assembly's first two parts.
-		object part1 = doc is StandIn.AssemblyDocument ? doc.Occurrences.Item(1) : null, part2 = doc is StandIn.AssemblyDocument ? doc.Occurrences.Item(2) : null;
+		// The user locates the assembly's first two parts; one the assembly lacks goes as null, as the CAD passes an empty argument.
+		int parts = doc is StandIn.AssemblyDocument ? doc.Occurrences.Count : 0;
+		object part1 = parts > 0 ? doc.Occurrences.Item(1) : null, part2 = parts > 1 ? doc.Occurrences.Item(2) : null;
 		Console.WriteLine(FormattableString.Invariant($"MeasureDist = {sensors.MeasureDist(ref part1, ref part2, ref dist)}, MinDist = {dist}"));
 		return 0;
 	}
