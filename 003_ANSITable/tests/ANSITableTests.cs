@@ -18,6 +18,9 @@ public class ANSITableTests
 	[Fact]
 	public void BendOnATableRowGivesTheTableLength() => Assert.Equal(0.173, FlatInches(0.047, 0.094), 9);
 
+	[Fact]
+	public void TableLengthsGrowWithTheRadius() => Assert.Equal(0.117, FlatInches(0.078, 0.047), 9);
+
 	// No row for R 0.05 in: R/t = 1.0638..., so k = 0.65 + 0.5 * log10(R/t).
 	[Fact]
 	public void RadiusMissingFromTheTableFallsBackToTheFormula() =>

@@ -12,6 +12,10 @@ Public Class TableTests
         Assert.Equal(0.115, FlatInches(0.031, 0.062), 9)
     End Sub
 
+    <Fact> Public Sub TableLengthsGrowWithTheRadius()
+        Assert.Equal(0.117, FlatInches(0.078, 0.047), 9)
+    End Sub
+
     <Fact> Public Sub MinusOneRowFallsBackToTheFormula()
         ' R/t = 1, so k = 0.65.
         Assert.Equal((0.031 + 0.031 * 0.65 / 2) * Math.PI / 2, FlatInches(0.031, 0.031), 9)

@@ -61,7 +61,7 @@ Public Class TABLEPZL
         tmpObj = New TableDef
         tmpObj.Thickness = 0.078
         tmpObj.AddEntry(0.031, 90, 0.092)
-        tmpObj.AddEntry(0.047, 90, 0.17)
+        tmpObj.AddEntry(0.047, 90, 0.117)
         tmpObj.AddEntry(0.062, 90, 0.141)
         tmpObj.AddEntry(0.094, 90, 0.19)
         m_Tables.Add(tmpObj)
