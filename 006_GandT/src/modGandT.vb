@@ -270,11 +270,11 @@ Module modGandT
 
     Function ArcSin(ByRef x As Double) As Double
 
-        ' Exact -1 and 1 are handled here because the Atan form divides by Sqrt(1 - x*x), which is
-        ' zero there.
-        If x = -1 Then
+        ' -1 and 1, and values that rounding puts just beyond them, are handled here because the Atan
+        ' form divides by Sqrt(1 - x*x), which is zero there and not a number beyond.
+        If x <= -1 Then
             ArcSin = -Pi * 0.5
-        ElseIf x = 1 Then
+        ElseIf x >= 1 Then
             ArcSin = Pi * 0.5
         Else
             ArcSin = Math.Atan(x / (Math.Sqrt(-x * x + 1)))

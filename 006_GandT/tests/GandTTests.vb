@@ -71,6 +71,15 @@ Public Class GandTTests
     End Sub
 
     <Fact>
+    Public Sub AQuarterArcWhoseAxesCrossToJustOverOneSweepsAQuarterTurn()
+        ' Counter-clockwise about +Z from (0.013 0.014) to (0.006 0.013) round (0.01 0.01): the cross product of the
+        ' unit vectors to its ends comes out 1.0000000000000002.
+        Dim dump = Run("<document><face id=""1"" type=""plane"" normal=""0 0 1"" edges=""1""/><face id=""2"" type=""cylinder"" normal=""0.6 0.8 0"" edges=""1""/>" &
+            "<edge id=""1"" type=""circle"" center=""0.01 0.01 0.001"" axis=""0 0 1"" radius=""0.005"" start=""0.013 0.014 0.001"" end=""0.006 0.013 0.001""/></document>").Dump
+        Assert.Equal({"Start Angle: 0.92729522", "Sweep Angle: 1.57079633"}, dump.Where(Function(l) l.Contains("Angle:")).Select(Function(l) l.Trim()).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub WithoutTheCadRunningItSaysSo()
         Assert.Equal({"Solid Edge must be running."}, Run(Nothing).Messages)
     End Sub
