@@ -467,9 +467,12 @@ cleanup:
         lblFolder.Text = "Folder Path: " & FolderPath
         lblFolder.Update()
 
-        pos1 = FolderPath.Length
+        ' A root such as "C:\" already ends in its separator, which is trimmed here so that the
+        ' cut below takes it once.
+        pos1 = FolderPath.TrimEnd("\"c, "/"c).Length
         ' No wildcards are given, so every file in the folder is listed, not only the Solid Edge
-        ' types.
+        ' types. The names of a folder chosen before are cleared first.
+        lstFiles.Items.Clear()
         For Each foundFile As String In FileIO.FileSystem.GetFiles(FolderPath, FileIO.SearchOption.SearchTopLevelOnly, New String() {})
             pos2 = foundFile.Length
             ' Cuts the folder and its separator from the full path, e.g. "C:\Parts" (8 chars) and

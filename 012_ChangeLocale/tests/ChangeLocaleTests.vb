@@ -73,6 +73,19 @@ Public Class ChangeLocaleTests
     End Sub
 
     <Fact>
+    Public Sub AnotherFolderListsItsOwnFilesOnly()
+        Form.lstFiles.SelectedItem = "A.par"
+        Form.FolderBrowserDialog1.SelectedPath = Path.Combine(Dir, "sub")
+        Form.btnFolder.PerformClick()
+        Assert.Equal({"B.asm"}, Form.lstFiles.Items.Cast(Of String)())
+        Form.lstFiles.SelectedItem = "B.asm"
+        Form.cboLocale.SelectedItem = "German (Standard)"
+        Form.btnProcess.PerformClick()
+        Assert.Equal({"The CreationLocale of the document has been set to German (Standard)"}, Messages)
+        Assert.Equal("1031", Locale(Path.Combine("sub", "B.asm")))
+    End Sub
+
+    <Fact>
     Public Sub OneFileAlreadySetIsLeftWhenTheUserSaysNo()
         Document("A.par", 1031)
         Reply = DialogResult.No
