@@ -78,8 +78,8 @@ Public Class LinkChecker
                 End If
             End If
         End If
-        ' In logfile mode this index comes from BuildArrayFromLogFile. It is -1 when the list
-        ' holds only empty lines.
+        ' In logfile mode this index comes from BuildArrayFromLogFile. It is -1 when no list
+        ' file is selected or the list holds only empty lines.
         If intFileNameCount > -1 Then
             Process()
         End If
@@ -128,10 +128,9 @@ Public Class LinkChecker
                 ' in the list.
                 For Each fullbatchfilename In FileIO.FileSystem.GetFiles(FolderPath, FileIO.SearchOption.SearchTopLevelOnly, FilterString)
                     PathLen = fullbatchfilename.Length
-                    ' The folder and its separator are removed. "C:\Data" (7 characters) and
-                    ' "C:\Data\list.txt" (16 characters) give Substring(8, 8), which is
-                    ' "list.txt".
-                    RelativeFileName = fullbatchfilename.Substring(FolderPath.Length + 1, PathLen - FolderPath.Length - 1)
+                    ' The folder is removed: "C:\Data\list.txt" and "C:\list.txt" (a drive root,
+                    ' whose path already ends in its separator) both give "list.txt".
+                    RelativeFileName = FileIO.FileSystem.GetName(fullbatchfilename)
                     filFiles.Items.Add(RelativeFileName)
                 Next
             Next i
@@ -214,9 +213,8 @@ Public Class LinkChecker
         BasePathLen = Path.Length
         For Each fullfilename In FileIO.FileSystem.GetFiles(Path, FileIO.SearchOption.SearchTopLevelOnly, Filter)
             PathLen = fullfilename.Length
-            ' Same trimming as in chkLogFile_CheckedChanged. It expects each returned path to
-            ' start with Path followed by one separator.
-            RelativeFileName = fullfilename.Substring(BasePathLen + 1, PathLen - BasePathLen - 1)
+            ' Same trimming as in chkLogFile_CheckedChanged: the name without its folder.
+            RelativeFileName = FileIO.FileSystem.GetName(fullfilename)
             filFiles.Items.Add(RelativeFileName)
         Next
     End Sub
@@ -319,6 +317,12 @@ Public Class LinkChecker
                 FileName = FolderPath & "\" & filFiles.Items(i)
             End If
         Next i
+        If FileName = "" Then
+            ' No list file chosen: nothing is processed.
+            MsgBox("No list file is selected.")
+            intFileNameCount = -1
+            Exit Sub
+        End If
         'Count the names
         FileOpen(1, FileName, OpenMode.Input, OpenAccess.Default)
         Do Until EOF(1)
@@ -403,20 +407,21 @@ Public Class LinkChecker
             Status("Processing file " & k + 1 & " of " & intFileNameCount + 1 & ":", strFileNames(k))
             ' Get handle to the file format library
             On Error Resume Next ' If we can't get handle for this application move on to the next one
-            ' A failed open is reported and cleared, and the loop carries on with the next steps.
+            ' A failed open is reported and cleared, and the loop goes on with the next file, so
+            ' the previous file's document is not reported under this name.
             LinkFile = RevisionManager.Open(strFileNames(k))
             If Err.Number <> 0 Then
                 MsgBox(Err.Number & " - " & Err.Description)
                 Err.Clear()
+                Continue For
             End If
             ' Check for write protection
             attrib = GetAttr(strFileNames(k))
-            ' Only attributes of exactly 0 or Archive (&H20) count as writable. Any other value,
-            ' such as &H21 (ReadOnly + Archive), is logged as write-protected.
-            Select Case attrib
-                Case &H20 ' Bit 5 set (Archived file).
-                Case 0 ' no bits set (Normal file).
-                Case Else ' Combination of bits set.
+            ' Only the ReadOnly bit (&H1) counts: &H21 (ReadOnly + Archive) is logged as
+            ' write-protected, &H22 (Hidden + Archive) is not.
+            Select Case attrib And FileAttribute.ReadOnly
+                Case 0 ' ReadOnly bit clear (writable file).
+                Case Else ' ReadOnly bit set.
                     PrintLine(4, strFileNames(k))
                     failed_XO = True
                     j = j + 1
@@ -425,6 +430,9 @@ Public Class LinkChecker
             If Err.Number <> 0 Then
                 MsgBox(Err.Number & " - " & Err.Description)
                 Err.Clear()
+                ' As after a failed open: the previous file's links are not reported here.
+                failed_XO = False
+                Continue For
             End If
             LinkCount = LinkedFileName.Count
             ' In the summary, missing links take precedence over write-protected. A file with no

@@ -100,10 +100,35 @@ Public Class LinkCheckerTests
     End Sub
 
     <Fact>
+    Public Sub ProcessLogFileGoesOnPastAFileThatCannotBeRead()
+        File.WriteAllText(Path.Combine(Dir, "Bad.asm"), "no document")
+        File.WriteAllLines(Path.Combine(Dir, "list.txt"), {"Miss.asm", "Nope.asm", "Bad.asm"}.Select(Function(f) Path.Combine(Dir, f)))
+        Form.chkLogFile.Checked = True
+        Form.filFiles.SelectedItem = "list.txt"
+        Form.btnProcess.PerformClick()
+        Assert.Equal({"Total files to process = 3", Path.Combine(Dir, "Miss.asm") & "-MissingLinks", "Total Docs with Missing Links = 1"}, Results("BatchResults.txt").Skip(1).Take(3))
+    End Sub
+
+    <Fact>
+    Public Sub AFolderEndingInItsSeparatorListsWholeNames()
+        Form.FolderBrowserDialog1.SelectedPath = Dir & Path.DirectorySeparatorChar
+        Form.btnBrowse.PerformClick()
+        Form.chkAsm.Checked = True
+        Assert.Equal({"Miss.asm", "Ok.asm"}, Form.filFiles.Items.Cast(Of String)().OrderBy(Function(s) s))
+        Form.chkLogFile.Checked = True
+        Assert.Equal({"list.txt", "run.log"}, Form.filFiles.Items.Cast(Of String)())
+        Form.filFiles.SelectedItem = "list.txt"
+        Form.btnProcess.PerformClick()
+        Assert.Equal(Path.Combine(Dir, "Miss.asm") & "-MissingLinks", Results("BatchResults.txt")(2))
+    End Sub
+
+    <Fact>
     Public Sub ProcessWithNothingSelectedSaysSo()
         Form.chkAsm.Checked = True
         Form.optSelected.Checked = True
         Form.btnProcess.PerformClick()
-        Assert.Equal({"No part files are selected."}, Messages)
+        Form.chkLogFile.Checked = True
+        Form.btnProcess.PerformClick()
+        Assert.Equal({"No part files are selected.", "No list file is selected."}, Messages)
     End Sub
 End Class
