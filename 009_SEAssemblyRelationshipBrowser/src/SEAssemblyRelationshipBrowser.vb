@@ -1063,7 +1063,7 @@ Public Class SEAssemblyRelationshipBrowser
     Private Sub AddToSelectSet(ByVal ObjectToAdd As Object)
         'Prior to any processing, ensure that there is indeed a SelectSet object
         'to work with otherwise processing would be futile.
-        If Relationship IsNot Nothing AndAlso m_SelectSet IsNot Nothing Then
+        If ObjectToAdd IsNot Nothing AndAlso m_SelectSet IsNot Nothing Then
             Try
                 'Add items to the SelectSet.
                 m_SelectSet.Add(ObjectToAdd)
