@@ -71,9 +71,13 @@ Public Class Form1
         'Start with a clean output log so that i can process all of the log messages in one routine at the end.
         System.IO.File.Delete(sOutputLog)
         nTotal_Files_To_Convert = ListBox1.Items.Count
+        nFailed = 0
+        nPassed = 0
         Try
             For nProgressIndex = 0 To ListBox1.Items.Count - 1
                 bFileCreated = False
+                Dim nFailedMsgs As Integer = aFailed_LogInfo.Count
+                Dim nPassedMsgs As Integer = aPassed_LogInfo.Count
                 If System.IO.File.Exists(ListBox1.Items(nProgressIndex)) Then
                     Dim fi As New System.IO.FileInfo(ListBox1.Items(nProgressIndex))
                     resultLabel.Text = "Converting: " & fi.Name
@@ -82,6 +86,7 @@ Public Class Form1
 
                 'Process the next file
                 bProcessFile = True
+                bFailed = False
                 eCurrentHeader = Header.NotDefined
                 aArray.Clear()
                 'Read in the file.
@@ -115,13 +120,17 @@ Public Class Form1
                     End If
                 End If
 
+                'Count files, not messages: a file with any failed output is failed.
+                If aFailed_LogInfo.Count > nFailedMsgs Then
+                    nFailed += 1
+                ElseIf aPassed_LogInfo.Count > nPassedMsgs Then
+                    nPassed += 1
+                End If
             Next
         Catch ex As Exception
 
         End Try
 
-        nFailed = aFailed_LogInfo.Count
-        nPassed = aPassed_LogInfo.Count
         aPassed_LogInfo.Insert(0, "Total Files: " & nTotal_Files_To_Convert.ToString)
         aPassed_LogInfo.Insert(1, "Converted Files: " & nPassed.ToString)
         aPassed_LogInfo.Insert(2, "Failed Files: " & nFailed.ToString)
@@ -515,6 +524,10 @@ Public Class Form1
 
             Write_Excel_XLSX(3, sUnit, aColumn15, aMetricSimpleDia, aFit, aMetricSimpleDia, aBlank, aBlank, aBlank, aBlank, aBlank, aBlank,
                              aBlank, aBlank, aBlank, aBlank, sOutputFile, nFooterRow, bInchFile, bMetricFile, sMsg)
+            If sMsg IsNot Nothing Then
+                Add_Msg_To_Array(aFailed_LogInfo, sOriginalFile_Name & " - failed to be converted.  " & sMsg)
+                sMsg = Nothing
+            End If
 
         End If
 
@@ -534,6 +547,10 @@ Public Class Form1
 
             Write_Excel_XLSX(3, sUnit, aColumn15, aStandardSimpleDia, aFit, aStandardSimpleDia, aBlank, aBlank, aBlank, aBlank, aBlank, aBlank,
                              aBlank, aBlank, aBlank, aBlank, sOutputFile, nFooterRow, bInchFile, bMetricFile, sMsg)
+            If sMsg IsNot Nothing Then
+                Add_Msg_To_Array(aFailed_LogInfo, sOriginalFile_Name & " - failed to be converted.  " & sMsg)
+                sMsg = Nothing
+            End If
         End If
 
 
@@ -747,7 +764,7 @@ Public Class Form1
                     'Not needed to be converted to string.
                     cell.DataType = New EnumValue(Of DocumentFormat.OpenXml.Spreadsheet.CellValues)(CellValues.Number)
                     cell.StyleIndex = 1
-                    cell.CellValue = New CellValue(CStr(DoubleValue.FromDouble(oValue)))
+                    cell.CellValue = New CellValue(CStr(DoubleValue.FromDouble(Convert.ToDouble(oValue, Globalization.CultureInfo.InvariantCulture))))
                 End If
 
             Next
@@ -861,7 +878,7 @@ Public Class Form1
                     cell.DataType = New EnumValue(Of CellValues)(CellValues.SharedString)
                 ElseIf nValueType = 1 Then
                     'Not needed to be converted to string.
-                    cell.CellValue = New CellValue(CStr(DoubleValue.FromDouble(aValues(i))))
+                    cell.CellValue = New CellValue(CStr(DoubleValue.FromDouble(Convert.ToDouble(aValues(i), Globalization.CultureInfo.InvariantCulture))))
                     cell.DataType = New EnumValue(Of DocumentFormat.OpenXml.Spreadsheet.CellValues)(CellValues.Number)
                 End If
 
@@ -1361,7 +1378,7 @@ Public Class Form1
             sValue = sUnit.ToLower
             InsertValue(sFileName, 2, nCol, nRow, nValue_Column, sValue, 0, 0.0)
         Catch ex As Exception
-
+            sMsg = ex.Message
         End Try
 
 
@@ -1378,7 +1395,7 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn1, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1389,7 +1406,7 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn2, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1400,7 +1417,7 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn3, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1415,7 +1432,7 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn4, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1438,6 +1455,7 @@ Public Class Form1
                     Next
                 End If
             Catch ex As Exception
+                sMsg = ex.Message
                 MsgBox(ex.Message)
             End Try
             Try
@@ -1447,7 +1465,7 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn7, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1458,7 +1476,7 @@ Public Class Form1
 
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1469,7 +1487,7 @@ Public Class Form1
 
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1479,7 +1497,7 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn10, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1490,7 +1508,7 @@ Public Class Form1
 
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1500,7 +1518,7 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn12, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1510,7 +1528,7 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn13, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1520,7 +1538,7 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn14, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
             Try
@@ -1530,11 +1548,11 @@ Public Class Form1
                     InsertArray_Column(sFileName, nSheet, nCol, nValue_Column, aColumn15, nRow)
                 End If
             Catch ex As Exception
-
+                sMsg = ex.Message
             End Try
 
         Catch ex As Exception
-
+            sMsg = ex.Message
         End Try
 
 
@@ -2179,7 +2197,7 @@ Public Class Form1
                 End If
             End Using
         Catch ex As Exception
-
+            Return False
         Finally
 
         End Try

@@ -107,7 +107,7 @@ Public Class Form1Tests
                                       "BeginMetric", "6;4.917;4.773;M6x1;ISO", "EndMetric"))
         Form.Output_Directory_TB.Text = Dir
         Form.ProcessBtn.PerformClick()
-        Assert.Equal("Passed: 4" & Environment.NewLine & "Failed: 0", Messages.Last())
+        Assert.Equal("Passed: 2" & Environment.NewLine & "Failed: 0", Messages.Last())
         Using doc As SpreadsheetDocument = SpreadsheetDocument.Open(Path.Combine(Dir, "Threads_Metric.xlsx"), False)
             Assert.Equal({"Information", "Units", "Simple", "Threaded", "Counterbore", "Countersink"}, doc.WorkbookPart.Workbook.Descendants(Of Sheet)().Select(Function(s) s.Name.Value))
             Assert.Equal("mm", Cell(doc, "Units", "A1"))
@@ -123,8 +123,36 @@ Public Class Form1Tests
             Assert.Equal({"1", "M6x1"}, {"A2", "D2"}.Select(Function(r) Cell(doc, "Threaded", r)))
         End Using
         Form.ProcessBtn.PerformClick()
-        Assert.Equal("Passed: 0" & Environment.NewLine & "Failed: 4", Messages.Last())
+        Assert.Equal("Passed: 0" & Environment.NewLine & "Failed: 2", Messages.Last())
         Assert.Contains("Threads_Inch.xlsx: File already exists.", Log())
+    End Sub
+
+    <Fact>
+    Public Sub ConvertGoesOnAfterAFileThatCannotBeRead()
+        Form.ListBox1.Items.Add(Path.Combine(Dir, "Gone.txt"))
+        Dim good As String = Input("Good.txt", "BeginInch", "0.25;0.1887;0.1850;1/4-20;UNC", "EndInch")
+        Form.ListBox1.Items.Add(good)
+        Form.Output_Directory_TB.Text = Dir
+        Form.ProcessBtn.PerformClick()
+        Assert.Equal("Passed: 1" & Environment.NewLine & "Failed: 1", Messages.Last())
+        Assert.Contains("Gone.txt: Problem writing out the modified file.", Log())
+        Assert.DoesNotContain(good & ": Problem", Log())
+    End Sub
+
+    <Fact>
+    Public Sub ConvertReadsDotDecimalsUnderACommaCulture()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Form.ListBox1.Items.Add(Input("Threads.txt", "BeginInch", "0.25;0.1887;0.1850;1/4-20;UNC", "EndInch"))
+            Form.Output_Directory_TB.Text = Dir
+            Form.ProcessBtn.PerformClick()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Using doc As SpreadsheetDocument = SpreadsheetDocument.Open(Path.Combine(Dir, "Threads_Inch.xlsx"), False)
+            Assert.Equal({"0.25", "0.1887", "0.185", "0.25"}, {"E2", "G2", "H2"}.Select(Function(r) Cell(doc, "Threaded", r)).Append(Cell(doc, "Simple", "D2")))
+        End Using
     End Sub
 
     <Fact>
