@@ -24,8 +24,8 @@ Friend Class frmMain
 			Exit Sub
 		End If
 
-		' Resume Next stays in effect for the rest of this handler, so failures in the attribute
-		' calls below are passed over without a message.
+		' Resume Next stays in effect for the rest of this handler, so a failure in the attribute
+		' calls below is passed over to the one message after them.
 		On Error Resume Next
 		' SelectSet is indexed from 1, and the count check above makes this its only item.
 		objObject = objApp.ActiveDocument.SelectSet(1)
@@ -49,6 +49,10 @@ Friend Class frmMain
 			' the set itself is created.
 			objAttrSet = objObject.AttributeSets("UserDefined")
 			objAttrSet.StringAttribute = txtAttribute.Text
+		End If
+		If (Err.Number <> 0) Then
+			MsgBox("The attribute could not be set on the selected object.", MsgBoxStyle.Information, "Attribute Sample")
+			Err.Clear()
 		End If
 
 	End Sub
