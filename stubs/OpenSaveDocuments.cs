@@ -1,7 +1,8 @@
 // Stand-in for what 001 OpenSave reads and writes in the CAD's documents (format of Document.cs):
 //   <feature name=".." status="igFeatureFailed" message=".."/>  status: a FeatureStatusConstants name, else igFeatureOK.
 //       A part's model (Variables.cs) holds its features; a weldment model shows them too.
-//   weldment: each <link file="Frame.asm"/> is a weldment model, its link broken while the file is missing.
+//   weldment: each <link file="Frame.asm"/> is a weldment model, its link broken while the file is missing;
+//       a <link file=""/> is a model without an assembly weldment.
 //   draft: <sheet name="Sheet1"/>, <view sheet=".." name=".." file="Shaft.par" type="ig2dDrawingView"/> (type
 //       optional), <dimension sheet=".." name=".." value=".." file="Shaft.par" variable="Length" prefix=".."
 //       suffix=".." override=".."/>; a model link's UpdateViews reads each of its dimensions again from the
@@ -113,7 +114,7 @@ namespace StandIn
     {
         internal WeldmentModel(Document document, XElement xml) : base(document, xml) { }
         public string FileName => File;
-        public Items AssemblyWeldments => new Items(new[] { this });
+        public Items AssemblyWeldments => new Items(Text("file") == "" ? new object[0] : new[] { this });
         public WeldmentLinkStatusConstants LinkStatus => System.IO.File.Exists(File) ? WeldmentLinkStatusConstants.seWeldmentLinkStatusOK : WeldmentLinkStatusConstants.seWeldmentLinkStatusBroken;
         public Items Features => Document.Features;
     }

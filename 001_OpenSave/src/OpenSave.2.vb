@@ -71,7 +71,7 @@ Partial Public Class OpenSave
             ' SourceStyles.asm must sit beside the executable for the styles update.
             If Not File.Exists(System.Windows.Forms.Application.StartupPath + "\SourceStyles.asm") Then
                 MsgBox(System.Windows.Forms.Application.StartupPath + "\SourceStyles.asm: File missing, cannot update 3D Styles.")
-                Return
+                GoTo ErrExit
             End If
         End If
         If lstFiles.Items.Count = 0 Then
@@ -238,7 +238,7 @@ Partial Public Class OpenSave
                 End If
                 Me.Activate()
                 MsgBox("Unexpected error encountered when processing file list.", MsgBoxStyle.Critical, "Open & Save")
-                Return
+                GoTo ErrExit
             End If
 
             ReDim strTempPrtAsmDrftFilenames(intTempFilenameCount + 1)
@@ -268,7 +268,7 @@ Partial Public Class OpenSave
                 txtStatus.Update()
             End If
             MsgBox("No Solid Edge documents are selected.", MsgBoxStyle.Exclamation, "Open & Save")
-            Return
+            GoTo ErrExit
         End If
 
 
@@ -319,7 +319,7 @@ Partial Public Class OpenSave
             MsgBox("Error opening specified logfile: '" & txtLogFile.Text & "'" & vbCr & _
                    "Make sure you have write access", _
                    MsgBoxStyle.Critical, "Open & Save")
-            Return
+            GoTo ErrExit
         End Try
 
         PrintLine(FileNum, "Open & Save: " & Today() & ", " & TimeOfDay())
@@ -369,7 +369,7 @@ Partial Public Class OpenSave
         End If
 
         ' Mode 1 is used only when assemblies are selected. The mode read by GetAssemblyMode is
-        ' restored at ExitSub only under the same intAsmCount condition.
+        ' restored at ExitSub.
         If chkAssemblyDifference.Checked And intAsmCount > -1 Then
             SetAssemblyMode(1)
         Else
@@ -476,6 +476,8 @@ Partial Public Class OpenSave
             If strTempPrtAsmDrftFilenames(j).EndsWith("asm") Then
                 ' The macro flag is cleared only after an assembly save succeeds.
                 SetOpenSaveMacroFlag(1)
+                ' The reopen of the previous assembly left mode 2, and each first pass uses mode 1.
+                If chkAssemblyDifference.Checked Then SetAssemblyMode(1)
             End If
             If chkInsight.Checked = False Then
                 ' Only Available and In Review documents are processed by default. With the
@@ -530,9 +532,9 @@ Partial Public Class OpenSave
             If appWasNewlyStarted Then
                 Try
                     tmpDoc = objApp.ActiveDocument
-                    tmpDoc.Close(False)
+                    If Not tmpDoc Is Nothing Then tmpDoc.Close(False)
                     objApp.Quit()
-                    Marshal.FinalReleaseComObject(tmpDoc)
+                    If Not tmpDoc Is Nothing Then Marshal.FinalReleaseComObject(tmpDoc)
                     Marshal.FinalReleaseComObject(objApp)
                     GarbageCollection()
                     tmpDoc = Nothing
@@ -807,24 +809,25 @@ NextFile:
                 tmpDoc.Close(False)
             End If
             tmpDoc = Nothing
+NextDocument:
             ' Per-document status state is reset so the next file starts with no override.
             blnChangedStatus = False
             strSEStatus = ""
             lngStatus = 999
 
-NextDocument:
 
         Next j
 ' Reached at the normal end or when Stop is pressed.
 ExitSub:
         Me.Activate()
         FileClose(FileNum)
-        If intAsmCount > -1 Then
-            SetAssemblyMode(AssemblyMode)
-        End If
+        SetAssemblyMode(AssemblyMode)
 
-        objApp.Quit()
-        Marshal.FinalReleaseComObject(objApp)
+        ' objApp is Nothing when the restart for the last file failed.
+        If Not objApp Is Nothing Then
+            objApp.Quit()
+            Marshal.FinalReleaseComObject(objApp)
+        End If
         GarbageCollection()
         If chkProcessReleased.Checked Then
             Dim Hlocal As Integer = &H80000001
@@ -848,9 +851,10 @@ ExitSub:
         Return
 
 
-' Reached on an empty list, a declined log overwrite, or a failed save. objApp and tmpDoc may be
-' Nothing here.
+' Reached on an early stop before the log is written, a declined log overwrite, or a failed save.
+' objApp and tmpDoc may be Nothing here, and the log open only after a failed save.
 ErrExit:
+        FileClose(FileNum)
         If chkProcessReleased.Checked Then
             Dim Hlocal As Integer = &H80000001
             Dim substrKey As String

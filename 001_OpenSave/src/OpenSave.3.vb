@@ -153,6 +153,7 @@ Partial Public Class OpenSave
                 End If
             Catch ex As Exception
                 MsgBox("Cannot start Revision Manager.", MsgBoxStyle.Critical, "Open & Save")
+                Exit Sub
             End Try
 
             If optAllFiles.Checked Then
@@ -332,6 +333,7 @@ Partial Public Class OpenSave
         ret = CreateProcessA(0, cmdline, 0, 0, 1, NORMAL_PRIORITY_CLASS, 0, 0, start, proc)
         ' A timeout of -1 means wait forever, so the UI thread is frozen while the process runs.
         ret = WaitForSingleObject(proc.hProcess, -1)
+        ret = CloseHandle(proc.hThread)
         ret = CloseHandle(proc.hProcess)
     End Sub
 

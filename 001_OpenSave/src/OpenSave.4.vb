@@ -26,7 +26,7 @@ Partial Class OpenSave
 				On Error Resume Next
 				If objFeatures(i).status(strStatus) = FeatureStatusConstants.igFeatureFailed Then
 					If Err.Number Then PrintLine(LogFile, "    ******* Skipping status reporting for feature # " & CStr(i) & ": Automation interface not implemented for this feature type.")
-					FailedParts.FailedItems.Add(objFeatures(i).Name & ", " & strStatus)
+					If Err.Number = 0 Then FailedParts.FailedItems.Add(objFeatures(i).Name & ", " & strStatus)
 				ElseIf objFeatures(i).status(strStatus) = FeatureStatusConstants.igFeatureWarned Then
 					FailedParts.WarnedItems.Add(objFeatures(i).Name & ", " & strStatus)
 				End If
@@ -199,6 +199,8 @@ ErrHandler:
 												OldStateText = "Part Failed"
 											Case PartState.PartUnderConstrained
 												OldStateText = "Part UnderConstrained"
+											Case PartState.PartNotLoaded
+												OldStateText = "Part Not Loaded"
 										End Select
 										Select Case NewAssemblies(k).Occurrences(AsmCount).State
 											Case PartState.PartOK

@@ -61,7 +61,7 @@ Partial Public Class OpenSave
                     If strFileName.EndsWith("asm") Then
                         boolFileError = False
                         For j = 1 To AssemblyCount
-                            If (ConfigurationExists(j).AssemblyName = objDoc.FullName) And (ConfigurationExists(j).ConfigurationExists = False) Then
+                            If (ConfigurationExists(j).AssemblyName = strFileName) And (ConfigurationExists(j).ConfigurationExists = False) Then
                                 'Error in this file
                                 boolFileError = True
                                 PrintLine(LogFile, "   The configuration file for '" & strFileName & "' is missing.")

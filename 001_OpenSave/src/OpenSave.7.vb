@@ -50,10 +50,12 @@ Partial Public Class OpenSave
         ' A document without weldment models gets only its header line and the closing blank line.
         If objDoc.WeldmentModels.Count > 0 Then
             For Each objWeldmentModel In objWeldmentModels
+                ' Each model gets its own failed and warned lists.
+                objWeldmentDoc = New clsWeldmentDocument
                 i = objWeldmentModel.assemblyweldments.count
-                ' Only the first assembly weldment of each model is checked for a broken link. COM
-                ' collections here start at 1.
-                If objWeldmentModel.AssemblyWeldments.Item(1).LinkStatus =
+                ' Only the first assembly weldment of each model is checked for a broken link, and a
+                ' model without one has no link. COM collections here start at 1.
+                If i > 0 AndAlso objWeldmentModel.AssemblyWeldments.Item(1).LinkStatus =
                    SolidEdgeConstants.WeldmentLinkStatusConstants.seWeldmentLinkStatusBroken Then
                     PrintLine(LogFile, "   Broken Link.  Can not find : " & objWeldmentModel.filename)
                 End If
@@ -71,7 +73,7 @@ Partial Public Class OpenSave
                             PrintLine(LogFile, "    ******* Skipping status reporting for feature # " &
                                                i & ": Automation interface not implemented for this feature type.")
                         End If
-                        objWeldmentDoc.FailedItems.Add(objFeatures.Item(i).Name & ", " & strStatus)
+                        If Err.Number = 0 Then objWeldmentDoc.FailedItems.Add(objFeatures.Item(i).Name & ", " & strStatus)
                     ElseIf objFeatures(i).status(strStatus) =
                            SolidEdgeConstants.FeatureStatusConstants.igFeatureWarned Then
                         objWeldmentDoc.WarnedItems.Add(objFeatures.Item(i).Name & ", " & strStatus)

@@ -202,6 +202,56 @@ Public Class OpenSaveTests
     End Sub
 
     <Fact>
+    Public Sub LogDifferencesComparesEachTopLevelAssemblyWithItsFirstPass()
+        Dim dir As String = Samples()
+        File.Copy(Path.Combine(dir, "Frame.asm"), Path.Combine(dir, "Frame2.asm"))
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Browse(form, dir)
+        form.chkPart.Checked = False
+        form.chkSheetmetal.Checked = False
+        form.chkAssembly.Checked = True
+        Dim log As String = Process(form)
+        For Each name As String In {"Frame.asm", "Frame2.asm"}
+            Assert.Contains(name & vbCrLf & "   Bracket.par:1> Moved or rotated from original position.", log)
+        Next
+        form.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub WeldmentLogListsEachModelsOwnFeaturesAndAModelWithoutAssemblyWeldment()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        File.WriteAllText(Path.Combine(dir, "Two.pwd"), "<document><property set=""ExtendedSummaryInformation"" name=""Status"" id=""7"">0</property>" &
+                          "<link file="""" /><link file=""Old.asm"" /><feature name=""Groove Weld 1"" status=""igFeatureFailed"" message=""gone"" /></document>")
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Browse(form, dir)
+        form.chkPart.Checked = False
+        form.chkSheetmetal.Checked = False
+        form.chkWeldment.Checked = True
+        Dim log As String = Process(form)
+        Assert.Equal(2, log.Split({"Number of Failed Features = 1" & vbCrLf & "     Groove Weld 1, gone" & vbCrLf}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(1, log.Split({"Broken Link."}, StringSplitOptions.None).Length - 1)
+        form.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub AFailedSaveStopsTheRunAndClosesTheLog()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim shaft As String = Path.Combine(dir, "Shaft.par")
+        File.Copy(Path.Combine(Root, "stubs", "samples", "OpenSave", "Shaft.par"), shaft)
+        ' Immutable: it reads as writable, but not even root can save it.
+        Diagnostics.Process.Start("chattr", "+i " & shaft).WaitForExit()
+        Dim form As Global.OpenSave.OpenSave = NewForm()
+        Browse(form, dir)
+        Try
+            Assert.Contains("Top Level Assemblies", Process(form))
+        Finally
+            Diagnostics.Process.Start("chattr", "-i " & shaft).WaitForExit()
+        End Try
+        Assert.Equal({"Error attempting to save document" & vbCr & "Make sure you have write access"}, Messages)
+        form.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub InsightListsAndProcessesTheVaultDocumentsOfTheSearchScope()
         Dim vault As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         Dim library As String = Directory.CreateDirectory(Path.Combine(vault, "pdm", "Library")).FullName
