@@ -129,7 +129,7 @@ public partial class ANSITABLE : _ANSITable
 		regKey = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("CLSID\\{" + t.GUID.ToString() + "}");
 		if ((regKey != null))
 		{
-			regKey.CreateSubKey("Implemented Categories\\{40FC6ED5-2438-11CF-A3DB-080036F12502}");
+			regKey.CreateSubKey("Implemented Categories\\{40FC6ED5-2438-11CF-A3DB-080036F12502}").Close();
 			regKey.Close();
 		}
 	}
