@@ -668,6 +668,14 @@ namespace SolidEdgeMovieRecorder
                 }
                 catch
                 {
+                    // Ending failed, e.g. because the view is gone. The recording is over all the
+                    // same, so a later one can start.
+                    EnableOrDisableRecordingControls(true);
+                    EnableOrDisableControlsBasedOnMovieFormat();
+
+                    StopRecordingButton.Enabled = false;
+
+                    m_MovieInProgress = false;
                 }
             }
         }
@@ -1172,7 +1180,8 @@ namespace SolidEdgeMovieRecorder
 
         public void AfterActiveDocumentChange(object theDocument)
         {
-            SolidEdgeAssembly.AssemblyDocument theAssemblyDocument = (SolidEdgeAssembly.AssemblyDocument)theDocument;
+            // A part or draft document gives null here, so recording is disabled below.
+            SolidEdgeAssembly.AssemblyDocument theAssemblyDocument = theDocument as SolidEdgeAssembly.AssemblyDocument;
 
             // The old view's recorder and animation events are released before the new document is
             // adopted.

@@ -40,7 +40,7 @@ namespace SolidEdgeMovieRecorder.Tests
         /// <summary>The CAD runs with these documents open (the last one active); the recorder starts.</summary>
         private void Start(params string[] documents)
         {
-            app = new StandIn.Application();
+            app = app ?? new StandIn.Application();
             foreach (string d in documents) app.Documents.Open(d);
             form = new SEMovieRecorderForm();
             form.Show();
@@ -187,6 +187,46 @@ namespace SolidEdgeMovieRecorder.Tests
             ((StandIn.Document)app.ActiveDocument).Close();
 
             Assert.Equal(new[] { false, true, false }, new[] { enabledOnPart, enabledOnAssembly, C<Button>("StartRecordingButton").Enabled });
+        }
+
+        [Fact]
+        public void A_part_made_active_ends_the_recording_and_disables_it()
+        {
+            string part = Path.Combine(dir, "Arm.par");
+            new XElement("document").Save(part);
+            app = new StandIn.Application();
+            object partDocument = app.Documents.Open(part);
+            Start(Document("Arm.asm", 4, 0));
+            C<TextBox>("FileNameTextBox").Text = Path.Combine(dir, "arm.wmv");
+            C<CheckBox>("PlayCheckBox").Checked = false;
+            C<Button>("StartRecordingButton").PerformClick();
+            for (int i = 0; i < 10; i++) Application.DoEvents();
+
+            // The CAD reports the part as the active document.
+            form.AfterActiveDocumentChange(partDocument);
+
+            Assert.Equal(4, Movie(Path.Combine(dir, "arm.wmv")).Elements("frame").Count());
+            Assert.False(C<Button>("StartRecordingButton").Enabled || C<Button>("StopRecordingButton").Enabled);
+        }
+
+        [Fact]
+        public void After_a_recording_that_cannot_be_ended_the_next_view_records()
+        {
+            string gone = Directory.CreateDirectory(Path.Combine(dir, "gone")).FullName;
+            Start(Document("Arm.asm", 4, 0));
+            C<TextBox>("FileNameTextBox").Text = Path.Combine(gone, "arm.wmv");
+            C<CheckBox>("PlayCheckBox").Checked = false;
+            C<Button>("StartRecordingButton").PerformClick();
+            Directory.Delete(gone, true);
+            C<Button>("StopRecordingButton").PerformClick();
+            bool startEnabled = C<Button>("StartRecordingButton").Enabled;
+            app.Documents.Open(Document("Leg.asm", 4, 0));
+            C<TextBox>("FileNameTextBox").Text = Path.Combine(dir, "leg.wmv");
+
+            Record();
+
+            Assert.True(startEnabled);
+            Assert.Equal(4, Movie(Path.Combine(dir, "leg.wmv")).Elements("frame").Count());
         }
 
         private static void Process(string program, string arguments) =>
