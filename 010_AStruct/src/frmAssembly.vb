@@ -1,10 +1,12 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
+Imports System.Runtime.InteropServices
 Friend Class frmAssembly
 
     Private Sub cmdBrowse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBrowse.Click
         Dim Revision As Object
+        Dim Document As Object
         cmnBrowseOpen.ShowReadOnly = False
         cmnBrowseOpen.ShowDialog()
         If Not cmnBrowseOpen.FileName = "" Then
@@ -15,7 +17,11 @@ Friend Class frmAssembly
             lblStatus.Refresh()
             Revision = CreateObject("RevisionManager.Application")
             lstAssembly.Items.Add(cmnBrowseOpen.FileName)
-            ShowAssemblyStructure(Revision.Open(cmnBrowseOpen.FileName), 1)
+            Document = Revision.Open(cmnBrowseOpen.FileName)
+            ShowAssemblyStructure(Document, 1)
+            ' Released at once, so no server is left running after each browse.
+            Marshal.ReleaseComObject(Document)
+            Marshal.ReleaseComObject(Revision)
             Revision = Nothing
         End If
         lblStatus.Text = "Processing Complete"
