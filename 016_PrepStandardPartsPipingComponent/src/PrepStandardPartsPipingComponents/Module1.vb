@@ -105,12 +105,14 @@ Module Module1
                 ' OpenSubKey gives Nothing for an absent key; the language is that key's
                 ' InstalledLanguage value.
                 Dim RegKey64 As RegistryKey = rootKey64.OpenSubKey(strSubKey, RegistryKeyPermissionCheck.ReadSubTree)
+                rootKey64.Close()
 
                 ' Check registry key existence
                 If RegKey64 IsNot Nothing Then
 
                     ' Get value specified by registry key - set to default if not found
                     iLCID = RegKey64.GetValue("InstalledLanguage", 1033)
+                    RegKey64.Close()
 
                     ' Instantiate new CultureInfo object from registry key value
                     Dim cultureInfo = New CultureInfo(iLCID)
