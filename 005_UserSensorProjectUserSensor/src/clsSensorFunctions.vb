@@ -225,6 +225,7 @@ CleanUp:
         objDimples = Nothing
         ' FinalReleaseComObject drops every reference this runtime holds on the wrapper. Item
         ' objects fetched inside the loops were never released here and are left to Garbage.
+        If Not objDoc Is Nothing Then Marshal.FinalReleaseComObject(objDoc)
         Marshal.FinalReleaseComObject(objApp)
         Garbage()
         objDoc = Nothing
@@ -252,7 +253,7 @@ CleanUp:
 
     ''' <summary>
     ''' Returns 0 with MassofPart set. Returns 1 when the document is neither a part nor sheet
-    ''' metal, or when its density is zero.
+    ''' metal, when its density is zero, or when its physical properties cannot be computed.
     ''' </summary>
     Public Function GetMass(ByRef MassofPart As Double) As Integer Implements _UserSensor.GetMass
         '***************************************************************************************
@@ -327,7 +328,10 @@ CleanUp:
             .ComputePhysicalProperties(Density:=dDensity, Accuracy:=dSubjectAccuracy, Volume:=VolumeofPart, Area:=AreaofPart, Mass:=dMass, CenterOfGravity:=dCenterofGravity, CenterOfVolume:=dCenterofVolume, GlobalMomentsOfInteria:=dGlobalMom, PrincipalMomentsOfInteria:=dPrincMom, PrincipalAxes:=dPrincAxes, RadiiOfGyration:=dRadiiGyr, RelativeAccuracyAchieved:=RelAccuracy, Status:=lStatus)
 
             If Err.Number <> 0 Then
+                MsgBox("Error computing physical properties")
                 Err.Clear()
+                n_nCount = 1
+                GoTo CleanUp
             End If
         End With
 
