@@ -509,7 +509,7 @@ CleanUp:
 
         If Not (regKey Is Nothing) Then
             ' Marks the class as implementing the category whose GUID is sUserSensor.
-            regKey.CreateSubKey("Implemented Categories\" + sUserSensor)
+            regKey.CreateSubKey("Implemented Categories\" + sUserSensor).Close()
             regKey.Close()
         End If
 
