@@ -47,7 +47,7 @@ L0:
         ' Now create a createsubkey for the categories implemented.
         If (Not (keyCls) Is Nothing) Then
             With keyCls
-                .CreateSubKey("Implemented Categories\{40FC6ED5-2438-11CF-A3DB-080036F12502}")
+                .CreateSubKey("Implemented Categories\{40FC6ED5-2438-11CF-A3DB-080036F12502}").Close()
 
                 ' And close.
                 .Close()

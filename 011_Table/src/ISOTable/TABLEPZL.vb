@@ -161,7 +161,7 @@ BarDimension:
             "CLSID\{" & t.GUID.ToString() & "}")
         If Not key Is Nothing Then
             ' Add the CATID subkey.
-            key.CreateSubKey("Implemented Categories\{40FC6ED5-2438-11CF-A3DB-080036F12502}")
+            key.CreateSubKey("Implemented Categories\{40FC6ED5-2438-11CF-A3DB-080036F12502}").Close()
             key.Close()
         End If
     End Sub
