@@ -46,6 +46,8 @@ Module ArrayRoutines
 			ArrayCount = 0
 		Else
 			intIndex = strData.IndexOf(strDelim)
+			' With no delimiter the loop is skipped and the count is 1.
+			intTemp = intIndex
 			
 			' Example: "a,b,c" with "," gives 3.
 			Do While intTemp <> -1

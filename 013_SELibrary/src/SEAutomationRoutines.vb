@@ -171,16 +171,17 @@ Module SEAutomationRoutines
         objVariables = objDoc.Variables
 
         If objVariables.Count + 1 < UBound(SECurrent.Variables) Then
-            If MsgBox("The file: '" & strString & "' has less variables than required. The part will not recompute properly. Please update the base part with the correct variables. Process ending.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager") = MsgBoxResult.No Then
+            ' The message offers only OK (it answers no question), so however it is closed the process ends.
+            If MsgBox("The file: '" & strString & "' has less variables than required. The part will not recompute properly. Please update the base part with the correct variables. Process ending.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager") <> MsgBoxResult.No Then
                 objApp.DelayCompute = False
                 objApp.ActiveDocument.Models(1).Recompute()
                 objApp.ActiveDocument.Close()
                 objApp.ActiveDocument.Windows(1).View.Fit()
                 objApp.ActiveDocument.Save()
-                SEBuildPart = "' has less variables than required. The part will not recompute properly. Please update the base part with the correct variables. Process ending."
+                SEBuildPart = ER_NOUPDATE
                 If Err.Number Then
                     MsgBox("The file: '" & strString & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-                    SEBuildPart = "' could not be updated in Solid Edge. Can't continue this process."
+                    SEBuildPart = ER_NOUPDATE
                     Err.Clear()
                     'At this point, the model will need to be deleted from the file system.
                     'The deletion is for maintenance, as this is a replacement file.
@@ -223,8 +224,9 @@ Module SEAutomationRoutines
 
         If Err.Number Then
             MsgBox("The file: '" & strString & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            SEBuildPart = "' could not be updated in Solid Edge. Can't continue this process."
+            SEBuildPart = ER_NOUPDATE
             Err.Clear()
+            objApp.ActiveDocument.Close()
             GoTo EndRoutine
 
         End If
@@ -247,7 +249,7 @@ Module SEAutomationRoutines
 
         If Err.Number Then
             MsgBox("The file: '" & strString & "' could not be updated with default properties, add manually.", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            SEBuildPart = "' could not be updated in Solid Edge. Can't continue this process."
+            SEBuildPart = ER_NOUPDATE
             Err.Clear()
 
         End If
@@ -275,8 +277,9 @@ Module SEAutomationRoutines
         frmSELibrary.lblMessage.Text = "Saving the new part, please wait..."
         If Err.Number Then
             MsgBox("The file: '" & strFilename & "' could not be saved. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            SEBuildPart = "' could not be saved. Can't continue this process."
+            SEBuildPart = ER_NOSAVE
             Err.Clear()
+            objApp.ActiveDocument.Close()
             GoTo EndRoutine
 
         End If
@@ -305,6 +308,11 @@ EndRoutine:
 
             For Each objTmp In objOccurrence.OccurrenceDocument.Occurrences
                 intResult = GetPartObject(objTmp, strExisting, strNew)
+                ' A replacement (18) or an error (1) inside the subassembly ends the search with its result.
+                If intResult <> 0 Then
+                    GetPartObject = intResult
+                    Exit For
+                End If
 
             Next
 
@@ -342,6 +350,7 @@ EndError:
 
         If objSelectSet.Count <> 1 Then
             MsgBox("Please select a part to be replaced first.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+            ReplacePart = 1
             Exit Function
 
         End If
@@ -361,6 +370,7 @@ EndError:
 
             ElseIf i = 1 Then
                 MsgBox("The file: '" & strTempNew & " could not be replaced. Process aborting.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+                ReplacePart = 1
                 Exit For
 
             End If
@@ -375,7 +385,7 @@ EndError:
     Function ConvertValues(ByRef strData As String) As String
         ''this function will convert values from the fraction and decimal format
         'variables used
-        Dim intPoint As Short
+        Dim intPoint As Double
         Dim intNumerator As Short
         Dim intDiv As Short
         Dim intString As Short
@@ -445,14 +455,14 @@ EndError:
 
         On Error Resume Next
 
-        ' A 255-character buffer is passed for the login name; on error or zero length an empty
-        ' author is returned.
+        ' A 255-character buffer is passed for the login name; the length returned counts the
+        ' terminating null, which is left out. On error or zero length an empty author is returned.
         strData = Space(255)
         intLen = Len(strData)
         GetUserName(strData, intLen)
 
         If intLen > 0 Then
-            GetUser = Left(strData, intLen)
+            GetUser = Left(strData, intLen - 1)
 
         Else
             GetUser = ""

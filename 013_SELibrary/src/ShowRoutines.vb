@@ -7,7 +7,7 @@ Module ShowRoutines
 
     Public Function ShowTabs(ByRef intStart As Short) As Short
 
-        ' Errors are skipped, so this function always returns 0.
+        ' Errors are skipped; one while the tabs are built makes the result ER_FATALERROR.
         On Error Resume Next
 
         Dim intNumTabs As Short
@@ -54,6 +54,7 @@ Module ShowRoutines
             frmSELibrary.tabData.Controls.Add(tabMyTabs(intTab))
             tabMyTabs(intTab).Text = SEData(intTabArray(intTab) - 1).Type
         Next intTab
+        If Err.Number <> 0 Then intError = ER_FATALERROR
 
         'Do events to refresh the tab control
         System.Windows.Forms.Application.DoEvents()

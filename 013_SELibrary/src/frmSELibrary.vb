@@ -265,7 +265,8 @@ Friend Class frmSELibrary
 
         Me.OpenFileDialog1.Filter = "Data Files (*.DAT)|*.DAT"
         Me.OpenFileDialog1.FileName = "SE-Library.dat"
-        Me.OpenFileDialog1.ShowDialog()
+        ' A cancelled dialog keeps the data file already loaded.
+        If Me.OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         strDataFile = Me.OpenFileDialog1.FileName.Replace("/", "\")
 
@@ -398,7 +399,7 @@ Friend Class frmSELibrary
         objApp = Nothing
         objPlaced = Nothing
         objParts = Nothing
-        lblMessage.Text = "Part placed."
+        If intReturn = 0 Or intReturn = 7 Then lblMessage.Text = "Part placed."
         Cursor.Current = Cursors.Default
         Sleep(1000)
     End Sub
@@ -442,11 +443,10 @@ Friend Class frmSELibrary
         lblMessage.Text = ""
 
         If intReturn = 0 Or intReturn = 7 Then
-            If ReplacePart() <> 0 Then
-
+            If ReplacePart() = 0 Then
+                lblMessage.Text = "Part replaced"
             End If
         End If
-        lblMessage.Text = "Part replaced"
         Cursor.Current = Cursors.Default
     End Sub
 

@@ -116,6 +116,23 @@ Public Class SELibraryTests
     End Sub
 
     <Fact>
+    Public Sub AddStopsWhenTheTemplateLacksAVariable()
+        ' HexBolt.par has no HeadHeight (fewer variables than columns); HexNut.par has no Thickness (a misnamed variable).
+        File.WriteAllText(Path.Combine(Dir, "HexNut.par"), File.ReadAllText(Path.Combine(Dir, "HexNut.par")).Replace("""Thickness""", """Height"""))
+        File.WriteAllLines(Path.Combine(Dir, "HexBolt.par"), File.ReadAllLines(Path.Combine(Dir, "HexBolt.par")).Where(Function(l) Not l.Contains("HeadHeight")))
+        Start()
+        Form.cboClasses.SelectedIndex = 0
+        PickRow(0)
+        Form.btnAdd.PerformClick()
+        Form.cboClasses.SelectedIndex = 1
+        PickRow(0)
+        Form.btnAdd.PerformClick()
+        Assert.Equal({"The file: '" & LibPath & "\HexBolt_1l4-20 x 1.PAR' has less variables than required. The part will not recompute properly. Please update the base part with the correct variables. Process ending.",
+                      "The file: '" & LibPath & "\HexNut_1l4-20.PAR' could not be updated in Solid Edge. Can't continue this process."}, Seen)
+        Assert.Equal({"Old.par:1=Old.par"}, Occurrences())
+    End Sub
+
+    <Fact>
     Public Sub AddTellsWhenTheCadIsNotInAnAssemblyOrNotRunning()
         Start()
         Form.cboClasses.SelectedIndex = 0
@@ -160,6 +177,23 @@ Public Class SELibraryTests
         End Try
         Assert.Equal({"HexBolt_1l4-20 x 1.PAR:1=HexBolt_1l4-20 x 1.PAR"}, Occurrences())
         Assert.Equal("Part replaced", Form.lblMessage.Text)
+        Assert.Empty(Seen)
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceOfAPartInASubassemblyReplacesOnlyThatOne()
+        ' Top.asm gets Sub.asm:1, holding its own Old.par:1, ahead of Old.par:1; the user selects the one in Sub.asm.
+        File.WriteAllText(Path.Combine(Dir, "Sub.asm"), "<document><occurrence name=""Old.par:1"" file=""Old.par""/></document>")
+        Dim top As Object = Cad.ActiveDocument
+        top.Root.AddFirst(New XElement("occurrence", New XAttribute("name", "Sub.asm:1"), New XAttribute("file", "Sub.asm")))
+        Dim inSub As Object = top.Occurrences.Item("Sub.asm:1").OccurrenceDocument
+        top.SelectSet.Add(inSub.Occurrences.Item("Old.par:1"))
+        Start()
+        Form.cboClasses.SelectedIndex = 0
+        PickRow(0)
+        Form.btnReplace.PerformClick()
+        Assert.Equal({"HexBolt_1l4-20 x 1.PAR:1"}, CType(inSub.Root, XElement).Elements("occurrence").Select(Function(o) o.@name))
+        Assert.Equal({"Sub.asm:1=Sub.asm", "Old.par:1=Old.par"}, Occurrences())
         Assert.Empty(Seen)
     End Sub
 
@@ -216,6 +250,11 @@ Public Class SELibraryTests
         Assert.Equal({"One dimensional value entered contains a divide by zero, 1 will be substituted."}, Seen)
     End Sub
 
+    <Fact>
+    Public Sub FieldsAreCountedByTheirCommas()
+        Assert.Equal({0, 1, 3}, {"", "NOMINAL", "a,b,c"}.Select(Function(s) CInt(ArrayRoutines.ArrayCount(s, ","))))
+    End Sub
+
     ''' <summary>Runs the program in a child process on the library in dir; the text of each message it showed.</summary>
     Private Function RunChild(dir As String, ParamArray more As String()) As String()
         Dim info As New ProcessStartInfo("mono", String.Join(" ", {GetType(ChildProgram).Assembly.Location, dir}.Concat(more).Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
@@ -248,5 +287,10 @@ Public Class SELibraryTests
     <Fact>
     Public Sub ExitEndsTheProgram()
         Assert.Empty(RunChild(Dir, "exit"))
+    End Sub
+
+    <Fact>
+    Public Sub FileOpenCancelledKeepsTheProgramRunning()
+        Assert.Empty(RunChild(Dir, "open"))
     End Sub
 End Class
