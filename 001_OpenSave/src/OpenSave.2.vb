@@ -510,8 +510,8 @@ Partial Public Class OpenSave
                         lngStatus = 999
                         PrintLine(FileNum, "***Document is either released, baselined, or obselete and was not processed. > " & strTempPrtAsmDrftFilenames(j))
                         PrintLine(FileNum, "")
-                        ' Skipped documents jump past NextFile, so the status fields are reset
-                        ' here instead.
+                        ' Skipped documents jump past NextFile to NextDocument, which resets the
+                        ' status fields as well.
                         GoTo NextDocument
                     End If
                 End If
@@ -815,7 +815,6 @@ NextDocument:
             strSEStatus = ""
             lngStatus = 999
 
-
         Next j
 ' Reached at the normal end or when Stop is pressed.
 ExitSub:
@@ -852,7 +851,7 @@ ExitSub:
 
 
 ' Reached on an early stop before the log is written, a declined log overwrite, or a failed save.
-' objApp and tmpDoc may be Nothing here, and the log open only after a failed save.
+' objApp and tmpDoc may be Nothing here, and the log is open only after a failed save.
 ErrExit:
         FileClose(FileNum)
         If chkProcessReleased.Checked Then
