@@ -9,9 +9,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class OpenSave
     Inherits System.Windows.Forms.Form
 
-#Region "    Mythic  Variables"
-#End Region
-
     ''' <summary>
     ''' write the name and error message of a bad document into log file
     ''' </summary>
