@@ -97,7 +97,7 @@ Partial Public Class OpenSave
             For i = 1 To objDoc.Sheets.Count
                 For j = 1 To objDoc.Sheets.Item(i).DrawingViews.Count
                     ' Views of type 7 are skipped and never tested for a reachable model.
-                    If objDoc.Sheets.Item(i).DrawingViews.Item(j).DrawingViewType <> CType(7, SolidEdgeConstants.DrawingViewTypeConstants) Then
+                    If objDoc.Sheets.Item(i).DrawingViews.Item(j).DrawingViewType <> SolidEdgeConstants.DrawingViewTypeConstants.ig2dDrawingView Then
                         On Error Resume Next
                         FileLink = objDoc.Sheets.Item(i).DrawingViews.Item(j).ModelLink.ModelDocument
                         If Err.Number <> 0 Then
@@ -156,7 +156,7 @@ Partial Public Class OpenSave
                     For l = 1 To FileLink.Count
                         ' Every object of this type found in a group counts as dropped, even if it
                         ' also matched an entry below.
-                        If FileLink(l).Type = CType(488188096, SolidEdgeConstants.ObjectType) Then
+                        If FileLink(l).Type = SolidEdgeConstants.ObjectType.igDimension Then
                             strDimensionName = FileLink(l).Name
                             k = k + 1
 

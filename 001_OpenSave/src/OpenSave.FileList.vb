@@ -325,14 +325,14 @@ Partial Public Class OpenSave
         With start
             ' A flag of 1 makes CreateProcess honour wShowWindow, and a value of 0 hides the
             ' console window.
-            .dwFlags = 1
-            .wShowWindow = 0
+            .dwFlags = STARTF_USESHOWWINDOW
+            .wShowWindow = SW_HIDE
             ' CreateProcess needs cb set to the structure size.
             .cb = Len(start)
         End With
         ret = CreateProcessA(0, cmdline, 0, 0, 1, NORMAL_PRIORITY_CLASS, 0, 0, start, proc)
         ' A timeout of -1 means wait forever, so the UI thread is frozen while the process runs.
-        ret = WaitForSingleObject(proc.hProcess, -1)
+        ret = WaitForSingleObject(proc.hProcess, INFINITE)
         ret = CloseHandle(proc.hThread)
         ret = CloseHandle(proc.hProcess)
     End Sub
