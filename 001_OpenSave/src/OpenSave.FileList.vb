@@ -72,7 +72,7 @@ Partial Public Class OpenSave
         Try
             ' FileDateTime throws for a missing file, so the exception itself serves as the
             ' existence test.
-            Dim tmpFile As String = FileDateTime(TestFile)
+            FileDateTime(TestFile)
             FileExists = True
         Catch ex As Exception
             Debug.Print("file not found")

@@ -551,7 +551,7 @@ Partial Public Class OpenSave
             If appWasNewlyStarted Then
                 Try
                     objApp = CType(CreateObject("SolidEdge.Application"), SolidEdgeFramework.Application)
-                    tmpDoc = objApp.Documents.Open((strTempPrtAsmDrftFilenames(j)))
+                    tmpDoc = objApp.Documents.Open(strTempPrtAsmDrftFilenames(j))
 
                 Catch ex As Exception
                     Me.Activate()
@@ -651,7 +651,7 @@ DocumentProcessing:
 
                         'Reopen the assembly document
                         Try
-                            tmpDoc = objApp.Documents.Open((strTempPrtAsmDrftFilenames(j)))
+                            tmpDoc = objApp.Documents.Open(strTempPrtAsmDrftFilenames(j))
 
 
                         Catch ex As Exception

@@ -163,10 +163,9 @@ Partial Public Class OpenSave
                 keyType = &H80000001
                 strKey = strRegistryBase & "\Global"
                 strEntry = "Searchscope"
-                strSearchScopeFile = CType(modRegistry.QueryValue(keyType,
+                strSearchScopeFile = modRegistry.QueryValue(keyType,
                                                                         strKey,
-                                                                        strEntry),
-                                                                String)
+                                                                        strEntry)
 
                 ' A missing registry value is turned into "" so the Length check below does not
                 ' fail on Nothing.
@@ -209,12 +208,12 @@ Partial Public Class OpenSave
                 If strTmp = Slash Then TopLevelFolder = True
             End If
             If optAllInDirectory.Checked Then
-                lstPath.Items.Add(CObj(strFolders(0)))
+                lstPath.Items.Add(strFolders(0))
             Else
                 ' strFolders is kept one slot longer than the folders it holds, so this loop stops
                 ' at UBound - 1 and leaves out the empty trailing slot.
                 For i = 0 To UBound(strFolders) - 1
-                    lstPath.Items.Add(CObj(strFolders(i)))
+                    lstPath.Items.Add(strFolders(i))
                 Next i
             End If
             FolderPath = strFolders(0)
@@ -228,7 +227,7 @@ Partial Public Class OpenSave
             Else
                 FolderPath = StrMngdFolder
                 For i = 0 To UBound(StrMngdFolders)
-                    lstPath.Items.Add(CObj(StrMngdFolders(i)))
+                    lstPath.Items.Add(StrMngdFolders(i))
                 Next i
             End If
         End If
@@ -261,7 +260,7 @@ Partial Public Class OpenSave
                 lblFileList.Update()
                 If lstFiles.SelectedItems.Count > 0 Then
                     lstPath.Items.Clear()
-                    lstPath.Items.Add(CObj(FolderPath))
+                    lstPath.Items.Add(FolderPath)
                 End If
             End If
         End If
@@ -278,7 +277,7 @@ Partial Public Class OpenSave
         If optAllInDirectory.Checked Then
             lstFiles.SelectedItems.Clear()
             lstPath.Items.Clear()
-            If Not FolderPath = "" Then lstPath.Items.Add(CObj(FolderPath))
+            If Not FolderPath = "" Then lstPath.Items.Add(FolderPath)
             ' Already True here, so no second CheckedChanged event is raised.
             optAllInDirectory.Checked = True
             If chkInsight.Checked Then
@@ -392,7 +391,7 @@ Partial Public Class OpenSave
             strLine = LineInput(1)
             If strLine.Length > 7 Then
                 If strLine.Substring(0, 7) = "http://" Then
-                    lstPath.Items.Add(CObj(strLine))
+                    lstPath.Items.Add(strLine)
                     ' FolderPath is left at the first entry. Further entries are appended below
                     ' with ";".
                     FolderPath = CType(lstPath.Items(0), String)
@@ -627,7 +626,6 @@ Partial Public Class OpenSave
         Catch ex As Exception
             ' An error partway through leaves the Default style partly updated, and the temporary
             ' copy is not deleted. The message is not shown to the user.
-            Dim errorMessage As String = ex.Message
         End Try
     End Sub
 

@@ -136,8 +136,8 @@ Module modOpenSave
         Dim nLengthOfPathReturned As Integer
         ' GetTempPath writes into this NUL-filled buffer and returns the path length, and Left
         ' drops the padding; a failed call returns 0, which yields an empty string.
-        lpBuffer = New String(Chr(0), Convert.ToInt32(MAX_PATH))
-        nBufferLength = Convert.ToInt32(MAX_PATH)
+        lpBuffer = New String(Chr(0), MAX_PATH)
+        nBufferLength = MAX_PATH
         nLengthOfPathReturned = GetTempPath(nBufferLength, lpBuffer)
         GetTempDir = Left(lpBuffer, nLengthOfPathReturned)
     End Function
