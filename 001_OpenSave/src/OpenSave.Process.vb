@@ -30,7 +30,7 @@ Partial Public Class OpenSave
         Dim intPartCount As Integer
         Dim intDrftCount As Integer
         Dim intWeldmntCount As Integer
-        Dim tmp As String
+        Dim strExtension As String
 
         Dim strTempPartFilenames() As String
         Dim strTempAsmFilenames() As String
@@ -48,10 +48,10 @@ Partial Public Class OpenSave
         Dim p As Integer
         Dim q As Integer
         Dim drftTotalDimensionsCount As Integer
-        Dim drftSheetDimensionCount As Integer
+        Dim drftDrawingViewCount As Integer
 
         Dim asmCount As Integer
-        Dim asmTotNumDimensions As Integer
+        Dim asmComponentsCount As Integer
         Dim sheetDims As Integer
         Dim tmpWindow As Object = Nothing
         Dim tmpDoc As Object = Nothing
@@ -96,7 +96,7 @@ Partial Public Class OpenSave
         GetAssemblyMode(AssemblyMode)
 
         asmCount = -1
-        asmTotNumDimensions = -1
+        asmComponentsCount = -1
 
         If FileExists(txtLogFile.Text) Then
             Dim Confirm As Object
@@ -174,20 +174,20 @@ Partial Public Class OpenSave
             For p = 0 To intFileNameCount
                 ' The type comes from the last three characters, lower-cased, so names must be at
                 ' least three characters long. Names with other endings are dropped silently.
-                tmp = LCase(strTempFilenames(p).Substring(strTempFilenames(p).Length - 3, 3))
-                If tmp = "par" Then                           '*.par files
+                strExtension = LCase(strTempFilenames(p).Substring(strTempFilenames(p).Length - 3, 3))
+                If strExtension = "par" Then                           '*.par files
                     intPartCount = intPartCount + 1
                     strTempPartFilenames(intPartCount) = strTempFilenames(p)
-                ElseIf tmp = "psm" Then
+                ElseIf strExtension = "psm" Then
                     intPartCount = intPartCount + 1           '*.psm files
                     strTempPartFilenames(intPartCount) = strTempFilenames(p)
-                ElseIf tmp = "asm" Then
+                ElseIf strExtension = "asm" Then
                     intAsmCount = intAsmCount + 1
                     strTempAsmFilenames(intAsmCount) = strTempFilenames(p)
-                ElseIf tmp = "dft" Then
+                ElseIf strExtension = "dft" Then
                     intDrftCount = intDrftCount + 1
                     strTempDrftFilenames(intDrftCount) = strTempFilenames(p)
-                ElseIf tmp = "pwd" Then
+                ElseIf strExtension = "pwd" Then
                     intWeldmntCount = intWeldmntCount + 1
                     strTempWeldmntFilenames(intWeldmntCount) = strTempFilenames(p)
                 End If
@@ -570,8 +570,8 @@ Partial Public Class OpenSave
 ' Also reached directly for read-only files, with tmpDoc Nothing.
 DocumentProcessing:
             'Query document type from the file extension instead of the document type
-            tmp = LCase(strTempPrtAsmDrftFilenames(j).Substring(strTempPrtAsmDrftFilenames(j).Length - 3, 3))
-            If tmp = "par" Or tmp = "psm" Then
+            strExtension = LCase(strTempPrtAsmDrftFilenames(j).Substring(strTempPrtAsmDrftFilenames(j).Length - 3, 3))
+            If strExtension = "par" Or strExtension = "psm" Then
 
 
                 If tmpDoc Is Nothing Then
@@ -629,7 +629,7 @@ DocumentProcessing:
                     GoTo NextFile
                 End If
 
-            ElseIf tmp = "asm" Then
+            ElseIf strExtension = "asm" Then
                 If tmpDoc Is Nothing Then
                     PrintLine(FileNum, "Assembly Document> " & strTempPrtAsmDrftFilenames(j))
                     PrintLine(FileNum, lines)
@@ -661,10 +661,10 @@ DocumentProcessing:
                         End Try
                     End If
 
-                    GetCurrentAssemblyState(tmpDoc, asmComponents, asmTotNumDimensions, 5)
+                    GetCurrentAssemblyState(tmpDoc, asmComponents, asmComponentsCount, 5)
                     txtSubAsm.Text = "Writing Assembly log Info"
                     txtSubAsm.Update()
-                    WriteAssemblyLogInformation(BadAsmList, asmCount, asmComponents, asmTotNumDimensions, FileNum)
+                    WriteAssemblyLogInformation(BadAsmList, asmCount, asmComponents, asmComponentsCount, FileNum)
 
                     If chkUpdate3DStyles.Checked Then
                         ' When styles are updated, FORCE_SAVE_LINKED_DOCS is kept at "0".
@@ -700,7 +700,7 @@ DocumentProcessing:
                     SetOpenSaveMacroFlag(0)
                 End If
 
-            ElseIf tmp = "pwd" Then
+            ElseIf strExtension = "pwd" Then
                 If tmpDoc Is Nothing Then
                     PrintLine(FileNum, "Weldment Document> " & strTempPrtAsmDrftFilenames(j))
                     PrintLine(FileNum, lines)
@@ -739,7 +739,7 @@ DocumentProcessing:
                         GoTo ErrExit
                     End Try
                 End If
-            ElseIf tmp = "dft" Then
+            ElseIf strExtension = "dft" Then
 
                 If tmpDoc Is Nothing Then
                     PrintLine(FileNum, "Draft Document> " & strTempPrtAsmDrftFilenames(j))
@@ -781,15 +781,15 @@ DocumentProcessing:
                         Next p
 
                         'get the total number of drawing views in the draft
-                        drftSheetDimensionCount = 0
+                        drftDrawingViewCount = 0
                         For p = 1 To tmpDoc.Sheets.Count
-                            drftSheetDimensionCount = drftSheetDimensionCount + tmpDoc.Sheets.Item(p).DrawingViews.Count
+                            drftDrawingViewCount = drftDrawingViewCount + tmpDoc.Sheets.Item(p).DrawingViews.Count
                         Next p
 
                     End If
 
 
-                    WriteDraftLogInformation(tmpDoc, drftSheetDimensionCount, FileNum, drftDimensions, drftTotalDimensionsCount, configExist, intAsmCount)
+                    WriteDraftLogInformation(tmpDoc, drftDrawingViewCount, FileNum, drftDimensions, drftTotalDimensionsCount, configExist, intAsmCount)
 
                     Try
                         tmpDoc.Save()
