@@ -153,7 +153,7 @@ ErrHandler:
 	''' </summary>
 	Private Sub WriteAssemblyLogInformation(ByRef OldAssemblies() As AssemblyData, ByRef OldAssemblyCount As Integer, ByRef NewAssemblies() As AssemblyData, ByRef NewAssemblyCount As Integer, ByRef LogFile As Integer)
 		Dim i As Integer
-		Dim AsmCount As Integer
+		Dim OccIndex As Integer
 		Dim j As Integer
 		Dim k As Integer
 		Dim StateChanged As Boolean
@@ -183,16 +183,16 @@ ErrHandler:
 
 						If OldAssemblies(j).Name = NewAssemblies(k).Name Then
 							PrintLine(LogFile, "Assembly Document> " & OldAssemblies(j).Name)
-							For AsmCount = 0 To OldAssemblies(j).PartCount - 1
-								If Not (OldAssemblies(j).Occurrences(AsmCount).State = PartState.PartPattern) Then
+							For OccIndex = 0 To OldAssemblies(j).PartCount - 1
+								If Not (OldAssemblies(j).Occurrences(OccIndex).State = PartState.PartPattern) Then
 									StateChanged = False
 									' This flag is reset for each occurrence, while
 									' DifferenceExists carries across all of them and decides the
 									' "Processed Successfully" line.
 									ConstrainedDifferenceExists = False
-									If Not (OldAssemblies(j).Occurrences(AsmCount).State = NewAssemblies(k).Occurrences(AsmCount).State) Then
+									If Not (OldAssemblies(j).Occurrences(OccIndex).State = NewAssemblies(k).Occurrences(OccIndex).State) Then
 										StateChanged = True
-										Select Case OldAssemblies(j).Occurrences(AsmCount).State
+										Select Case OldAssemblies(j).Occurrences(OccIndex).State
 											Case PartState.PartOK
 												OldStateText = "Part OK"
 											Case PartState.PartFailed
@@ -202,7 +202,7 @@ ErrHandler:
 											Case PartState.PartNotLoaded
 												OldStateText = "Part Not Loaded"
 										End Select
-										Select Case NewAssemblies(k).Occurrences(AsmCount).State
+										Select Case NewAssemblies(k).Occurrences(OccIndex).State
 											Case PartState.PartOK
 												NewStateText = "Part OK"
 											Case PartState.PartFailed
@@ -216,15 +216,15 @@ ErrHandler:
 
 									' Movement is checked only for occurrences that were OK in the
 									' old pass.
-									If OldAssemblies(j).Occurrences(AsmCount).State = PartState.PartOK Then
+									If OldAssemblies(j).Occurrences(OccIndex).State = PartState.PartOK Then
 										For i = 0 To 10
-											If Math.Abs(OldAssemblies(j).Occurrences(AsmCount).Matrix(i) - NewAssemblies(k).Occurrences(AsmCount).Matrix(i)) > ZeroDistanceTolerance Then
+											If Math.Abs(OldAssemblies(j).Occurrences(OccIndex).Matrix(i) - NewAssemblies(k).Occurrences(OccIndex).Matrix(i)) > ZeroDistanceTolerance Then
 												ConstrainedDifferenceExists = True
 												Exit For
 											End If
 										Next i
 										For i = 12 To 14
-											If Math.Abs(OldAssemblies(j).Occurrences(AsmCount).Matrix(i) - NewAssemblies(k).Occurrences(AsmCount).Matrix(i)) > ZeroOrientationTolerance Then
+											If Math.Abs(OldAssemblies(j).Occurrences(OccIndex).Matrix(i) - NewAssemblies(k).Occurrences(OccIndex).Matrix(i)) > ZeroOrientationTolerance Then
 												ConstrainedDifferenceExists = True
 												Exit For
 											End If
@@ -232,31 +232,31 @@ ErrHandler:
 									End If
 
 									If StateChanged And ConstrainedDifferenceExists Then
-										PrintLine(LogFile, "   " & OldAssemblies(j).Occurrences(AsmCount).Name & "> State changed from " & OldStateText & " to " & NewStateText & " and")
+										PrintLine(LogFile, "   " & OldAssemblies(j).Occurrences(OccIndex).Name & "> State changed from " & OldStateText & " to " & NewStateText & " and")
 										' Continuation lines are indented by the name length plus
 										' 5, matching the three spaces and "> " of the first line.
 										' For example, a 6-character name gives 11 spaces.
-										PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(AsmCount).Name) + 5) & "part moved or rotated from original position.")
+										PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(OccIndex).Name) + 5) & "part moved or rotated from original position.")
 										If (chkGroundParts.CheckState = CheckState.Checked) Then
-											PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(AsmCount).Name) + 5) & "Part's existing relationships have been deleted and ")
-											PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(AsmCount).Name) + 5) & "part has been grounded in its original position.")
-											Call GroundPart(NewAssemblies(k).Occurrences(AsmCount), OldAssemblies(j).Occurrences(AsmCount))
+											PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(OccIndex).Name) + 5) & "Part's existing relationships have been deleted and ")
+											PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(OccIndex).Name) + 5) & "part has been grounded in its original position.")
+											Call GroundPart(NewAssemblies(k).Occurrences(OccIndex), OldAssemblies(j).Occurrences(OccIndex))
 										End If
 										DifferenceExists = True
 									ElseIf StateChanged Then
-										PrintLine(LogFile, "   " & OldAssemblies(j).Occurrences(AsmCount).Name & "> State changed from " & OldStateText & " to " & NewStateText)
+										PrintLine(LogFile, "   " & OldAssemblies(j).Occurrences(OccIndex).Name & "> State changed from " & OldStateText & " to " & NewStateText)
 										DifferenceExists = True
 									ElseIf ConstrainedDifferenceExists Then
-										PrintLine(LogFile, "   " & OldAssemblies(j).Occurrences(AsmCount).Name & "> Moved or rotated from original position.")
+										PrintLine(LogFile, "   " & OldAssemblies(j).Occurrences(OccIndex).Name & "> Moved or rotated from original position.")
 										If (chkGroundParts.CheckState = CheckState.Checked) Then
-											PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(AsmCount).Name) + 5) & "Part's existing relationships have been deleted and ")
-											PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(AsmCount).Name) + 5) & "part has been grounded in its original position.")
-											Call GroundPart(NewAssemblies(k).Occurrences(AsmCount), OldAssemblies(j).Occurrences(AsmCount))
+											PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(OccIndex).Name) + 5) & "Part's existing relationships have been deleted and ")
+											PrintLine(LogFile, Space(Len(OldAssemblies(j).Occurrences(OccIndex).Name) + 5) & "part has been grounded in its original position.")
+											Call GroundPart(NewAssemblies(k).Occurrences(OccIndex), OldAssemblies(j).Occurrences(OccIndex))
 										End If
 										DifferenceExists = True
 									End If
 								End If
-							Next AsmCount
+							Next OccIndex
 							If Not (DifferenceExists) Then PrintLine(LogFile, "   Processed Successfully")
 
 							PrintLine(LogFile, "")
@@ -272,8 +272,8 @@ ErrHandler:
 					NewAssemblies(j).Processed = True
 
 					PrintLine(LogFile, "Assembly Document> " & NewAssemblies(j).Name)
-					For AsmCount = 0 To NewAssemblies(j).PartCount - 1
-						Select Case NewAssemblies(j).Occurrences(AsmCount).State
+					For OccIndex = 0 To NewAssemblies(j).PartCount - 1
+						Select Case NewAssemblies(j).Occurrences(OccIndex).State
 							Case PartState.PartOK, PartState.PartPattern
 								NewStateText = "Part OK"
 							Case PartState.PartFailed
@@ -285,10 +285,10 @@ ErrHandler:
 						End Select
 
 						If Not (NewStateText = "Part OK") Then
-							PrintLine(LogFile, "   " & NewAssemblies(j).Occurrences(AsmCount).Name & "> " & NewStateText)
+							PrintLine(LogFile, "   " & NewAssemblies(j).Occurrences(OccIndex).Name & "> " & NewStateText)
 							DifferenceExists = True
 						End If
-					Next AsmCount
+					Next OccIndex
 
 					If Not (DifferenceExists) Then PrintLine(LogFile, "   Processed Successfully")
 
