@@ -32,7 +32,7 @@ Partial Public Class OpenSave
         Dim FileNumber As Integer
         Dim strDimensionName As String
         Dim indx As Integer
-        Dim Dimensions As Object
+        Dim objSheets As Object
         Dim FileLink As Object
 
         PrintLine(LogFile, "DraftDocument> " & objDoc.FullName)
@@ -148,11 +148,11 @@ Partial Public Class OpenSave
             'handle version 5 and later files
             'Next check the sheet groups and see if they contain dimensions since the V5+ drawings do not seem to
             'show up with Sheet.Dimensions
-            Dimensions = objDoc.Sheets
+            objSheets = objDoc.Sheets
             k = 0
-            For i = 1 To Dimensions.Count
-                For j = 1 To Dimensions.Item(i).Groups.Count
-                    FileLink = Dimensions.Item(i).Groups.Item(j)
+            For i = 1 To objSheets.Count
+                For j = 1 To objSheets.Item(i).Groups.Count
+                    FileLink = objSheets.Item(i).Groups.Item(j)
                     For l = 1 To FileLink.Count
                         ' Every object of this type found in a group counts as dropped, even if it
                         ' also matched an entry below.
