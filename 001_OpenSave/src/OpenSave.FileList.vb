@@ -278,7 +278,7 @@ Partial Public Class OpenSave
 
     Private Sub CleanAssemblyList(ByRef strAssemblyFiles() As String, ByRef AssemblyCount As Int32)
 
-        Dim nIndex As Int32
+        Dim nFileNum As Int32
         ' AssemblyCount is the highest index in use, not a count, so every array here needs
         ' AssemblyCount + 1 slots.
         Dim strcleanAssemblyFiles(AssemblyCount) As String
@@ -286,14 +286,14 @@ Partial Public Class OpenSave
         Dim strTFile2 As String = modOpenSave.GetTempFile()
 
         Dim strTmpAssemblyName As String
-        Dim nIndex2 As Int32
+        Dim nIndex As Int32
 
-        nIndex = FreeFile()
-        FileOpen(nIndex, strTFile1, OpenMode.Output)
-        For nIndex2 = 0 To AssemblyCount
-            PrintLine(nIndex, strAssemblyFiles(nIndex2))
+        nFileNum = FreeFile()
+        FileOpen(nFileNum, strTFile1, OpenMode.Output)
+        For nIndex = 0 To AssemblyCount
+            PrintLine(nFileNum, strAssemblyFiles(nIndex))
         Next
-        FileClose(nIndex)
+        FileClose(nFileNum)
 
         ' Determine which assemblies are top level ones
         txtStatus.Text = "Determining top level assemblies ..."
@@ -302,18 +302,18 @@ Partial Public Class OpenSave
         ' first temp file into the second. Paths are quoted so spaces in folder or file names
         ' survive.
         Me.ExecCmd(Quote & SolidEdgePath & "\ftla.exe" & Quote & " " & Quote & strTFile1 & Quote & " " & Quote & strTFile2 & Quote)
-        nIndex = FreeFile()
-        FileOpen(nIndex, strTFile2, OpenMode.Input)
+        nFileNum = FreeFile()
+        FileOpen(nFileNum, strTFile2, OpenMode.Input)
         ' Restarting at -1 makes the first line read land on index 0. Afterwards AssemblyCount is
         ' again the last index, or -1 if the tool wrote nothing. Entries past it keep their old
         ' values.
         AssemblyCount = -1
-        Do While Not EOF(nIndex)
+        Do While Not EOF(nFileNum)
             AssemblyCount = AssemblyCount + 1
-            strTmpAssemblyName = LineInput(nIndex)
+            strTmpAssemblyName = LineInput(nFileNum)
             strAssemblyFiles(AssemblyCount) = strTmpAssemblyName
         Loop
-        FileClose(nIndex)
+        FileClose(nFileNum)
         ' Both temp files are deleted only after they have been fully read and closed.
         Kill(strTFile1)
         Kill(strTFile2)
