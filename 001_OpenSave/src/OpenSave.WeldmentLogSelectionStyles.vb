@@ -144,7 +144,7 @@ Partial Public Class OpenSave
                                           Handles chkInsight.CheckedChanged
         Dim i As Integer
         Dim strTmp As String
-        Dim keyType As Integer
+        Dim hKey As Integer
         Dim strKey As String
         Dim strEntry As String
 
@@ -160,10 +160,10 @@ Partial Public Class OpenSave
             ' Otherwise the cached StrMngdFolders are reused further down.
             If StrMngdFolder = "" Then
                 ' &H80000001 is HKEY_CURRENT_USER.
-                keyType = &H80000001
+                hKey = &H80000001
                 strKey = strRegistryBase & "\Global"
                 strEntry = "Searchscope"
-                strSearchScopeFile = modRegistry.QueryValue(keyType,
+                strSearchScopeFile = modRegistry.QueryValue(hKey,
                                                                         strKey,
                                                                         strEntry)
 
