@@ -7,7 +7,7 @@ Partial Class OpenSave
 	Private Sub WritePartLogInformation(ByRef objDoc As Object, ByRef LogFile As Integer)
 		Dim i As Integer
 		Dim objFeatures As Object
-		Dim FailedParts As New clsPartDocument
+		Dim objPartDoc As New clsPartDocument
 		Dim strStatus As String
 
 		On Error GoTo ErrHandler
@@ -26,22 +26,22 @@ Partial Class OpenSave
 				On Error Resume Next
 				If objFeatures(i).status(strStatus) = FeatureStatusConstants.igFeatureFailed Then
 					If Err.Number Then PrintLine(LogFile, "    ******* Skipping status reporting for feature # " & CStr(i) & ": Automation interface not implemented for this feature type.")
-					If Err.Number = 0 Then FailedParts.FailedItems.Add(objFeatures(i).Name & ", " & strStatus)
+					If Err.Number = 0 Then objPartDoc.FailedItems.Add(objFeatures(i).Name & ", " & strStatus)
 				ElseIf objFeatures(i).status(strStatus) = FeatureStatusConstants.igFeatureWarned Then
-					FailedParts.WarnedItems.Add(objFeatures(i).Name & ", " & strStatus)
+					objPartDoc.WarnedItems.Add(objFeatures(i).Name & ", " & strStatus)
 				End If
 			Next i
 
-			PrintLine(LogFile, "   Number of Failed Features = " & CStr(FailedParts.FailedItems.Count))
-			If FailedParts.FailedItems.Count > 0 Then
-				For i = 1 To FailedParts.FailedItems.Count
-					PrintLine(LogFile, "     " & FailedParts.FailedItems.Item(i).Name)
+			PrintLine(LogFile, "   Number of Failed Features = " & CStr(objPartDoc.FailedItems.Count))
+			If objPartDoc.FailedItems.Count > 0 Then
+				For i = 1 To objPartDoc.FailedItems.Count
+					PrintLine(LogFile, "     " & objPartDoc.FailedItems.Item(i).Name)
 				Next i
 			End If
-			PrintLine(LogFile, "   Number of Warned Features = " & CStr(FailedParts.WarnedItems.Count))
-			If FailedParts.WarnedItems.Count > 0 Then
-				For i = 1 To FailedParts.WarnedItems.Count
-					PrintLine(LogFile, "     " & FailedParts.WarnedItems.Item(i).Name)
+			PrintLine(LogFile, "   Number of Warned Features = " & CStr(objPartDoc.WarnedItems.Count))
+			If objPartDoc.WarnedItems.Count > 0 Then
+				For i = 1 To objPartDoc.WarnedItems.Count
+					PrintLine(LogFile, "     " & objPartDoc.WarnedItems.Item(i).Name)
 				Next i
 			End If
 		End If
