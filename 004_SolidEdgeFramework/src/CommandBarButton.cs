@@ -9,7 +9,7 @@ namespace SolidEdgeFramework
     /// through IDispatch::Invoke by its DispId rather than by vtable slot; the DispIds, not the
     /// member order, must match the type library.
     /// </summary>
-    [ComImport, Guid("1D3DA505-9BFF-11D1-BA96-080036230602"), InterfaceType((short) 2), TypeLibType((short) 0x1000)]
+    [ComImport, Guid("1D3DA505-9BFF-11D1-BA96-080036230602"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface CommandBarButton
     {
         /// <summary>

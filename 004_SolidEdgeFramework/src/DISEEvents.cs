@@ -223,9 +223,9 @@ namespace SolidEdgeFramework
   /// while methods may be reordered freely.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4224)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
   [Guid("C2640031-A528-4BBB-BEFF-27CED79C18BF")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISEBeforeFileSaveAsEvents
   {
     /// <summary>
@@ -242,9 +242,9 @@ namespace SolidEdgeFramework
   /// no members beyond those listed. Members must match the host's type library exactly.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4224)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
   [Guid("52233663-75C7-41EC-893C-9E600130D9BC")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISEBendTableEvents
   {
     /// <summary>
@@ -286,9 +286,9 @@ namespace SolidEdgeFramework
   /// outgoing call into the host, not an event.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4224)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
   [Guid("CA3F01D2-CDCA-11D1-91C2-08003601BE21")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISECommand
   {
     /// <summary>
@@ -304,9 +304,9 @@ namespace SolidEdgeFramework
   /// names must keep identical parameter lists.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4224)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
   [Guid("1D3DA506-9BFF-11D1-BA96-080036230602")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISECommandBarButtonEvents
   {
     /// <summary>
@@ -336,9 +336,9 @@ namespace SolidEdgeFramework
   /// non-extensible.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4096)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable)]
   [Guid("3B77DE41-6B3E-11D1-919E-08003601BE21")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISECommandEvents
   {
     /// <summary>
@@ -393,9 +393,9 @@ namespace SolidEdgeFramework
   /// Handlers receive every window message the host forwards, so the work done per call adds up.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4224)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
   [Guid("3B77DE45-6B3E-11D1-919E-08003601BE21")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISECommandWindowEvents
   {
     /// <summary>
@@ -412,9 +412,9 @@ namespace SolidEdgeFramework
   /// Events come in order of DispId: BeforeClose, BeforeSave, AfterSave, SelectSetChanged.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4224)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
   [Guid("0EA0D1F2-A199-11D1-AECC-08003616CE02")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISEDocumentEvents
   {
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
@@ -442,9 +442,9 @@ namespace SolidEdgeFramework
   /// FDispatchable only, like DISECommandEvents.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4096)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable)]
   [Guid("8515ABA6-CC94-40A2-93F1-0FB41A5E347C")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISEFeatureSelectedFromPFEvents
   {
     /// <summary>
@@ -461,9 +461,9 @@ namespace SolidEdgeFramework
   /// each one before returning, and a null string goes back as a null BSTR.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4224)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
   [Guid("ECC667A2-A4AA-11D1-AECC-08003616CE02")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISEFileUIEvents
   {
     /// <summary>
@@ -506,9 +506,9 @@ namespace SolidEdgeFramework
   /// These are calls into the host, not events. The large DispIds must be kept exactly as written.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4224)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
   [Guid("CA3F01D1-CDCA-11D1-91C2-08003601BE21")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISEMouse
   {
     /// <summary>
@@ -540,9 +540,9 @@ namespace SolidEdgeFramework
   /// graphic. Dispatch matches arguments by position, so that order must not change.
   /// </summary>
   [ComImport()]
-  [TypeLibType(((short)(4224)))]
+  [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
   [Guid("3B77DE43-6B3E-11D1-919E-08003601BE21")]
-  [InterfaceType(((short)(2)))]
+  [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface DISEMouseEvents
   {
     /// <summary>

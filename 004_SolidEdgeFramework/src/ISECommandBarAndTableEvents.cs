@@ -11,7 +11,7 @@ namespace SolidEdgeFramework
     /// IDispatch; member order here must match the native interface slot for slot, and reordering
     /// or inserting members would call the wrong native method.
     /// </summary>
-    [ComImport, Guid("F3484607-2AF7-11D1-BA2F-080036230602"), InterfaceType((short)1), TypeLibType((short)0x100)]
+    [ComImport, Guid("F3484607-2AF7-11D1-BA2F-080036230602"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), TypeLibType(TypeLibTypeFlags.FOleAutomation)]
     public interface ISECommand
     {
         [DispId(0x60020000)]
@@ -41,7 +41,7 @@ namespace SolidEdgeFramework
     /// Declared vtable-bound like the other interfaces here, so the order of these members fixes
     /// which native slot each call reaches; add members only at the end.
     /// </summary>
-    [ComImport, Guid("5A1831F2-9DA4-11D1-BA98-080036230602"), InterfaceType((short)1), TypeLibType((short)0x100)]
+    [ComImport, Guid("5A1831F2-9DA4-11D1-BA98-080036230602"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), TypeLibType(TypeLibTypeFlags.FOleAutomation)]
     public interface ISECommandBar
     {
         [DispId(1)]
@@ -146,7 +146,7 @@ namespace SolidEdgeFramework
     /// because binding is by vtable, these members must stay in the same order and position as the
     /// native layout.
     /// </summary>
-    [ComImport, Guid("5A1831F1-9DA4-11D1-BA98-080036230602"), InterfaceType((short)1), TypeLibType((short)0x100)]
+    [ComImport, Guid("5A1831F1-9DA4-11D1-BA98-080036230602"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), TypeLibType(TypeLibTypeFlags.FOleAutomation)]
     public interface ISECommandBarButton : ISECommandBarControl
     {
         /// <summary>
@@ -266,7 +266,7 @@ namespace SolidEdgeFramework
     /// Outgoing event interface, vtable-bound; a sink implementing it must keep Click, Help and
     /// UpdateUI in this order, because the source calls them by slot.
     /// </summary>
-    [ComImport, Guid("5A1831F0-9DA4-11D1-BA98-080036230602"), TypeLibType((short)0x100), InterfaceType((short)1)]
+    [ComImport, Guid("5A1831F0-9DA4-11D1-BA98-080036230602"), TypeLibType(TypeLibTypeFlags.FOleAutomation), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)]
     public interface ISECommandBarButtonEvents
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -333,7 +333,7 @@ namespace SolidEdgeFramework
     /// TypeLibType 0x180 adds a flag beyond the 0x100 used by the other interfaces here, while
     /// InterfaceType 1 still makes it vtable-bound; AfterUpdate must stay its only slot.
     /// </summary>
-    [ComImport, InterfaceType((short)1), TypeLibType((short)0x180), Guid("55DDE1F4-8AFB-472E-AF0D-5F04FFB25748")]
+    [ComImport, InterfaceType(ComInterfaceType.InterfaceIsIUnknown), TypeLibType(TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FOleAutomation), Guid("55DDE1F4-8AFB-472E-AF0D-5F04FFB25748")]
     public interface ISEBlockTableEvents
     {
         [MethodImpl(MethodImplOptions.InternalCall)]

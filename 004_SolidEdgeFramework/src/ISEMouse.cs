@@ -10,7 +10,7 @@ namespace SolidEdgeFramework
     /// or removing a member shifts every later slot and breaks calls into the native object.
     /// </summary>
     [ComImport]
-    [Guid("F3484608-2AF7-11D1-BA2F-080036230602"), TypeLibType((short) 0x100), InterfaceType(1)]
+    [Guid("F3484608-2AF7-11D1-BA2F-080036230602"), TypeLibType(TypeLibTypeFlags.FOleAutomation), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)]
     public interface ISEMouse
     {
         /// <summary>

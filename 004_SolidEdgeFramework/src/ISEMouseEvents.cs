@@ -35,7 +35,7 @@ namespace SolidEdgeFramework
     /// connect through COM connection points. Because it is bound through the vtable, the method
     /// order must match the native definition.
     /// </summary>
-    [Guid("19466B48-2A10-11D1-BA2E-080036230602"), ComImport(), InterfaceType((short)1), TypeLibType((short)0x100)]
+    [Guid("19466B48-2A10-11D1-BA2E-080036230602"), ComImport(), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), TypeLibType(TypeLibTypeFlags.FOleAutomation)]
     public interface ISEMouseEvents
     {
         /// <summary>

@@ -9,7 +9,7 @@ namespace SolidEdgeFramework
     /// because a COM interop interface does not inherit its base's vtable slots. Removing these
     /// copies would shift PointOnGraphic and InterDocumentLocate onto the wrong slots.
     /// </summary>
-    [ComImport, InterfaceType(1), TypeLibType((short) 0x100), Guid("C3E5510F-72AA-11D3-A3E3-0004AC969A5D")]
+    [ComImport, InterfaceType(ComInterfaceType.InterfaceIsIUnknown), TypeLibType(TypeLibTypeFlags.FOleAutomation), Guid("C3E5510F-72AA-11D3-A3E3-0004AC969A5D")]
     public interface ISEMouseEx : ISEMouse
     {
         /// <summary>

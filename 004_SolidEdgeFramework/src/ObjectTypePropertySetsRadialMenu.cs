@@ -86,7 +86,7 @@ namespace SolidEdgeFramework
 		igDimension = 488188096,
 		igLeader = 1421415312,
 		igDatumFrame = -1727514096,
-		[TypeLibVar(192)]
+		[TypeLibVar(TypeLibVarFlags.FRestricted | TypeLibVarFlags.FHidden)]
 		igFeatureContolFrame = 77832960,
 		igFeatureControlFrame = 77832960,
 		igSurfaceFinishTexture = 1546072208,
@@ -239,7 +239,7 @@ namespace SolidEdgeFramework
 		/// returned IEnumVARIANT as a .NET IEnumerator, which is what lets foreach work over the
 		/// property sets, and TypeLibFunc(65) keeps this member hidden.
 		/// </summary>
-		[TypeLibFunc(65)]
+		[TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)]
 		[DispId(-4)]
 		[MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
 		[return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
@@ -310,7 +310,7 @@ namespace SolidEdgeFramework
 		/// As on PropertySets, this exposes the COM enumerator through DispId -4 so foreach walks
 		/// the Property objects in the set.
 		/// </summary>
-		[TypeLibFunc(65)]
+		[TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)]
 		[DispId(-4)]
 		[MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
 		[return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
@@ -467,7 +467,7 @@ namespace SolidEdgeFramework
 		/// Same enumerator wiring as the other collections, so foreach over the menu yields the
 		/// same RibbonBarTheme items that Item returns.
 		/// </summary>
-		[TypeLibFunc(65)]
+		[TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)]
 		[DispId(-4)]
 		[MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
 		[return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]

@@ -11,8 +11,8 @@ namespace SolidEdgeFramework
     /// DispId at run time, not by member order. A DispId changed here calls a different member of
     /// the application or fails to bind.
     /// </summary>
-    [ComImport, InterfaceType((short) 2)]
-    [TypeLibType((short) 0x1000), Guid("8FF2DD02-19B3-11D1-AEAF-08003616CE02")]
+    [ComImport, InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    [TypeLibType(TypeLibTypeFlags.FDispatchable), Guid("8FF2DD02-19B3-11D1-AEAF-08003616CE02")]
     public interface Reference
     {
         [DispId(3)]
@@ -111,8 +111,8 @@ namespace SolidEdgeFramework
     /// objects.
     /// </summary>
     [ComImport]
-    [Guid("5B536E10-D0DE-4C67-8EE4-AAC91A2F2754"), InterfaceType((short) 2)]
-    [TypeLibType((short) 0x1000)]
+    [Guid("5B536E10-D0DE-4C67-8EE4-AAC91A2F2754"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    [TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface RibbonBar
     {
         [DispId(107)]
@@ -146,8 +146,8 @@ namespace SolidEdgeFramework
     }
 
     [ComImport]
-    [TypeLibType((short) 0x1000)]
-    [InterfaceType((short) 2)]
+    [TypeLibType(TypeLibTypeFlags.FDispatchable)]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     [Guid("B2B9BD62-2A57-4173-87E8-761541368633")]
     public interface RibbonBarControl
     {
@@ -250,7 +250,7 @@ namespace SolidEdgeFramework
     /// collection directly. Count and the enumerator read the same set of controls.
     /// </summary>
     [ComImport]
-    [Guid("B047921F-A87F-4C17-8152-156802737B4B"), DefaultMember("Item"), TypeLibType((short) 0x1000), InterfaceType((short) 2)]
+    [Guid("B047921F-A87F-4C17-8152-156802737B4B"), DefaultMember("Item"), TypeLibType(TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface RibbonBarControls : IEnumerable
     {
         [DispId(204)]
@@ -298,7 +298,7 @@ namespace SolidEdgeFramework
         /// is used.
         /// </summary>
         [DispId(-4), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        [TypeLibFunc((short) 65)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
         /// <summary>
@@ -321,8 +321,8 @@ namespace SolidEdgeFramework
     /// written in decimal on RibbonBarControl.
     /// </summary>
     [ComImport]
-    [TypeLibType((short) 0x1000)]
-    [Guid("DF446EB9-AAFA-48A7-AE3F-D46994B80C2E"), InterfaceType((short) 2)]
+    [TypeLibType(TypeLibTypeFlags.FDispatchable)]
+    [Guid("DF446EB9-AAFA-48A7-AE3F-D46994B80C2E"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface RibbonBarGroup
     {
         [DispId(0x6b)]
@@ -378,7 +378,7 @@ namespace SolidEdgeFramework
     /// enumerator cover the same groups.
     /// </summary>
     [ComImport]
-    [Guid("4393D083-890C-4646-92B7-7310966CCF06"), DefaultMember("Item"), TypeLibType((short) 0x1000), InterfaceType((short) 2)]
+    [Guid("4393D083-890C-4646-92B7-7310966CCF06"), DefaultMember("Item"), TypeLibType(TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface RibbonBarGroups : IEnumerable
     {
         [DispId(0xcc)]
@@ -412,7 +412,7 @@ namespace SolidEdgeFramework
         /// RibbonBarControls. Removing the marshaler would break foreach over groups.
         /// </summary>
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
-        [TypeLibFunc((short) 65)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)]
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(-4)]
         new IEnumerator GetEnumerator();
         /// <summary>
@@ -443,7 +443,7 @@ namespace SolidEdgeFramework
     /// Dispatch-only. A tab owns its groups through RibbonBarGroups, and those groups in turn own
     /// the controls.
     /// </summary>
-    [ComImport, Guid("88DF0957-6B0F-4755-8AF4-573D4C249145"), InterfaceType((short) 2), TypeLibType((short) 0x1000)]
+    [ComImport, Guid("88DF0957-6B0F-4755-8AF4-573D4C249145"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface RibbonBarTab
     {
         [DispId(0x6b)]

@@ -14,7 +14,7 @@ namespace SolidEdgeFramework
      DefaultMember("Item"),
      Guid("65A7B8A2-0A86-4EA7-92FB-2A78E944FF96"),
      InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
-     TypeLibType((short)0x1000)]
+     TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface RibbonBarTabs : IEnumerable
     {
         [DispId(0xcc)]
@@ -37,7 +37,7 @@ namespace SolidEdgeFramework
         /// DispId -4 is the standard enumerator slot; the custom marshaler wraps the host's
         /// IEnumVARIANT so foreach works over the tabs.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(-4), TypeLibFunc((short)0x41)] [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(-4), TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)] [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         IEnumerator GetEnumerator();
 
         /// <summary>

@@ -10,7 +10,7 @@ namespace SolidEdgeFramework
     [ComImport,
      Guid("15945626-FC1D-4A12-913E-78C4B297E19C"),
      InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
-     TypeLibType((short)0x1000)]
+     TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface RibbonBarTheme
     {
         [DispId(0x6b)]

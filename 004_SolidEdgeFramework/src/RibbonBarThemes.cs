@@ -13,7 +13,7 @@ namespace SolidEdgeFramework
      DefaultMember("Item"),
      Guid("6C140BA1-E93A-4D4A-8B07-CEE1578A2F0B"),
      InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
-     TypeLibType((short)0x1000)]
+     TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface RibbonBarThemes : IEnumerable
     {
         [DispId(0xcc)]
@@ -31,7 +31,7 @@ namespace SolidEdgeFramework
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0)] [return: MarshalAs(UnmanagedType.Interface)]
         RibbonBarTheme Item([In, MarshalAs(UnmanagedType.Struct)] object Index);
 
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(-4), TypeLibFunc((short)0x41)] [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(-4), TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)] [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         IEnumerator GetEnumerator();
 
         /// <summary>

@@ -13,7 +13,7 @@ namespace SolidEdgeFramework
      DefaultMember("Item"),
      Guid("9DF76F46-7386-4AC1-9ECC-2B1BDBF5F74F"),
      InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
-     TypeLibType((short)0x1000)]
+     TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface RibbonBars : IEnumerable
     {
         [DispId(0xcc)]
@@ -34,7 +34,7 @@ namespace SolidEdgeFramework
         /// <summary>
         /// Standard enumerator slot wrapped for foreach.
         /// </summary>
-        [DispId(-4), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), TypeLibFunc((short)0x41)] [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
+        [DispId(-4), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)] [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         IEnumerator GetEnumerator();
     }
 }

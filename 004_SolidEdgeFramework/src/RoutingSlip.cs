@@ -10,7 +10,7 @@ namespace SolidEdgeFramework
     [ComImport,
      Guid("C50DF910-29AB-11CE-BF0E-08003601C1BE"),
      InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
-     TypeLibType((short)0x1000)]
+     TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface RoutingSlip
     {
         [DispId(1)]

@@ -9,7 +9,7 @@ namespace SolidEdgeFramework
     /// so the DispId values must match the application's type library, not the member names or
     /// their order.
     /// </summary>
-    [ComImport, Guid("95840DC0-6957-11CE-87E4-08003601BD52"), TypeLibType((short) 0x1000), InterfaceType((short) 2)]
+    [ComImport, Guid("95840DC0-6957-11CE-87E4-08003601BD52"), TypeLibType(TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface SummaryInfo
     {
         /// <summary>

@@ -11,7 +11,7 @@ namespace SolidEdgeFramework
     /// DefaultMember("Item") together with Item's DispId 0 makes Item the indexer for late-bound
     /// callers.
     /// </summary>
-    [ComImport, InterfaceType((short) 2), Guid("195C0BF2-FB0E-41D3-AA5A-8E084BE95851"), DefaultMember("Item"), TypeLibType((short) 0x1000)]
+    [ComImport, InterfaceType(ComInterfaceType.InterfaceIsIDispatch), Guid("195C0BF2-FB0E-41D3-AA5A-8E084BE95851"), DefaultMember("Item"), TypeLibType(TypeLibTypeFlags.FDispatchable)]
     public interface SwitchWindowCust : IEnumerable
     {
         [DispId(0xcc)]
@@ -33,7 +33,7 @@ namespace SolidEdgeFramework
         /// DispId -4 is DISPID_NEWENUM. The custom marshaler wraps the returned IEnumVARIANT as an
         /// IEnumerator so foreach works. TypeLibFunc 0x41 marks it restricted and hidden.
         /// </summary>
-        [DispId(-4), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), TypeLibFunc((short) 0x41)]
+        [DispId(-4), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalTypeRef=typeof(EnumeratorToEnumVariantMarshaler))]
         IEnumerator GetEnumerator();
         [DispId(0x19d), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]

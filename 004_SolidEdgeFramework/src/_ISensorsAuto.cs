@@ -11,7 +11,7 @@ namespace SolidEdgeFramework
     /// (vtable calls), so member order must match the native vtable exactly; reordering or
     /// inserting members breaks calls.
     /// </summary>
-    [ComImport, Guid("E3F0B476-B19C-11D3-B960-0004AC969177"), InterfaceType(1), TypeLibType(0x10), DefaultMember("Item")]
+    [ComImport, Guid("E3F0B476-B19C-11D3-B960-0004AC969177"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), TypeLibType(TypeLibTypeFlags.FHidden), DefaultMember("Item")]
     public interface _ISensorsAuto
     {
         [DispId(5)]
@@ -28,7 +28,7 @@ namespace SolidEdgeFramework
         /// IEnumVARIANT as an IEnumerator.
         /// </summary>
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
-        [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 0x41)]
+        [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)]
         IEnumerator GetEnumerator();
 
         [DispId(3)]

@@ -11,7 +11,7 @@ namespace SolidEdgeFramework
     /// fixed and differs from _ISensorsAuto by the extra checker method placed before
     /// AddSurfaceAreaSensor.
     /// </summary>
-    [ComImport, Guid("ACDAC91F-C5F0-11D3-A98B-00C04F79B2B4"), InterfaceType(1), TypeLibType(0x10), DefaultMember("Item")]
+    [ComImport, Guid("ACDAC91F-C5F0-11D3-A98B-00C04F79B2B4"), InterfaceType(ComInterfaceType.InterfaceIsIUnknown), TypeLibType(TypeLibTypeFlags.FHidden), DefaultMember("Item")]
     public interface _ISheetMetalSensorsAuto
     {
         [DispId(5)]
@@ -24,7 +24,7 @@ namespace SolidEdgeFramework
         /// assembly name is bound to version 4.0.0.0.
         /// </summary>
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
-        [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc((short) 0x41)]
+        [MethodImpl(MethodImplOptions.InternalCall), TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)]
         IEnumerator GetEnumerator();
 
         [DispId(3)]
