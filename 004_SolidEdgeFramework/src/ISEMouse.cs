@@ -5,7 +5,7 @@ namespace SolidEdgeFramework
     using System.Runtime.InteropServices;
 
     /// <summary>
-    /// COM interop view of the application's mouse object. InterfaceType(1) marks it as a dual
+    /// COM interop view of the application's mouse object. InterfaceType(1) marks it as an IUnknown-based
     /// interface, so members are called through the vtable in declaration order. Moving, inserting
     /// or removing a member shifts every later slot and breaks calls into the native object.
     /// </summary>
