@@ -5,12 +5,12 @@ namespace SolidEdgeFramework
     using System.Runtime.InteropServices;
 
     /// <summary>
-    /// COM interop view of the application's mouse object. InterfaceType(1) marks it as a dual
+    /// COM interop view of the application's mouse object. InterfaceType(1) marks it as an IUnknown-based
     /// interface, so members are called through the vtable in declaration order. Moving, inserting
     /// or removing a member shifts every later slot and breaks calls into the native object.
     /// </summary>
     [ComImport]
-    [Guid("F3484608-2AF7-11D1-BA2F-080036230602"), TypeLibType((short) 0x100), InterfaceType(1)]
+    [Guid("F3484608-2AF7-11D1-BA2F-080036230602"), TypeLibType(TypeLibTypeFlags.FOleAutomation), InterfaceType(ComInterfaceType.InterfaceIsIUnknown)]
     public interface ISEMouse
     {
         /// <summary>
