@@ -20,30 +20,26 @@ internal sealed class ModConvert
     // Accepts a value in inch and returns the meter equivalent
     public static double ItoM(ref double InchValue)
     {
-        double ItoM = InchValue * InToMeter;
-        return ItoM;
+        return InchValue * InToMeter;
     }
 
     // Conversion from Meter to Inch
     // Accepts a value in meter and converts it to inch
     public static double MtoI(ref double MeterValue)
     {
-        double MtoI = MeterValue / InToMeter;
-        return MtoI;
+        return MeterValue / InToMeter;
     }
 
     // Conversion from degree to Radian
     // Accepts a value in degree and converts it to radian
     public static double DtoR(ref double DegreeValue)
     {
-        double DtoR = PI * DegreeValue / 180.0d;
-        return DtoR;
+        return PI * DegreeValue / 180.0d;
     }
     // Conversion from radian to degree
     // Accepts a value in radian and converts it to degree
     public static double RtoD(ref double RadianValue)
     {
-        double RtoD = 180.0d * RadianValue / PI;
-        return RtoD;
+        return 180.0d * RadianValue / PI;
     }
 }

@@ -18,8 +18,7 @@ public class TableDef
 	{
 		get
 		{
-			double Thickness = m_Thickness;
-			return Thickness;
+			return m_Thickness;
 		}
 		set
 		{
@@ -31,19 +30,16 @@ public class TableDef
 	/// </summary>
 	public short ThicknessMatch(ref double thk)
 	{
-		short ThicknessMatch;
-
 		// Note that because gTol is 0.0002 we are not concerned about single float rounding errors
 
 		if (Math.Abs((double)(thk - m_Thickness)) <= ModConvert.gTol)
 		{
-			ThicknessMatch = -1;
+			return -1;
 		}
 		else
 		{
-			ThicknessMatch = 0;
+			return 0;
 		}
-		return ThicknessMatch;
 	}
 
 	public void AddEntry(ref double Radius, ref double Angle, ref double Length)
@@ -67,7 +63,6 @@ public class TableDef
 
 	public double GetValueFromTable(ref double R, ref double A)
 	{
-		double GetValueFromTable;
 		short i;
 		double cZ;
 		double cA;
@@ -81,12 +76,10 @@ public class TableDef
 
 			if (cZ <= ModConvert.gTol & cA <= ModConvert.gTol)
 			{
-				GetValueFromTable = m_FlatLength[i];
-				return GetValueFromTable;
+				return m_FlatLength[i];
 			}
 		}
 		// -1 signals that no entry matched.
-		GetValueFromTable = -1.0;
-		return GetValueFromTable;
+		return -1.0;
 	}
 }

@@ -11,10 +11,9 @@ public partial class ANSITABLE : _ANSITable
 {
 	public int PZLFunctionArgs()
 	{
-		int PZLFunctionArgs = 0;
 		// This piece of code is never invoked
 		// It exists in order to enable QC to call this PZL with the same argument as CustomTable.
-		return PZLFunctionArgs;
+		return 0;
 	}
 	private Microsoft.VisualBasic.Collection m_Tables;
 	private double m_CurrentThickness;
@@ -32,16 +31,11 @@ public partial class ANSITABLE : _ANSITable
 		// Use tables by Thickness only
 		for (i = 1; i <= m_Tables.Count; i++)
 		{
-			object table = m_Tables[i];
-			string memberName = "ThicknessMatch";
-			object[] argValues = new object[1];
-			argValues[0] = m_CurrentThickness;
-			object[] args = argValues;
-			bool[] copyBack = new bool[1];
-			copyBack[0] = true;
+			object[] args = new object[] { m_CurrentThickness };
+			bool[] copyBack = new bool[] { true };
 			// Calls ThicknessMatch late-bound by name, so every item in m_Tables must expose that
 			// method taking one double by reference.
-			object matchR = Microsoft.VisualBasic.CompilerServices.NewLateBinding.LateGet(table, null, memberName, args, null, null, copyBack);
+			object matchR = Microsoft.VisualBasic.CompilerServices.NewLateBinding.LateGet(m_Tables[i], null, "ThicknessMatch", args, null, null, copyBack);
 			// ThicknessMatch takes its argument by reference, so any value it writes back replaces
 			// m_CurrentThickness.
 			if (copyBack[0])
