@@ -32,7 +32,7 @@ public class TableDef
 	{
 		// Note that because gTol is 0.0002 we are not concerned about single float rounding errors
 
-		if (Math.Abs((double)(thk - m_Thickness)) <= ModConvert.gTol)
+		if (Math.Abs(thk - m_Thickness) <= ModConvert.gTol)
 		{
 			return -1;
 		}
@@ -46,7 +46,7 @@ public class TableDef
 	{
 		// Slot 0 is never filled, so entries occupy indexes 1 to 25 and the 26-element arrays hold
 		// at most 25.
-		m_TableCount = (short)(m_TableCount + 1);
+		m_TableCount++;
 		if (m_TableCount < 26)
 		{
 			m_Radius[m_TableCount] = Radius;
@@ -71,8 +71,8 @@ public class TableDef
 		// calls matters for near-duplicates.
 		for (i = 1; i <= m_TableCount; i++)
 		{
-			cZ = Math.Abs((double)(R - m_Radius[i]));
-			cA = Math.Abs((double)(A - m_Angle[i]));
+			cZ = Math.Abs(R - m_Radius[i]);
+			cA = Math.Abs(A - m_Angle[i]);
 
 			if (cZ <= ModConvert.gTol & cA <= ModConvert.gTol)
 			{

@@ -44,7 +44,7 @@ public partial class ANSITABLE : _ANSITable
 			}
 			// ThicknessMatch returns -1 for a match; any nonzero short converts to true.
 			match = Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(matchR);
-			if (match == true)
+			if (match)
 			{
 				m_CurrentTable = m_Tables[i];
 				return;
@@ -121,7 +121,7 @@ public partial class ANSITABLE : _ANSITable
 		// Adds the category key under this class's CLSID at registration; the unregister function
 		// removes the whole CLSID key.
 		regKey = Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("CLSID\\{" + t.GUID.ToString() + "}");
-		if ((regKey != null))
+		if (regKey != null)
 		{
 			regKey.CreateSubKey("Implemented Categories\\{40FC6ED5-2438-11CF-A3DB-080036F12502}").Close();
 			regKey.Close();
