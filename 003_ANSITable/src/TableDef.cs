@@ -64,17 +64,17 @@ public class TableDef
 	public double GetValueFromTable(ref double R, ref double A)
 	{
 		short i;
-		double cZ;
-		double cA;
+		double dR;
+		double dA;
 
 		// The first entry within tolerance on both radius and angle wins, so order of AddEntry
 		// calls matters for near-duplicates.
 		for (i = 1; i <= m_TableCount; i++)
 		{
-			cZ = Math.Abs(R - m_Radius[i]);
-			cA = Math.Abs(A - m_Angle[i]);
+			dR = Math.Abs(R - m_Radius[i]);
+			dA = Math.Abs(A - m_Angle[i]);
 
-			if (cZ <= ModConvert.gTol & cA <= ModConvert.gTol)
+			if (dR <= ModConvert.gTol & dA <= ModConvert.gTol)
 			{
 				return m_FlatLength[i];
 			}
