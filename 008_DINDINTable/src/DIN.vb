@@ -15,7 +15,7 @@ Imports Microsoft.Win32
 
         'Радиус большой кривизны г = 0.65 + 0.5*lg(R/t)
         PZL = 0.5
-        On Error GoTo L0
+        On Error GoTo ErrorHandler
         Dim lladk As Double
         ' A near-zero radius skips the logarithm and places the layer at mid-thickness.
         If Radius <= 0.00001 Then
@@ -33,7 +33,7 @@ Imports Microsoft.Win32
         PZL = (Radius + Thickness * lladk * 0.5) * Angle
         On Error GoTo 0
         Exit Function
-L0:
+ErrorHandler:
         Err.Clear()
         ' On error, falls back to a fixed 0.33 of the thickness.
         PZL = (Radius + Thickness * 0.33) * Angle
