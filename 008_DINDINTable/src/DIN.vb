@@ -45,7 +45,7 @@ ErrorHandler:
         Dim keyCls As RegistryKey = Registry.ClassesRoot.CreateSubKey("CLSID\{" + t.GUID.ToString + "}")
 
         ' Now create a createsubkey for the categories implemented.
-        If (Not (keyCls) Is Nothing) Then
+        If Not keyCls Is Nothing Then
             With keyCls
                 .CreateSubKey("Implemented Categories\{40FC6ED5-2438-11CF-A3DB-080036F12502}").Close()
 
