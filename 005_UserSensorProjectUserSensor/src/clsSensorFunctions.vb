@@ -130,7 +130,7 @@ Public Class clsSensorFunctions
         For i = 1 To objHoles.Count
             ' Only features whose Status equals one of these two values are counted. Every
             ' loop below uses the same pair, so change them together.
-            If objHoles(i).Status = 1216476310 Or objHoles(i).Status = 1216476312 Then
+            If objHoles(i).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objHoles(i).Status = 1216476312 Then
                 TmpCount += 1
             End If
         Next
@@ -141,7 +141,7 @@ Public Class clsSensorFunctions
         '' Second find the occurrences for Pattern Holes and those Holes that were excluded from pattern
         For j = 1 To PatternHoleCount
             ' Each counted user-defined pattern adds its NumberInputFeatures to HoleCount.
-            If objPatternHoles(j).Status = 1216476310 Or objPatternHoles(j).Status = 1216476312 Then
+            If objPatternHoles(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objPatternHoles(j).Status = 1216476312 Then
                 TmpCount = objPatternHoles(j).NumberInputFeatures
                 HoleCount += TmpCount
             End If
@@ -153,7 +153,7 @@ Public Class clsSensorFunctions
             ' Adds occurrences minus inputs so that the input holes already counted in the
             ' first loop are not counted twice. For example, a pattern of 6 occurrences from 1
             ' input hole adds 5.
-            If objPatterns(j).Status = 1216476310 Or objPatterns(j).Status = 1216476312 Then
+            If objPatterns(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objPatterns(j).Status = 1216476312 Then
                 '' Need to exclude the holes alread excluded from the holes
                 TmpCount = objPatterns(j).NumberOfOccurrences - objPatterns(j).NumberOfInputFeatures
                 HoleCount += TmpCount
@@ -163,28 +163,28 @@ Public Class clsSensorFunctions
         '' Next Find the Current Louvers and those Louvers that were excluded from patterns
         TmpCount = 0
         For j = 1 To objModel.Louvers.Count
-            If objLouvers(j).Status = 1216476310 Or objLouvers(j).Status = 1216476312 Then
+            If objLouvers(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objLouvers(j).Status = 1216476312 Then
                 LouverCount += 1
             End If
         Next
 
         '' Next Find the Current Beads and those Beads that were excluded from patterns
         For j = 1 To objModel.Beads.Count
-            If objBeads(j).Status = 1216476310 Or objBeads(j).Status = 1216476312 Then
+            If objBeads(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objBeads(j).Status = 1216476312 Then
                 BeadCount += 1
             End If
         Next
 
         '' Next Find the Current Bends and those Bends that were excluded from patterns
         For j = 1 To objModel.Bends.Count
-            If objBends(j).Status = 1216476310 Or objBends(j).Status = 1216476312 Then
+            If objBends(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objBends(j).Status = 1216476312 Then
                 BendCount += 1
             End If
         Next
 
         '' Finally Find the Current Dimples and those Dimples that were excluded from patterns
         For j = 1 To objModel.Dimples.Count
-            If objDimples(j).Status = 1216476310 Or objDimples(j).Status = 1216476312 Then
+            If objDimples(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objDimples(j).Status = 1216476312 Then
                 DimpleCount += 1
             End If
         Next
