@@ -335,30 +335,30 @@ CleanUp:
             End If
         End With
 
-        Dim Strvolume As String
+        Dim strMass As String
         ' FormatUnit converts the internal mass to the document's display units and unit text.
-        Strvolume = docActive.UnitsOfMeasure.FormatUnit(SolidEdgeConstants.UnitTypeConstants.igUnitMass, dMass)
+        strMass = docActive.UnitsOfMeasure.FormatUnit(SolidEdgeConstants.UnitTypeConstants.igUnitMass, dMass)
         ' Comparing a String with Nothing treats Nothing as an empty string, so an empty
         ' result also falls back to the raw dMass.
-        If (Not Strvolume = Nothing) Then
+        If (Not strMass = Nothing) Then
             ' Val always reads '.' as the decimal separator, so a comma decimal from regional
             ' settings is rewritten first. For example, "1,5 kg" becomes "1.5 kg" and Val
             ' gives 1.5.
-            If Strvolume.Contains(",") Then
+            If strMass.Contains(",") Then
                 Dim strTemp As String
                 strTemp = ""
-                For nCount = 0 To (Strvolume.Length - 1)
-                    If Strvolume.Substring(nCount, 1) = "," Then
+                For nCount = 0 To (strMass.Length - 1)
+                    If strMass.Substring(nCount, 1) = "," Then
                         strTemp = strTemp & "."
                     Else
-                        strTemp = strTemp & Strvolume.Substring(nCount, 1)
+                        strTemp = strTemp & strMass.Substring(nCount, 1)
                     End If
                 Next
-                Strvolume = strTemp
+                strMass = strTemp
             End If
             ' Val stops at the first character it cannot read, so a unit suffix is dropped.
             ' MassofPart is therefore in the document's display units, not the internal ones.
-            MassofPart = Val(Strvolume)
+            MassofPart = Val(strMass)
         Else
             MassofPart = dMass
         End If
@@ -413,7 +413,7 @@ CleanUp:
 
         Dim Loc1(2) As Double
         Dim Loc2(2) As Double
-        Dim strvolume As String
+        Dim strDistance As String
         Dim i As Integer
         Dim n_nCount As Integer
 
@@ -445,27 +445,27 @@ CleanUp:
 
         '*********************************************************************************************************
         '*********************************************************************************************************
-        strvolume = objApp.ActiveDocument.UnitsOfMeasure.FormatUnit(SolidEdgeConstants.UnitTypeConstants.igUnitDistance, MinDist)
+        strDistance = objApp.ActiveDocument.UnitsOfMeasure.FormatUnit(SolidEdgeConstants.UnitTypeConstants.igUnitDistance, MinDist)
         '*********************************************************************************************************
         '*********************************************************************************************************
 
         'convert the number using the appropriate delimetor based on Regional Settings
-        If strvolume.Contains(",") Then
+        If strDistance.Contains(",") Then
             Dim strTemp As String
             strTemp = ""
-            For i = 0 To (strvolume.Length - 1)
-                If strvolume.Substring(i, 1) = "," Then
+            For i = 0 To (strDistance.Length - 1)
+                If strDistance.Substring(i, 1) = "," Then
                     strTemp = strTemp & "."
                 Else
-                    strTemp = strTemp & strvolume.Substring(i, 1)
+                    strTemp = strTemp & strDistance.Substring(i, 1)
                 End If
             Next
-            strvolume = strTemp
+            strDistance = strTemp
         End If
 
         ' As in GetMass, "12.5 mm" gives 12.5, so MinDist is returned in the document's
         ' display distance units.
-        MinDist = Val(strvolume)
+        MinDist = Val(strDistance)
         n_nCount = 0
 
 
