@@ -340,7 +340,7 @@ CleanUp:
         strMass = docActive.UnitsOfMeasure.FormatUnit(SolidEdgeConstants.UnitTypeConstants.igUnitMass, dMass)
         ' Comparing a String with Nothing treats Nothing as an empty string, so an empty
         ' result also falls back to the raw dMass.
-        If (Not strMass = Nothing) Then
+        If strMass <> Nothing Then
             ' Val always reads '.' as the decimal separator, so a comma decimal from regional
             ' settings is rewritten first. For example, "1,5 kg" becomes "1.5 kg" and Val
             ' gives 1.5.
