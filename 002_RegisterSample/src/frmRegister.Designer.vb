@@ -34,12 +34,12 @@ Partial Class frmRegister
         '
         Me.GrpRegister.Controls.Add(Me.radUnregister)
         Me.GrpRegister.Controls.Add(Me.radRegister)
-        Me.GrpRegister.location = New System.Drawing.Point(13, 13)
+        Me.GrpRegister.Location = New System.Drawing.Point(13, 13)
         Me.GrpRegister.Name = "GrpRegister"
         Me.GrpRegister.Size = New System.Drawing.Size(155, 81)
         Me.GrpRegister.TabIndex = 0
         Me.GrpRegister.TabStop = False
-        Me.GrpRegister.text = "Register / Unregister"
+        Me.GrpRegister.Text = "Register / Unregister"
         '
         'radRegister
         '
@@ -49,8 +49,8 @@ Partial Class frmRegister
         Me.radRegister.Size = New System.Drawing.Size(64, 17)
         Me.radRegister.TabIndex = 0
         Me.radRegister.TabStop = True
-        Me.radRegister.text = "Register"
-        Me.radRegister.UseVisualstyleBackColor = True
+        Me.radRegister.Text = "Register"
+        Me.radRegister.UseVisualStyleBackColor = True
         '
         'radUnregister
         '
@@ -60,8 +60,8 @@ Partial Class frmRegister
         Me.radUnregister.Size = New System.Drawing.Size(73, 17)
         Me.radUnregister.TabIndex = 1
         Me.radUnregister.TabStop = True
-        Me.radUnregister.text = "Unregister"
-        Me.radUnregister.UseVisualstyleBackColor = True
+        Me.radUnregister.Text = "Unregister"
+        Me.radUnregister.UseVisualStyleBackColor = True
         '
         'btnExecute
         '
@@ -69,8 +69,8 @@ Partial Class frmRegister
         Me.btnExecute.Name = "btnExecute"
         Me.btnExecute.Size = New System.Drawing.Size(70, 23)
         Me.btnExecute.TabIndex = 1
-        Me.btnExecute.text = "Execute"
-        Me.btnExecute.UseVisualstyleBackColor = True
+        Me.btnExecute.Text = "Execute"
+        Me.btnExecute.UseVisualStyleBackColor = True
         '
         'btnCancel
         '
@@ -78,8 +78,8 @@ Partial Class frmRegister
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(70, 23)
         Me.btnCancel.TabIndex = 2
-        Me.btnCancel.text = "Cancel"
-        Me.btnCancel.UseVisualstyleBackColor = True
+        Me.btnCancel.Text = "Cancel"
+        Me.btnCancel.UseVisualStyleBackColor = True
         '
         'frmRegister
         '
@@ -90,7 +90,7 @@ Partial Class frmRegister
         Me.Controls.Add(Me.btnExecute)
         Me.Controls.Add(Me.GrpRegister)
         Me.Name = "frmRegister"
-        Me.text = "Register Sample"
+        Me.Text = "Register Sample"
         Me.GrpRegister.ResumeLayout(False)
         Me.GrpRegister.PerformLayout()
         Me.ResumeLayout(False)
