@@ -88,7 +88,6 @@ Public Class TABLEPZL
         On Error Resume Next
 
         Dim Angle As Double
-        Dim RltgValue As Double = 0.5
         Dim fctr As Double
         ' Any later runtime error drops to the simple estimate at BarDimension.
         On Error GoTo BarDimension
