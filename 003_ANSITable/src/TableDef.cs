@@ -18,8 +18,7 @@ public class TableDef
 	{
 		get
 		{
-			double Thickness = m_Thickness;
-			return Thickness;
+			return m_Thickness;
 		}
 		set
 		{
@@ -31,26 +30,23 @@ public class TableDef
 	/// </summary>
 	public short ThicknessMatch(ref double thk)
 	{
-		short ThicknessMatch;
-
 		// Note that because gTol is 0.0002 we are not concerned about single float rounding errors
 
-		if (Math.Abs((double)(thk - m_Thickness)) <= ModConvert.gTol)
+		if (Math.Abs(thk - m_Thickness) <= ModConvert.gTol)
 		{
-			ThicknessMatch = -1;
+			return -1;
 		}
 		else
 		{
-			ThicknessMatch = 0;
+			return 0;
 		}
-		return ThicknessMatch;
 	}
 
 	public void AddEntry(ref double Radius, ref double Angle, ref double Length)
 	{
 		// Slot 0 is never filled, so entries occupy indexes 1 to 25 and the 26-element arrays hold
 		// at most 25.
-		m_TableCount = (short)(m_TableCount + 1);
+		m_TableCount++;
 		if (m_TableCount < 26)
 		{
 			m_Radius[m_TableCount] = Radius;
@@ -67,26 +63,23 @@ public class TableDef
 
 	public double GetValueFromTable(ref double R, ref double A)
 	{
-		double GetValueFromTable;
 		short i;
-		double cZ;
-		double cA;
+		double dR;
+		double dA;
 
 		// The first entry within tolerance on both radius and angle wins, so order of AddEntry
 		// calls matters for near-duplicates.
 		for (i = 1; i <= m_TableCount; i++)
 		{
-			cZ = Math.Abs((double)(R - m_Radius[i]));
-			cA = Math.Abs((double)(A - m_Angle[i]));
+			dR = Math.Abs(R - m_Radius[i]);
+			dA = Math.Abs(A - m_Angle[i]);
 
-			if (cZ <= ModConvert.gTol & cA <= ModConvert.gTol)
+			if (dR <= ModConvert.gTol & dA <= ModConvert.gTol)
 			{
-				GetValueFromTable = m_FlatLength[i];
-				return GetValueFromTable;
+				return m_FlatLength[i];
 			}
 		}
 		// -1 signals that no entry matched.
-		GetValueFromTable = -1.0;
-		return GetValueFromTable;
+		return -1.0;
 	}
 }

@@ -130,7 +130,7 @@ Public Class clsSensorFunctions
         For i = 1 To objHoles.Count
             ' Only features whose Status equals one of these two values are counted. Every
             ' loop below uses the same pair, so change them together.
-            If objHoles(i).Status = 1216476310 Or objHoles(i).Status = 1216476312 Then
+            If objHoles(i).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objHoles(i).Status = 1216476312 Then
                 TmpCount += 1
             End If
         Next
@@ -141,7 +141,7 @@ Public Class clsSensorFunctions
         '' Second find the occurrences for Pattern Holes and those Holes that were excluded from pattern
         For j = 1 To PatternHoleCount
             ' Each counted user-defined pattern adds its NumberInputFeatures to HoleCount.
-            If objPatternHoles(j).Status = 1216476310 Or objPatternHoles(j).Status = 1216476312 Then
+            If objPatternHoles(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objPatternHoles(j).Status = 1216476312 Then
                 TmpCount = objPatternHoles(j).NumberInputFeatures
                 HoleCount += TmpCount
             End If
@@ -153,7 +153,7 @@ Public Class clsSensorFunctions
             ' Adds occurrences minus inputs so that the input holes already counted in the
             ' first loop are not counted twice. For example, a pattern of 6 occurrences from 1
             ' input hole adds 5.
-            If objPatterns(j).Status = 1216476310 Or objPatterns(j).Status = 1216476312 Then
+            If objPatterns(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objPatterns(j).Status = 1216476312 Then
                 '' Need to exclude the holes alread excluded from the holes
                 TmpCount = objPatterns(j).NumberOfOccurrences - objPatterns(j).NumberOfInputFeatures
                 HoleCount += TmpCount
@@ -163,28 +163,28 @@ Public Class clsSensorFunctions
         '' Next Find the Current Louvers and those Louvers that were excluded from patterns
         TmpCount = 0
         For j = 1 To objModel.Louvers.Count
-            If objLouvers(j).Status = 1216476310 Or objLouvers(j).Status = 1216476312 Then
+            If objLouvers(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objLouvers(j).Status = 1216476312 Then
                 LouverCount += 1
             End If
         Next
 
         '' Next Find the Current Beads and those Beads that were excluded from patterns
         For j = 1 To objModel.Beads.Count
-            If objBeads(j).Status = 1216476310 Or objBeads(j).Status = 1216476312 Then
+            If objBeads(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objBeads(j).Status = 1216476312 Then
                 BeadCount += 1
             End If
         Next
 
         '' Next Find the Current Bends and those Bends that were excluded from patterns
         For j = 1 To objModel.Bends.Count
-            If objBends(j).Status = 1216476310 Or objBends(j).Status = 1216476312 Then
+            If objBends(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objBends(j).Status = 1216476312 Then
                 BendCount += 1
             End If
         Next
 
         '' Finally Find the Current Dimples and those Dimples that were excluded from patterns
         For j = 1 To objModel.Dimples.Count
-            If objDimples(j).Status = 1216476310 Or objDimples(j).Status = 1216476312 Then
+            If objDimples(j).Status = SolidEdgeConstants.FeatureStatusConstants.igFeatureOK Or objDimples(j).Status = 1216476312 Then
                 DimpleCount += 1
             End If
         Next
@@ -335,30 +335,30 @@ CleanUp:
             End If
         End With
 
-        Dim Strvolume As String
+        Dim strMass As String
         ' FormatUnit converts the internal mass to the document's display units and unit text.
-        Strvolume = docActive.UnitsOfMeasure.FormatUnit(SolidEdgeConstants.UnitTypeConstants.igUnitMass, dMass)
+        strMass = docActive.UnitsOfMeasure.FormatUnit(SolidEdgeConstants.UnitTypeConstants.igUnitMass, dMass)
         ' Comparing a String with Nothing treats Nothing as an empty string, so an empty
         ' result also falls back to the raw dMass.
-        If (Not Strvolume = Nothing) Then
+        If strMass <> Nothing Then
             ' Val always reads '.' as the decimal separator, so a comma decimal from regional
             ' settings is rewritten first. For example, "1,5 kg" becomes "1.5 kg" and Val
             ' gives 1.5.
-            If Strvolume.Contains(",") Then
+            If strMass.Contains(",") Then
                 Dim strTemp As String
                 strTemp = ""
-                For nCount = 0 To (Strvolume.Length - 1)
-                    If Strvolume.Substring(nCount, 1) = "," Then
+                For nCount = 0 To (strMass.Length - 1)
+                    If strMass.Substring(nCount, 1) = "," Then
                         strTemp = strTemp & "."
                     Else
-                        strTemp = strTemp & Strvolume.Substring(nCount, 1)
+                        strTemp = strTemp & strMass.Substring(nCount, 1)
                     End If
                 Next
-                Strvolume = strTemp
+                strMass = strTemp
             End If
             ' Val stops at the first character it cannot read, so a unit suffix is dropped.
             ' MassofPart is therefore in the document's display units, not the internal ones.
-            MassofPart = Val(Strvolume)
+            MassofPart = Val(strMass)
         Else
             MassofPart = dMass
         End If
@@ -413,7 +413,7 @@ CleanUp:
 
         Dim Loc1(2) As Double
         Dim Loc2(2) As Double
-        Dim strvolume As String
+        Dim strDistance As String
         Dim i As Integer
         Dim n_nCount As Integer
 
@@ -445,27 +445,27 @@ CleanUp:
 
         '*********************************************************************************************************
         '*********************************************************************************************************
-        strvolume = objApp.ActiveDocument.UnitsOfMeasure.FormatUnit(SolidEdgeConstants.UnitTypeConstants.igUnitDistance, MinDist)
+        strDistance = objApp.ActiveDocument.UnitsOfMeasure.FormatUnit(SolidEdgeConstants.UnitTypeConstants.igUnitDistance, MinDist)
         '*********************************************************************************************************
         '*********************************************************************************************************
 
         'convert the number using the appropriate delimetor based on Regional Settings
-        If strvolume.Contains(",") Then
+        If strDistance.Contains(",") Then
             Dim strTemp As String
             strTemp = ""
-            For i = 0 To (strvolume.Length - 1)
-                If strvolume.Substring(i, 1) = "," Then
+            For i = 0 To (strDistance.Length - 1)
+                If strDistance.Substring(i, 1) = "," Then
                     strTemp = strTemp & "."
                 Else
-                    strTemp = strTemp & strvolume.Substring(i, 1)
+                    strTemp = strTemp & strDistance.Substring(i, 1)
                 End If
             Next
-            strvolume = strTemp
+            strDistance = strTemp
         End If
 
         ' As in GetMass, "12.5 mm" gives 12.5, so MinDist is returned in the document's
         ' display distance units.
-        MinDist = Val(strvolume)
+        MinDist = Val(strDistance)
         n_nCount = 0
 
 
