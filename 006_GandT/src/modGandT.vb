@@ -307,7 +307,7 @@ Module modGandT
         VectorLength = DistPointPoint2D(OriginPoint, DirPoint)
 
         'Get ratio between vector x component and vector length
-        VectorRatio = Math.Abs(DirPoint(0) - OriginPoint(0)) / CDbl(VectorLength)
+        VectorRatio = Math.Abs(DirPoint(0) - OriginPoint(0)) / VectorLength
 
         'Get angle value from ratio
         Bearing = Arccos(VectorRatio)
@@ -573,8 +573,6 @@ Module modGandT
                     ElseIf BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
                         PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & ID2)
                     End If
-
-                    SEEdge = BendLines(i)
 
                     ' Points holds x, y, z triplets, so 301 entries fit 100 stroke points. Point j
                     ' starts at index 3 * (j - 1).
