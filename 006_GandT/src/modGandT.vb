@@ -354,8 +354,8 @@ Module modGandT
 
         Dim SEEdge As SolidEdgeGeometry.Edge
         Dim SEEdges As SolidEdgeGeometry.Edges
-        Dim BendLines() As Object
         Dim FlatLines() As Object
+        Dim BendLines() As Object
         Dim FaceNum As Short
         Dim TopFace() As SolidEdgeGeometry.Face
         Dim FacePoint(2) As Double
@@ -449,9 +449,9 @@ Module modGandT
 
         ' Both arrays get an upper bound of half the planar-edge count, which caps how many edges
         ' each can store.
-        ReDim FlatLines(SESMModel.Body.Edges(SolidEdgeConstants.FeatureTopologyQueryTypeConstants.igQueryPlane).Count / 2)
-
         ReDim BendLines(SESMModel.Body.Edges(SolidEdgeConstants.FeatureTopologyQueryTypeConstants.igQueryPlane).Count / 2)
+
+        ReDim FlatLines(SESMModel.Body.Edges(SolidEdgeConstants.FeatureTopologyQueryTypeConstants.igQueryPlane).Count / 2)
 
         'Find the bend lines
 
@@ -481,8 +481,8 @@ Module modGandT
                 Dummy(Edge2Index).GetNormal(NumParams:=1, Params:=FacePoint, Normals:=AxisVector)
 
                 ' The neighbour also faces +Z, so this edge splits two top faces and is kept in
-                ' FlatLines, which is written under "Bend line curves". Any other neighbour makes
-                ' it an outline edge, kept in BendLines and written under "Edge curves".
+                ' BendLines, which is written under "Bend line curves". Any other neighbour makes
+                ' it an outline edge, kept in FlatLines and written under "Edge curves".
                 If AxisVector(2) > 0.9 Then
 
                     LineStatus = False
@@ -492,7 +492,7 @@ Module modGandT
                     ' first check runs no iterations.
                     For k = 0 To BendLineIndex
 
-                        If SEEdge Is FlatLines(k) Then
+                        If SEEdge Is BendLines(k) Then
                             LineStatus = True
                             Exit For
                         End If
@@ -500,13 +500,13 @@ Module modGandT
 
                     If LineStatus = False Then
                         BendLineIndex = BendLineIndex + 1
-                        FlatLines(BendLineIndex) = SEEdge
+                        BendLines(BendLineIndex) = SEEdge
                     End If
 
                 Else
 
                     FlatLineIndex = FlatLineIndex + 1
-                    BendLines(FlatLineIndex) = SEEdge
+                    FlatLines(FlatLineIndex) = SEEdge
 
                 End If
 
@@ -525,13 +525,13 @@ Module modGandT
 
         For i = 0 To FlatLineIndex
 
-            ID2 = BendLines(i).ID
+            ID2 = FlatLines(i).ID
 
-            Select Case BendLines(i).Geometry.Type
+            Select Case FlatLines(i).Geometry.Type
 
                 'Line
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeLine
-                    BendLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
+                    FlatLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
                     PrintLine(FileNum, "   Line ID=" & ID2)
                     ' FormatNumber writes 8 decimals using the current regional separators and
                     ' digit grouping.
@@ -540,13 +540,13 @@ Module modGandT
 
                     'Circle
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeCircle
-                    If BendLines(i).IsClosed Then
-                        BendLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
+                    If FlatLines(i).IsClosed Then
+                        FlatLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
                         PrintLine(FileNum, "   Circle ID=" & ID2)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Radius: " & FormatNumber(Radius, 8))
                     Else
-                        GetArcData(BendLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
+                        GetArcData(FlatLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
 
                         NormalVector(0) = 0
                         NormalVector(1) = 0
@@ -568,9 +568,9 @@ Module modGandT
                     'Ellipse or bspline
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse, SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve
 
-                    If BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
+                    If FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
                         PrintLine(FileNum, "   Ellipse (stroked) ID=" & ID2)
-                    ElseIf BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
+                    ElseIf FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
                         PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & ID2)
                     End If
 
@@ -579,7 +579,7 @@ Module modGandT
                     ReDim Points(300)
                     ReDim Params(300)
 
-                    BendLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
+                    FlatLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
 
                     PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & ID2)
 
@@ -596,26 +596,26 @@ Module modGandT
 
         For i = 0 To BendLineIndex
 
-            ID2 = FlatLines(i).ID
+            ID2 = BendLines(i).ID
 
-            Select Case FlatLines(i).Geometry.Type
+            Select Case BendLines(i).Geometry.Type
 
                 'Line
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeLine
-                    FlatLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
+                    BendLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
                     PrintLine(FileNum, "   Line ID=" & ID2)
                     PrintLine(FileNum, "      " & "Startpoint: " & FormatNumber(StartPoint(0), 8) & ", " & FormatNumber(StartPoint(1), 8) & ", " & FormatNumber(StartPoint(2), 8))
                     PrintLine(FileNum, "      " & "Endpoint: " & FormatNumber(EndPoint(0), 8) & ", " & FormatNumber(EndPoint(1), 8) & ", " & FormatNumber(EndPoint(2), 8))
 
                     'Circle
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeCircle
-                    If FlatLines(i).IsClosed Then
-                        FlatLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
+                    If BendLines(i).IsClosed Then
+                        BendLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
                         PrintLine(FileNum, "   Circle ID=" & ID2)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Radius: " & FormatNumber(Radius, 8))
                     Else
-                        GetArcData(FlatLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
+                        GetArcData(BendLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
 
                         NormalVector(0) = 0
                         NormalVector(1) = 0
@@ -634,13 +634,13 @@ Module modGandT
                     'Ellipse or bspline
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse, SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve
 
-                    If FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
+                    If BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
                         PrintLine(FileNum, "   Ellipse (stroked) ID=" & ID2)
-                    ElseIf FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
+                    ElseIf BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
                         PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & ID2)
                     End If
 
-                    FlatLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
+                    BendLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
 
                     PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & ID2)
 
