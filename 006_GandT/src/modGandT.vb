@@ -161,7 +161,7 @@ Module modGandT
     ''' centre of its parameter range. The edge must have at least two faces.
     ''' </summary>
     Private Sub GetParallelFaceNormal(ByRef ArcEdge As Edge, ByRef NormalVector() As Double)
-        Dim Dummy(2) As Object
+        Dim EdgeFaces(2) As Object
         Dim dblPointBox(2) As Double
         Dim Normal1(3) As Double
         Dim Normal2(3) As Double
@@ -169,25 +169,25 @@ Module modGandT
         Dim AxisVector(3) As Double
         Dim ParamRange1(3) As Double
         Dim ParamRange2(3) As Double
-        Dim dumval As Integer
+        Dim NumFaces As Integer
 
         ArcEdge.Geometry.GetAxisVector(AxisVector)
-        ArcEdge.GetFaces(dumval, Dummy)
+        ArcEdge.GetFaces(NumFaces, EdgeFaces)
 
-        Dummy(0).GetParamRange(MinParam:=ParamRange1, MaxParam:=ParamRange2)
-
-        MidPoint(0) = (ParamRange1(0) + ParamRange2(0)) / 2
-        MidPoint(1) = (ParamRange1(1) + ParamRange2(1)) / 2
-
-        Dummy(0).GetNormal(NumParams:=1, Params:=MidPoint, Normals:=Normal1)
-
-
-        Dummy(1).GetParamRange(MinParam:=ParamRange1, MaxParam:=ParamRange2)
+        EdgeFaces(0).GetParamRange(MinParam:=ParamRange1, MaxParam:=ParamRange2)
 
         MidPoint(0) = (ParamRange1(0) + ParamRange2(0)) / 2
         MidPoint(1) = (ParamRange1(1) + ParamRange2(1)) / 2
 
-        Dummy(1).GetNormal(NumParams:=1, Params:=MidPoint, Normals:=Normal2)
+        EdgeFaces(0).GetNormal(NumParams:=1, Params:=MidPoint, Normals:=Normal1)
+
+
+        EdgeFaces(1).GetParamRange(MinParam:=ParamRange1, MaxParam:=ParamRange2)
+
+        MidPoint(0) = (ParamRange1(0) + ParamRange2(0)) / 2
+        MidPoint(1) = (ParamRange1(1) + ParamRange2(1)) / 2
+
+        EdgeFaces(1).GetNormal(NumParams:=1, Params:=MidPoint, Normals:=Normal2)
 
         ' Of the two faces, the one whose normal lies closer to the circle axis supplies the
         ' normal. The test uses the absolute dot product, so either sign counts. The direction
@@ -360,10 +360,10 @@ Module modGandT
         Dim TopFace() As SolidEdgeGeometry.Face
         Dim FacePoint(2) As Double
         Dim FaceParamRange(2) As Double
-        Dim Edge1Index As Integer, Edge2Index As Short, i As Short
+        Dim NumFaces As Integer, OtherFaceIndex As Short, i As Short
         Dim ID2 As Integer
         Dim FlatLineIndex As Short, BendLineIndex As Short, j As Short, k As Short
-        Dim Dummy(2) As Object
+        Dim EdgeFaces(2) As Object
         Dim StartPoint(3) As Double        'Start point for line geometry returned by line GetEndPoints method
         Dim EndPoint(3) As Double          'End point for line geometry returned by line GetEndPoints method
         Dim CenterPoint(3) As Double       'Center point for cricle or ellipse geometry
@@ -466,19 +466,19 @@ Module modGandT
 
                 SEEdge = SEEdges.Item(j)
 
-                SEEdge.GetFaces(Edge1Index, Dummy)
+                SEEdge.GetFaces(NumFaces, EdgeFaces)
 
                 ' An edge has two faces, and this picks the index of the one that is not the
                 ' current top face.
-                If Dummy(0) Is TopFace(i) Then
-                    Edge2Index = 1
+                If EdgeFaces(0) Is TopFace(i) Then
+                    OtherFaceIndex = 1
                 Else
-                    Edge2Index = 0
+                    OtherFaceIndex = 0
                 End If
 
-                Dummy(Edge2Index).GetParamRange(MinParam:=FacePoint, MaxParam:=FaceParamRange)
+                EdgeFaces(OtherFaceIndex).GetParamRange(MinParam:=FacePoint, MaxParam:=FaceParamRange)
 
-                Dummy(Edge2Index).GetNormal(NumParams:=1, Params:=FacePoint, Normals:=AxisVector)
+                EdgeFaces(OtherFaceIndex).GetNormal(NumParams:=1, Params:=FacePoint, Normals:=AxisVector)
 
                 ' The neighbour also faces +Z, so this edge splits two top faces and is kept in
                 ' BendLines, which is written under "Bend line curves". Any other neighbour makes
