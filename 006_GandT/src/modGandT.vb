@@ -34,12 +34,12 @@ Module modGandT
         Dim StartpointVec(3) As Double
         Dim TempVec(3) As Double
         Dim ParamVec(2) As Double
-        Dim StartBox(3) As Double
+        Dim MidPoint(3) As Double
         Dim VectorX(3) As Double
         Dim VectorY(3) As Double
         Dim VectorZ(3) As Double
         Dim CrossProductLength As Double
-        Dim Dummy(1) As Double
+        Dim MidParam(1) As Double
 
 
         If arcEdge.Geometry.Type <> SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeCircle Then
@@ -71,10 +71,10 @@ Module modGandT
             arcEdge.GetParamExtents(ParamVec(0), ParamVec(1))
 
             ' GetPointAtParam takes its parameters as an array, so the middle parameter goes in
-            ' Dummy(0). The point halfway along the edge lands in StartBox.
-            Dummy(0) = (ParamVec(0) + ParamVec(1)) / 2
+            ' MidParam(0). The point halfway along the edge lands in MidPoint.
+            MidParam(0) = (ParamVec(0) + ParamVec(1)) / 2
 
-            arcEdge.GetPointAtParam(1, Dummy, StartBox)
+            arcEdge.GetPointAtParam(1, MidParam, MidPoint)
 
             'Vector from center point to end point
             VectorX(0) = EndpointVec(0) - CenterPoint(0)
@@ -82,9 +82,9 @@ Module modGandT
             VectorX(2) = EndpointVec(2) - CenterPoint(2)
 
             'Vector from center point to middle point
-            VectorY(0) = StartBox(0) - CenterPoint(0)
-            VectorY(1) = StartBox(1) - CenterPoint(1)
-            VectorY(2) = StartBox(2) - CenterPoint(2)
+            VectorY(0) = MidPoint(0) - CenterPoint(0)
+            VectorY(1) = MidPoint(1) - CenterPoint(1)
+            VectorY(2) = MidPoint(2) - CenterPoint(2)
 
             VectorCrossProduct(VectorX, VectorY, VectorZ)
 
