@@ -361,7 +361,7 @@ Module modGandT
         Dim FacePoint(2) As Double
         Dim FaceParamRange(2) As Double
         Dim NumFaces As Integer, OtherFaceIndex As Short, i As Short
-        Dim ID2 As Integer
+        Dim EdgeID As Integer
         Dim FlatLineIndex As Short, BendLineIndex As Short, j As Short, k As Short
         Dim EdgeFaces(2) As Object
         Dim StartPoint(3) As Double        'Start point for line geometry returned by line GetEndPoints method
@@ -375,7 +375,7 @@ Module modGandT
         Dim MajorAxis(3) As Double
         Dim StartAngle As Double
         Dim SweepAngle As Double
-        Dim NormalVector(2) As Double
+        Dim Origin(2) As Double
         Const BendTolerance As Double = 1 / 1000
         Dim LineStatus As Boolean
         Dim FileNum As Short
@@ -525,14 +525,14 @@ Module modGandT
 
         For i = 0 To FlatLineIndex
 
-            ID2 = FlatLines(i).ID
+            EdgeID = FlatLines(i).ID
 
             Select Case FlatLines(i).Geometry.Type
 
                 'Line
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeLine
                     FlatLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
-                    PrintLine(FileNum, "   Line ID=" & ID2)
+                    PrintLine(FileNum, "   Line ID=" & EdgeID)
                     ' FormatNumber writes 8 decimals using the current regional separators and
                     ' digit grouping.
                     PrintLine(FileNum, "      " & "Startpoint: " & FormatNumber(StartPoint(0), 8) & ", " & FormatNumber(StartPoint(1), 8) & ", " & FormatNumber(StartPoint(2), 8))
@@ -542,21 +542,21 @@ Module modGandT
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeCircle
                     If FlatLines(i).IsClosed Then
                         FlatLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
-                        PrintLine(FileNum, "   Circle ID=" & ID2)
+                        PrintLine(FileNum, "   Circle ID=" & EdgeID)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Radius: " & FormatNumber(Radius, 8))
                     Else
                         GetArcData(FlatLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
 
-                        NormalVector(0) = 0
-                        NormalVector(1) = 0
+                        Origin(0) = 0
+                        Origin(1) = 0
 
                         ' GetArcData sets StartAngle to 0. The printed start angle is therefore
                         ' the bearing of the center-to-start vector from +X in the XY plane, in
-                        ' radians. Bearing reads only the X and Y entries of NormalVector.
-                        StartAngle = StartAngle + Bearing(NormalVector, MajorAxis)
+                        ' radians. Bearing reads only the X and Y entries of Origin.
+                        StartAngle = StartAngle + Bearing(Origin, MajorAxis)
 
-                        PrintLine(FileNum, "   Arc ID=" & ID2)
+                        PrintLine(FileNum, "   Arc ID=" & EdgeID)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Startpoint: " & FormatNumber(StartPoint(0), 8) & ", " & FormatNumber(StartPoint(1), 8) & ", " & FormatNumber(StartPoint(2), 8))
                         PrintLine(FileNum, "      " & "Endpoint: " & FormatNumber(EndPoint(0), 8) & ", " & FormatNumber(EndPoint(1), 8) & ", " & FormatNumber(EndPoint(2), 8))
@@ -569,9 +569,9 @@ Module modGandT
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse, SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve
 
                     If FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
-                        PrintLine(FileNum, "   Ellipse (stroked) ID=" & ID2)
+                        PrintLine(FileNum, "   Ellipse (stroked) ID=" & EdgeID)
                     ElseIf FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
-                        PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & ID2)
+                        PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & EdgeID)
                     End If
 
                     ' Points holds x, y, z triplets, so 301 entries fit 100 stroke points. Point j
@@ -581,7 +581,7 @@ Module modGandT
 
                     FlatLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
 
-                    PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & ID2)
+                    PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & EdgeID)
 
                     For j = 1 To StrokeCount
                         PrintLine(FileNum, "      " & FormatNumber(Points((j - 1) * 3), 8) & ", " & FormatNumber(Points((j - 1) * 3 + 1), 8) & ", " & FormatNumber(Points((j - 1) * 3 + 2), 8))
@@ -596,14 +596,14 @@ Module modGandT
 
         For i = 0 To BendLineIndex
 
-            ID2 = BendLines(i).ID
+            EdgeID = BendLines(i).ID
 
             Select Case BendLines(i).Geometry.Type
 
                 'Line
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeLine
                     BendLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
-                    PrintLine(FileNum, "   Line ID=" & ID2)
+                    PrintLine(FileNum, "   Line ID=" & EdgeID)
                     PrintLine(FileNum, "      " & "Startpoint: " & FormatNumber(StartPoint(0), 8) & ", " & FormatNumber(StartPoint(1), 8) & ", " & FormatNumber(StartPoint(2), 8))
                     PrintLine(FileNum, "      " & "Endpoint: " & FormatNumber(EndPoint(0), 8) & ", " & FormatNumber(EndPoint(1), 8) & ", " & FormatNumber(EndPoint(2), 8))
 
@@ -611,18 +611,18 @@ Module modGandT
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeCircle
                     If BendLines(i).IsClosed Then
                         BendLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
-                        PrintLine(FileNum, "   Circle ID=" & ID2)
+                        PrintLine(FileNum, "   Circle ID=" & EdgeID)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Radius: " & FormatNumber(Radius, 8))
                     Else
                         GetArcData(BendLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
 
-                        NormalVector(0) = 0
-                        NormalVector(1) = 0
+                        Origin(0) = 0
+                        Origin(1) = 0
 
-                        StartAngle = StartAngle + Bearing(NormalVector, MajorAxis)
+                        StartAngle = StartAngle + Bearing(Origin, MajorAxis)
 
-                        PrintLine(FileNum, "   Arc ID=" & ID2)
+                        PrintLine(FileNum, "   Arc ID=" & EdgeID)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Startpoint: " & FormatNumber(StartPoint(0), 8) & ", " & FormatNumber(StartPoint(1), 8) & ", " & FormatNumber(StartPoint(2), 8))
                         PrintLine(FileNum, "      " & "Endpoint: " & FormatNumber(EndPoint(0), 8) & ", " & FormatNumber(EndPoint(1), 8) & ", " & FormatNumber(EndPoint(2), 8))
@@ -635,14 +635,14 @@ Module modGandT
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse, SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve
 
                     If BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
-                        PrintLine(FileNum, "   Ellipse (stroked) ID=" & ID2)
+                        PrintLine(FileNum, "   Ellipse (stroked) ID=" & EdgeID)
                     ElseIf BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
-                        PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & ID2)
+                        PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & EdgeID)
                     End If
 
                     BendLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
 
-                    PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & ID2)
+                    PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & EdgeID)
 
                     For j = 1 To StrokeCount
                         PrintLine(FileNum, "      " & FormatNumber(Points((j - 1) * 3), 8) & ", " & FormatNumber(Points((j - 1) * 3 + 1), 8) & ", " & FormatNumber(Points((j - 1) * 3 + 2), 8))
