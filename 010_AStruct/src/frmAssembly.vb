@@ -29,24 +29,24 @@ Friend Class frmAssembly
     End Sub
 
     Private Sub ShowAssemblyStructure(ByRef Document As Object, ByRef AssemblyDepth As Short)
-        Dim NumberOfAssemblies As Object
+        Dim LinkedDocuments As Object
 
         Dim i As Short
-        NumberOfAssemblies = Document.LinkedDocuments
-        For i = 1 To NumberOfAssemblies.Count
+        LinkedDocuments = Document.LinkedDocuments
+        For i = 1 To LinkedDocuments.Count
             ' Depth number then three spaces per level, so depth 2 gives "2" and six spaces before
             ' the name.
-            lstAssembly.Items.Add(AssemblyDepth & Space(3 * AssemblyDepth) & NumberOfAssemblies(i).FullName)
-            If UCase(NumberOfAssemblies(i).fullname.substring(NumberOfAssemblies(i).fullname.length - 3, 3)) = "ASM" Then
+            lstAssembly.Items.Add(AssemblyDepth & Space(3 * AssemblyDepth) & LinkedDocuments(i).FullName)
+            If UCase(LinkedDocuments(i).fullname.substring(LinkedDocuments(i).fullname.length - 3, 3)) = "ASM" Then
                 Try 'Doesn't have it installed
                     ' Errors opening a sub-assembly are dropped, so its children are left out and
                     ' the listing goes on.
-                    ShowAssemblyStructure(NumberOfAssemblies(i), CShort(AssemblyDepth + 1))
+                    ShowAssemblyStructure(LinkedDocuments(i), CShort(AssemblyDepth + 1))
                 Catch ex As Exception
                 End Try
             End If
         Next
-        NumberOfAssemblies = Nothing
+        LinkedDocuments = Nothing
     End Sub
 
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
