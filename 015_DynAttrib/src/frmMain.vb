@@ -42,7 +42,7 @@ Friend Class frmMain
 		If Not objObject.IsAttributeSetPresent("UserDefined") Then
 			objAttrSet = objObject.AttributeSets.Add("UserDefined")
 			' add a string dynamic attribute
-			objAttrSet.Add("StringAttribute", CType(8, AttributeTypeConstants))
+			objAttrSet.Add("StringAttribute", AttributeTypeConstants.seStringANSI)
 			objAttrSet.StringAttribute = txtAttribute.Text
 		Else
 			' An existing set is assumed to already hold StringAttribute; it is only added when
