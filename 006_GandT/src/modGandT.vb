@@ -34,12 +34,12 @@ Module modGandT
         Dim StartpointVec(3) As Double
         Dim TempVec(3) As Double
         Dim ParamVec(2) As Double
-        Dim StartBox(3) As Double
+        Dim MidPoint(3) As Double
         Dim VectorX(3) As Double
         Dim VectorY(3) As Double
         Dim VectorZ(3) As Double
         Dim CrossProductLength As Double
-        Dim Dummy(1) As Double
+        Dim MidParam(1) As Double
 
 
         If arcEdge.Geometry.Type <> SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeCircle Then
@@ -71,10 +71,10 @@ Module modGandT
             arcEdge.GetParamExtents(ParamVec(0), ParamVec(1))
 
             ' GetPointAtParam takes its parameters as an array, so the middle parameter goes in
-            ' Dummy(0). The point halfway along the edge lands in StartBox.
-            Dummy(0) = (ParamVec(0) + ParamVec(1)) / 2
+            ' MidParam(0). The point halfway along the edge lands in MidPoint.
+            MidParam(0) = (ParamVec(0) + ParamVec(1)) / 2
 
-            arcEdge.GetPointAtParam(1, Dummy, StartBox)
+            arcEdge.GetPointAtParam(1, MidParam, MidPoint)
 
             'Vector from center point to end point
             VectorX(0) = EndpointVec(0) - CenterPoint(0)
@@ -82,9 +82,9 @@ Module modGandT
             VectorX(2) = EndpointVec(2) - CenterPoint(2)
 
             'Vector from center point to middle point
-            VectorY(0) = StartBox(0) - CenterPoint(0)
-            VectorY(1) = StartBox(1) - CenterPoint(1)
-            VectorY(2) = StartBox(2) - CenterPoint(2)
+            VectorY(0) = MidPoint(0) - CenterPoint(0)
+            VectorY(1) = MidPoint(1) - CenterPoint(1)
+            VectorY(2) = MidPoint(2) - CenterPoint(2)
 
             VectorCrossProduct(VectorX, VectorY, VectorZ)
 
@@ -161,7 +161,7 @@ Module modGandT
     ''' centre of its parameter range. The edge must have at least two faces.
     ''' </summary>
     Private Sub GetParallelFaceNormal(ByRef ArcEdge As Edge, ByRef NormalVector() As Double)
-        Dim Dummy(2) As Object
+        Dim EdgeFaces(2) As Object
         Dim dblPointBox(2) As Double
         Dim Normal1(3) As Double
         Dim Normal2(3) As Double
@@ -169,25 +169,25 @@ Module modGandT
         Dim AxisVector(3) As Double
         Dim ParamRange1(3) As Double
         Dim ParamRange2(3) As Double
-        Dim dumval As Integer
+        Dim NumFaces As Integer
 
         ArcEdge.Geometry.GetAxisVector(AxisVector)
-        ArcEdge.GetFaces(dumval, Dummy)
+        ArcEdge.GetFaces(NumFaces, EdgeFaces)
 
-        Dummy(0).GetParamRange(MinParam:=ParamRange1, MaxParam:=ParamRange2)
-
-        MidPoint(0) = (ParamRange1(0) + ParamRange2(0)) / 2
-        MidPoint(1) = (ParamRange1(1) + ParamRange2(1)) / 2
-
-        Dummy(0).GetNormal(NumParams:=1, Params:=MidPoint, Normals:=Normal1)
-
-
-        Dummy(1).GetParamRange(MinParam:=ParamRange1, MaxParam:=ParamRange2)
+        EdgeFaces(0).GetParamRange(MinParam:=ParamRange1, MaxParam:=ParamRange2)
 
         MidPoint(0) = (ParamRange1(0) + ParamRange2(0)) / 2
         MidPoint(1) = (ParamRange1(1) + ParamRange2(1)) / 2
 
-        Dummy(1).GetNormal(NumParams:=1, Params:=MidPoint, Normals:=Normal2)
+        EdgeFaces(0).GetNormal(NumParams:=1, Params:=MidPoint, Normals:=Normal1)
+
+
+        EdgeFaces(1).GetParamRange(MinParam:=ParamRange1, MaxParam:=ParamRange2)
+
+        MidPoint(0) = (ParamRange1(0) + ParamRange2(0)) / 2
+        MidPoint(1) = (ParamRange1(1) + ParamRange2(1)) / 2
+
+        EdgeFaces(1).GetNormal(NumParams:=1, Params:=MidPoint, Normals:=Normal2)
 
         ' Of the two faces, the one whose normal lies closer to the circle axis supplies the
         ' normal. The test uses the absolute dot product, so either sign counts. The direction
@@ -307,7 +307,7 @@ Module modGandT
         VectorLength = DistPointPoint2D(OriginPoint, DirPoint)
 
         'Get ratio between vector x component and vector length
-        VectorRatio = Math.Abs(DirPoint(0) - OriginPoint(0)) / CDbl(VectorLength)
+        VectorRatio = Math.Abs(DirPoint(0) - OriginPoint(0)) / VectorLength
 
         'Get angle value from ratio
         Bearing = Arccos(VectorRatio)
@@ -354,16 +354,16 @@ Module modGandT
 
         Dim SEEdge As SolidEdgeGeometry.Edge
         Dim SEEdges As SolidEdgeGeometry.Edges
-        Dim BendLines() As Object
         Dim FlatLines() As Object
+        Dim BendLines() As Object
         Dim FaceNum As Short
         Dim TopFace() As SolidEdgeGeometry.Face
         Dim FacePoint(2) As Double
         Dim FaceParamRange(2) As Double
-        Dim Edge1Index As Integer, Edge2Index As Short, i As Short
-        Dim ID2 As Integer
+        Dim NumFaces As Integer, OtherFaceIndex As Short, i As Short
+        Dim EdgeID As Integer
         Dim FlatLineIndex As Short, BendLineIndex As Short, j As Short, k As Short
-        Dim Dummy(2) As Object
+        Dim EdgeFaces(2) As Object
         Dim StartPoint(3) As Double        'Start point for line geometry returned by line GetEndPoints method
         Dim EndPoint(3) As Double          'End point for line geometry returned by line GetEndPoints method
         Dim CenterPoint(3) As Double       'Center point for cricle or ellipse geometry
@@ -375,7 +375,7 @@ Module modGandT
         Dim MajorAxis(3) As Double
         Dim StartAngle As Double
         Dim SweepAngle As Double
-        Dim NormalVector(2) As Double
+        Dim Origin(2) As Double
         Const BendTolerance As Double = 1 / 1000
         Dim LineStatus As Boolean
         Dim FileNum As Short
@@ -449,9 +449,9 @@ Module modGandT
 
         ' Both arrays get an upper bound of half the planar-edge count, which caps how many edges
         ' each can store.
-        ReDim FlatLines(SESMModel.Body.Edges(SolidEdgeConstants.FeatureTopologyQueryTypeConstants.igQueryPlane).Count / 2)
-
         ReDim BendLines(SESMModel.Body.Edges(SolidEdgeConstants.FeatureTopologyQueryTypeConstants.igQueryPlane).Count / 2)
+
+        ReDim FlatLines(SESMModel.Body.Edges(SolidEdgeConstants.FeatureTopologyQueryTypeConstants.igQueryPlane).Count / 2)
 
         'Find the bend lines
 
@@ -466,23 +466,23 @@ Module modGandT
 
                 SEEdge = SEEdges.Item(j)
 
-                SEEdge.GetFaces(Edge1Index, Dummy)
+                SEEdge.GetFaces(NumFaces, EdgeFaces)
 
                 ' An edge has two faces, and this picks the index of the one that is not the
                 ' current top face.
-                If Dummy(0) Is TopFace(i) Then
-                    Edge2Index = 1
+                If EdgeFaces(0) Is TopFace(i) Then
+                    OtherFaceIndex = 1
                 Else
-                    Edge2Index = 0
+                    OtherFaceIndex = 0
                 End If
 
-                Dummy(Edge2Index).GetParamRange(MinParam:=FacePoint, MaxParam:=FaceParamRange)
+                EdgeFaces(OtherFaceIndex).GetParamRange(MinParam:=FacePoint, MaxParam:=FaceParamRange)
 
-                Dummy(Edge2Index).GetNormal(NumParams:=1, Params:=FacePoint, Normals:=AxisVector)
+                EdgeFaces(OtherFaceIndex).GetNormal(NumParams:=1, Params:=FacePoint, Normals:=AxisVector)
 
                 ' The neighbour also faces +Z, so this edge splits two top faces and is kept in
-                ' FlatLines, which is written under "Bend line curves". Any other neighbour makes
-                ' it an outline edge, kept in BendLines and written under "Edge curves".
+                ' BendLines, which is written under "Bend line curves". Any other neighbour makes
+                ' it an outline edge, kept in FlatLines and written under "Edge curves".
                 If AxisVector(2) > 0.9 Then
 
                     LineStatus = False
@@ -492,7 +492,7 @@ Module modGandT
                     ' first check runs no iterations.
                     For k = 0 To BendLineIndex
 
-                        If SEEdge Is FlatLines(k) Then
+                        If SEEdge Is BendLines(k) Then
                             LineStatus = True
                             Exit For
                         End If
@@ -500,13 +500,13 @@ Module modGandT
 
                     If LineStatus = False Then
                         BendLineIndex = BendLineIndex + 1
-                        FlatLines(BendLineIndex) = SEEdge
+                        BendLines(BendLineIndex) = SEEdge
                     End If
 
                 Else
 
                     FlatLineIndex = FlatLineIndex + 1
-                    BendLines(FlatLineIndex) = SEEdge
+                    FlatLines(FlatLineIndex) = SEEdge
 
                 End If
 
@@ -525,14 +525,14 @@ Module modGandT
 
         For i = 0 To FlatLineIndex
 
-            ID2 = BendLines(i).ID
+            EdgeID = FlatLines(i).ID
 
-            Select Case BendLines(i).Geometry.Type
+            Select Case FlatLines(i).Geometry.Type
 
                 'Line
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeLine
-                    BendLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
-                    PrintLine(FileNum, "   Line ID=" & ID2)
+                    FlatLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
+                    PrintLine(FileNum, "   Line ID=" & EdgeID)
                     ' FormatNumber writes 8 decimals using the current regional separators and
                     ' digit grouping.
                     PrintLine(FileNum, "      " & "Startpoint: " & FormatNumber(StartPoint(0), 8) & ", " & FormatNumber(StartPoint(1), 8) & ", " & FormatNumber(StartPoint(2), 8))
@@ -540,23 +540,23 @@ Module modGandT
 
                     'Circle
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeCircle
-                    If BendLines(i).IsClosed Then
-                        BendLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
-                        PrintLine(FileNum, "   Circle ID=" & ID2)
+                    If FlatLines(i).IsClosed Then
+                        FlatLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
+                        PrintLine(FileNum, "   Circle ID=" & EdgeID)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Radius: " & FormatNumber(Radius, 8))
                     Else
-                        GetArcData(BendLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
+                        GetArcData(FlatLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
 
-                        NormalVector(0) = 0
-                        NormalVector(1) = 0
+                        Origin(0) = 0
+                        Origin(1) = 0
 
                         ' GetArcData sets StartAngle to 0. The printed start angle is therefore
                         ' the bearing of the center-to-start vector from +X in the XY plane, in
-                        ' radians. Bearing reads only the X and Y entries of NormalVector.
-                        StartAngle = StartAngle + Bearing(NormalVector, MajorAxis)
+                        ' radians. Bearing reads only the X and Y entries of Origin.
+                        StartAngle = StartAngle + Bearing(Origin, MajorAxis)
 
-                        PrintLine(FileNum, "   Arc ID=" & ID2)
+                        PrintLine(FileNum, "   Arc ID=" & EdgeID)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Startpoint: " & FormatNumber(StartPoint(0), 8) & ", " & FormatNumber(StartPoint(1), 8) & ", " & FormatNumber(StartPoint(2), 8))
                         PrintLine(FileNum, "      " & "Endpoint: " & FormatNumber(EndPoint(0), 8) & ", " & FormatNumber(EndPoint(1), 8) & ", " & FormatNumber(EndPoint(2), 8))
@@ -568,22 +568,20 @@ Module modGandT
                     'Ellipse or bspline
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse, SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve
 
-                    If BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
-                        PrintLine(FileNum, "   Ellipse (stroked) ID=" & ID2)
-                    ElseIf BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
-                        PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & ID2)
+                    If FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
+                        PrintLine(FileNum, "   Ellipse (stroked) ID=" & EdgeID)
+                    ElseIf FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
+                        PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & EdgeID)
                     End If
-
-                    SEEdge = BendLines(i)
 
                     ' Points holds x, y, z triplets, so 301 entries fit 100 stroke points. Point j
                     ' starts at index 3 * (j - 1).
                     ReDim Points(300)
                     ReDim Params(300)
 
-                    BendLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
+                    FlatLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
 
-                    PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & ID2)
+                    PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & EdgeID)
 
                     For j = 1 To StrokeCount
                         PrintLine(FileNum, "      " & FormatNumber(Points((j - 1) * 3), 8) & ", " & FormatNumber(Points((j - 1) * 3 + 1), 8) & ", " & FormatNumber(Points((j - 1) * 3 + 2), 8))
@@ -598,33 +596,33 @@ Module modGandT
 
         For i = 0 To BendLineIndex
 
-            ID2 = FlatLines(i).ID
+            EdgeID = BendLines(i).ID
 
-            Select Case FlatLines(i).Geometry.Type
+            Select Case BendLines(i).Geometry.Type
 
                 'Line
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeLine
-                    FlatLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
-                    PrintLine(FileNum, "   Line ID=" & ID2)
+                    BendLines(i).GetEndPoints(StartPoint:=StartPoint, EndPoint:=EndPoint)
+                    PrintLine(FileNum, "   Line ID=" & EdgeID)
                     PrintLine(FileNum, "      " & "Startpoint: " & FormatNumber(StartPoint(0), 8) & ", " & FormatNumber(StartPoint(1), 8) & ", " & FormatNumber(StartPoint(2), 8))
                     PrintLine(FileNum, "      " & "Endpoint: " & FormatNumber(EndPoint(0), 8) & ", " & FormatNumber(EndPoint(1), 8) & ", " & FormatNumber(EndPoint(2), 8))
 
                     'Circle
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeCircle
-                    If FlatLines(i).IsClosed Then
-                        FlatLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
-                        PrintLine(FileNum, "   Circle ID=" & ID2)
+                    If BendLines(i).IsClosed Then
+                        BendLines(i).Geometry.GetCircleData(CenterPoint:=CenterPoint, AxisVector:=AxisVector, Radius:=Radius)
+                        PrintLine(FileNum, "   Circle ID=" & EdgeID)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Radius: " & FormatNumber(Radius, 8))
                     Else
-                        GetArcData(FlatLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
+                        GetArcData(BendLines(i), True, CenterPoint, AxisVector, StartPoint, EndPoint, StartAngle, SweepAngle, MajorAxis, Radius)
 
-                        NormalVector(0) = 0
-                        NormalVector(1) = 0
+                        Origin(0) = 0
+                        Origin(1) = 0
 
-                        StartAngle = StartAngle + Bearing(NormalVector, MajorAxis)
+                        StartAngle = StartAngle + Bearing(Origin, MajorAxis)
 
-                        PrintLine(FileNum, "   Arc ID=" & ID2)
+                        PrintLine(FileNum, "   Arc ID=" & EdgeID)
                         PrintLine(FileNum, "      " & "Centerpoint: " & FormatNumber(CenterPoint(0), 8) & ", " & FormatNumber(CenterPoint(1), 8) & ", " & FormatNumber(CenterPoint(2), 8))
                         PrintLine(FileNum, "      " & "Startpoint: " & FormatNumber(StartPoint(0), 8) & ", " & FormatNumber(StartPoint(1), 8) & ", " & FormatNumber(StartPoint(2), 8))
                         PrintLine(FileNum, "      " & "Endpoint: " & FormatNumber(EndPoint(0), 8) & ", " & FormatNumber(EndPoint(1), 8) & ", " & FormatNumber(EndPoint(2), 8))
@@ -636,15 +634,15 @@ Module modGandT
                     'Ellipse or bspline
                 Case SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse, SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve
 
-                    If FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
-                        PrintLine(FileNum, "   Ellipse (stroked) ID=" & ID2)
-                    ElseIf FlatLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
-                        PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & ID2)
+                    If BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeEllipse Then
+                        PrintLine(FileNum, "   Ellipse (stroked) ID=" & EdgeID)
+                    ElseIf BendLines(i).Geometry.Type = SolidEdgeConstants.GNTTypePropertyConstants.GNTTypeBsplineCurve Then
+                        PrintLine(FileNum, "   BSplineCurve (stroked) ID=" & EdgeID)
                     End If
 
-                    FlatLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
+                    BendLines(i).GetStrokeData(Tolerance:=BendTolerance, StrokeCount:=StrokeCount, Points:=Points, Params:=Params)
 
-                    PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & ID2)
+                    PrintLine(FileNum, "      " & "Points: " & StrokeCount & " ID=" & EdgeID)
 
                     For j = 1 To StrokeCount
                         PrintLine(FileNum, "      " & FormatNumber(Points((j - 1) * 3), 8) & ", " & FormatNumber(Points((j - 1) * 3 + 1), 8) & ", " & FormatNumber(Points((j - 1) * 3 + 2), 8))
