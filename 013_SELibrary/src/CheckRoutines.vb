@@ -11,10 +11,10 @@ Module CheckRoutines
 		
 		On Error Resume Next
 
-		intErrNo = 0
+		intErrNo = ER_NOERROR
 		
 		If strName.Length = 0 Then
-			intErrNo = 14
+			intErrNo = ER_BADFILENAME
 			CheckFileName = intErrNo
 			Exit Function
 		End If
@@ -22,7 +22,7 @@ Module CheckRoutines
 		Dim i As Short
 		For i = 1 To "/\:*?<>|".Length
 			If strName.IndexOf("/\:*?<>|".Substring(i - 1, 1)) > -1 Then
-				intErrNo = 14
+				intErrNo = ER_BADFILENAME
 				CheckFileName = intErrNo
 				Exit Function
 			End If
@@ -88,11 +88,11 @@ Module CheckRoutines
 		FileClose(1)
 		
 		If bNewPart = 0 Or bPartType = 0 Or bPartClass = 0 Or bPartDrawing = 0 Or bPartTemplate = 0 Or bHeading = 0 Or bData = 0 Or bEndPart = 0 Then
-			CheckValidDat = 16
+			CheckValidDat = ER_INVALIDDAT
 		End If
 		
 		If Err.Number <> 0 Then
-			CheckValidDat = 15
+			CheckValidDat = ER_VALIDFAIL
 		End If
 		
 	End Function
@@ -101,7 +101,7 @@ Module CheckRoutines
 		
         On Error Resume Next
 
-		CheckDatFile = 0
+		CheckDatFile = ER_NOERROR
 		
         strDataFile = strAppPath
 		If Not strDataFile.Substring(strDataFile.Length - 1, 1) = "\" Then
@@ -121,7 +121,7 @@ Module CheckRoutines
 		
 		
 		If Dir(strDataFile).Length = 0 Then
-			CheckDatFile = 5
+			CheckDatFile = ER_FILENOTFOUND
 		End If
 		
 	End Function
@@ -134,7 +134,7 @@ Module CheckRoutines
 
 		strTemp = ""
 				
-		CheckForFile = 0
+		CheckForFile = ER_NOERROR
 		
 		' Collects the name after the last backslash in reverse, e.g. "C:\lib\ab.dat" gives
 		' "tad.ba"; order does not affect the character check.
@@ -146,8 +146,8 @@ Module CheckRoutines
 			End If
 		Next i
 		
-		If CheckFileName(strTemp) = 14 Then
-			CheckForFile = 5
+		If CheckFileName(strTemp) = ER_BADFILENAME Then
+			CheckForFile = ER_FILENOTFOUND
 			Exit Function
 		End If
 		
@@ -155,12 +155,12 @@ Module CheckRoutines
 		' * Check for the existence of the file
 		' *****************************************************************************
 		If Dir(strFileName).Length = 0 Then
-			CheckForFile = 5
+			CheckForFile = ER_FILENOTFOUND
 			Exit Function
 		End If
 		
 		' 12 means the name is valid and the file exists.
-		CheckForFile = 12
+		CheckForFile = ER_FILEFOUND
 		
 	End Function
 End Module

@@ -211,9 +211,9 @@ ErrorHandler:
                         ' compares against SEData(intParts).Type.
                         nTypeID = intParts + 1
                         nStatus = GetNextTypeID(nTypeID)
-                        ' GetNextTypeID returns 1 (ER_FATALERROR) on failure; raising sends
+                        ' GetNextTypeID returns ER_FATALERROR on failure; raising sends
                         ' control to the handler below.
-                        If nStatus = 1 Then Err.Raise(ER_FATALERROR)
+                        If nStatus = ER_FATALERROR Then Err.Raise(ER_FATALERROR)
                         SEData(intParts).TypeID = nTypeID
 
                     ElseIf strTest.IndexOf("PART_CLASS=") > -1 Then

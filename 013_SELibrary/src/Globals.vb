@@ -103,9 +103,6 @@ Module Globals
     'open the program without asking the user to verify
     'no errors found
     Public Const ER_NOERROR As Short = 0         'routine completed successfully
-    ''' <summary>
-    ''' GetData compares GetNextTypeID's result with the literal 1, so this value must stay 1.
-    ''' </summary>
     Public Const ER_FATALERROR As Short = 1      'error occured in routine
     Public Const ER_NEWPARTFAIL As Short = 2     'newpart creation failed
     Public Const ER_MINORERROR As Short = 3      'treat as success but deal withh error locally

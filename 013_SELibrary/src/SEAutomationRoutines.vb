@@ -46,7 +46,7 @@ Module SEAutomationRoutines
         'this function will connect to an active session of Solid Edge
 
         On Error Resume Next
-        SEConnect = 0
+        SEConnect = ER_NOERROR
 
         ' GetObject with no path attaches only to an already running Solid Edge and does not start
         ' one; failure returns 1.
@@ -58,14 +58,14 @@ Module SEAutomationRoutines
         AddOrRemoveEventHandlers(True)
 
         If Err.Number Then
-            SEConnect = 1
+            SEConnect = ER_FATALERROR
             Exit Function
 
         End If
 
         ' Return 17 means Solid Edge is running but not in an assembly environment.
         If UCase(objApp.ActiveEnvironment) <> "ASSEMBLY" And UCase(objApp.ActiveEnvironment) <> "DMASSEMBLY" Then
-            SEConnect = 17
+            SEConnect = ER_NOASSEMBLY
 
         Else
 
@@ -108,23 +108,23 @@ Module SEAutomationRoutines
         Dim objVar As Object
 
         On Error Resume Next
-        SEBuildPart = 0
+        SEBuildPart = ER_NOERROR
 
         strFilename = strGlobalPath & SECurrent.ParentName
         strString = strGlobalPath & SECurrent.ChildName
 
         ' CheckForFile result 5 means the template part is missing; result 12 on the child file
         ' stops with 7 and no message.
-        If CheckForFile(strFilename) = 5 Then
+        If CheckForFile(strFilename) = ER_FILENOTFOUND Then
             MsgBox("The file: '" & strFilename & "' was not found. The file is require to continue.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            SEBuildPart = 6
+            SEBuildPart = ER_NOSOURCEFILE
             Err.Clear()
             GoTo EndRoutine
 
         End If
 
-        If CheckForFile(strString) = 12 Then
-            SEBuildPart = 7
+        If CheckForFile(strString) = ER_FILEFOUND Then
+            SEBuildPart = ER_FILEEXISTS
             Err.Clear()
             GoTo EndRoutine
 
@@ -138,7 +138,7 @@ Module SEAutomationRoutines
 
         If Err.Number Then
             MsgBox("The file: '" & strString & "' could not be created. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            SEBuildPart = 8
+            SEBuildPart = ER_COPYFAIL
             Err.Clear()
             GoTo EndRoutine
 
@@ -149,7 +149,7 @@ Module SEAutomationRoutines
 
         If Err.Number Then
             MsgBox("The file: '" & strFilename & "' could not be opened in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            SEBuildPart = 9
+            SEBuildPart = ER_NOOPEN
             Err.Clear()
             GoTo EndRoutine
 
@@ -309,7 +309,7 @@ EndRoutine:
             For Each objTmp In objOccurrence.OccurrenceDocument.Occurrences
                 intResult = GetPartObject(objTmp, strExisting, strNew)
                 ' A replacement (18) or an error (1) inside the subassembly ends the search with its result.
-                If intResult <> 0 Then
+                If intResult <> ER_NOERROR Then
                     GetPartObject = intResult
                     Exit For
                 End If
@@ -320,7 +320,7 @@ EndRoutine:
             ' Returns 18 when this occurrence was replaced, 1 on any error and 0 otherwise.
             If objOccurrence.Name = strExisting Then
                 objOccurrence.Replace(strNew, False)
-                GetPartObject = 18
+                GetPartObject = ER_REPLACED
                 GoTo EndError
 
             End If
@@ -329,7 +329,7 @@ EndRoutine:
 
 EndError:
         If Err.Number Then
-            GetPartObject = 1
+            GetPartObject = ER_FATALERROR
 
         End If
     End Function
@@ -341,7 +341,7 @@ EndError:
         Dim objOcc As Object
 
         On Error Resume Next
-        ReplacePart = 0
+        ReplacePart = ER_NOERROR
 
         Dim objSelectSet As Object
         objSelectSet = objApp.ActiveDocument.SelectSet
@@ -350,7 +350,7 @@ EndError:
 
         If objSelectSet.Count <> 1 Then
             MsgBox("Please select a part to be replaced first.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            ReplacePart = 1
+            ReplacePart = ER_FATALERROR
             Exit Function
 
         End If
@@ -365,12 +365,12 @@ EndError:
 
         For Each objOcc In objDocument.Occurrences
             i = GetPartObject(objOcc, strTempExisting, strTempNew)
-            If i = 18 Then
+            If i = ER_REPLACED Then
                 Exit For
 
-            ElseIf i = 1 Then
+            ElseIf i = ER_FATALERROR Then
                 MsgBox("The file: '" & strTempNew & " could not be replaced. Process aborting.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-                ReplacePart = 1
+                ReplacePart = ER_FATALERROR
                 Exit For
 
             End If
@@ -378,7 +378,7 @@ EndError:
         Next objOcc
 
         If Err.Number Then
-            ReplacePart = 1
+            ReplacePart = ER_FATALERROR
 
         End If
     End Function

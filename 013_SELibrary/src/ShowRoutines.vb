@@ -18,7 +18,7 @@ Module ShowRoutines
         Dim tabMyTabs(1) As TabPage
 
         'Clear the error variable
-        intError = 0
+        intError = ER_NOERROR
 
         'Determine the number of tabs
         intNumTabs = frmSELibrary.tabData.TabPages.Count
@@ -103,7 +103,7 @@ Module ShowRoutines
         intCurrentTab = intFirstTab + frmSELibrary.tabData.SelectedIndex
 
         'Get the class filenames
-        If LoadClassList() = 1 Then
+        If LoadClassList() = ER_FATALERROR Then
             ' A result of 1 leaves the message label unchanged.
             Exit Sub
         End If
@@ -121,7 +121,7 @@ Module ShowRoutines
         Dim intError As Short
 
         'Clear the error variable
-        intError = 0
+        intError = ER_NOERROR
 
         'Set the filename to open
         If frmSELibrary.btnViewer.Text = "Show Part" Then
@@ -133,8 +133,8 @@ Module ShowRoutines
         End If
 
         ' A result of 5 means the file is missing, so the viewer is hidden and 5 is returned.
-        If CheckForFile(strFileName) = 5 Then
-            intError = 5
+        If CheckForFile(strFileName) = ER_FILENOTFOUND Then
+            intError = ER_FILENOTFOUND
             frmSELibrary.vwrFile.Visible = False
             frmSELibrary.lblNoGraphic.Text = "Drawing Not Found"
             frmSELibrary.lblNoGraphic.Visible = True

@@ -15,13 +15,13 @@ Friend Class frmSELibrary
         Dim intReturn As Short
 
         ' A return of 1 means the INI file could not be read, and End exits without closing forms.
-        If GetRoutines.GetGlobalPath() = 1 Then
+        If GetRoutines.GetGlobalPath() = ER_FATALERROR Then
             MsgBox("An error was encountered reading the INI file: 'Se-Library.dat'.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             End
         End If
 
         ' A return of 5 makes the user locate the data file.
-        If CheckRoutines.CheckDatFile() = 5 Then
+        If CheckRoutines.CheckDatFile() = ER_FILENOTFOUND Then
             Me.OpenFileDialog1.Filter = "dat files (*.dat)|*.dat|All files (*.*)|*.*"
             Me.OpenFileDialog1.InitialDirectory = strGlobalPath
             Me.OpenFileDialog1.FileName = ""
@@ -45,16 +45,16 @@ Friend Class frmSELibrary
         ' 15 means the file could not be checked and 16 means it is not a data file. Both end the
         ' program.
         intReturn = CheckValidDat(strDataFile)
-        If intReturn = 15 Then
+        If intReturn = ER_VALIDFAIL Then
             MsgBox("The file: '" & strDataFile & " could not be validated.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             End
-        ElseIf intReturn = 16 Then
+        ElseIf intReturn = ER_INVALIDDAT Then
             MsgBox("The file: '" & strDataFile & " is not a valid data file.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             End
         End If
 
         ' The data must load before SetupDialog and AddData fill the form.
-        If GetRoutines.GetData() <> 0 Then
+        If GetRoutines.GetData() <> ER_NOERROR Then
             ' It would be a programming error if this happens.
             MsgBox("An unexpected error was encountered reading the data file: 'Se-Library.dat'. Un-install and re-install this utility. Exiting Program.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             End
@@ -115,7 +115,7 @@ Friend Class frmSELibrary
         ' (index 1) selects type 4.
         intCurrentTab = intFirstTab + Me.tabData.SelectedIndex()
 
-        If LoadClassList() = 1 Then
+        If LoadClassList() = ER_FATALERROR Then
         End If
         lblMessage.Text = ""
 
@@ -142,7 +142,7 @@ Friend Class frmSELibrary
             End If
         Next el
         LoadGrid(intCurrentPartID)
-        If ShowGraphic(intCurrentPartID) = 1 Then
+        If ShowGraphic(intCurrentPartID) = ER_FATALERROR Then
         End If
 
         lblMessage.Text = ""
@@ -161,12 +161,12 @@ Friend Class frmSELibrary
         ' SetupDialog. Changing either string breaks the toggle.
         If btnViewer.Text = "Show Part" Then
             btnViewer.Text = "Show Drawing"
-            If ShowGraphic(intCurrentPartID) = 5 Then
+            If ShowGraphic(intCurrentPartID) = ER_FILENOTFOUND Then
                 Exit Sub
             End If
         Else
             btnViewer.Text = "Show Part"
-            If ShowGraphic(intCurrentPartID) = 5 Then
+            If ShowGraphic(intCurrentPartID) = ER_FILENOTFOUND Then
             End If
         End If
     End Sub
@@ -242,7 +242,7 @@ Friend Class frmSELibrary
 
         On Error Resume Next
         strReadMeFile = strGlobalPath & "\readme.txt"
-        If CheckForFile(strReadMeFile) = 5 Then
+        If CheckForFile(strReadMeFile) = ER_FILENOTFOUND Then
             MsgBox("The file: '" & strReadMeFile & "' was not found.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Exit Sub
         End If
@@ -271,10 +271,10 @@ Friend Class frmSELibrary
         strDataFile = Me.OpenFileDialog1.FileName.Replace("/", "\")
 
         intReturn = CheckValidDat(strDataFile)
-        If intReturn = 15 Then
+        If intReturn = ER_VALIDFAIL Then
             MsgBox("The file: '" & strDataFile & " could not be validated.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             End
-        ElseIf intReturn = 16 Then
+        ElseIf intReturn = ER_INVALIDDAT Then
             MsgBox("The file: '" & strDataFile & " is not a valid data file.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             End
         End If
@@ -291,7 +291,7 @@ Friend Class frmSELibrary
             End If
         Next intPos
 
-        If GetRoutines.GetData() <> 0 Then
+        If GetRoutines.GetData() <> ER_NOERROR Then
             ' It would be a programming error if this happens.
             MsgBox("An unexpected error was encountered reading the data file: 'Se-Library.dat'. Un-install and re-install this utility. Exiting Program.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             End
@@ -331,13 +331,13 @@ Friend Class frmSELibrary
 
         ' SEConnect returns 17 when Solid Edge is not in the Assembly environment and 1 when no
         ' assembly is available.
-        If intReturn = 17 Then
+        If intReturn = ER_NOASSEMBLY Then
             MsgBox("This library must be run from the Assembly environment.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
 
-        If intReturn = 1 Then
+        If intReturn = ER_FATALERROR Then
             MsgBox("Solid Edge Assembly must be running and an assembly loaded. Please start Solid Edge and load an assembly.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Cursor.Current = Cursors.Default
             Exit Sub
@@ -345,7 +345,7 @@ Friend Class frmSELibrary
 
         GetSEVersion()
 
-        If intVersion < "102" Then
+        If intVersion < NEED_VERSION Then
             MsgBox("This part library requires at least Solid Edge version 102.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Exit Sub
         End If
@@ -359,7 +359,7 @@ Friend Class frmSELibrary
 
         lblMessage.Text = ""
 
-        If intReturn = 0 Or intReturn = 7 Then 'This code states it was either built and the scratch file is started or it already was built
+        If intReturn = ER_NOERROR Or intReturn = ER_FILEEXISTS Then 'This code states it was either built and the scratch file is started or it already was built
             strPartPath = strGlobalPath & SECurrent.ChildName
 
             objDoc = objApp.ActiveDocument
@@ -399,7 +399,7 @@ Friend Class frmSELibrary
         objApp = Nothing
         objPlaced = Nothing
         objParts = Nothing
-        If intReturn = 0 Or intReturn = 7 Then lblMessage.Text = "Part placed."
+        If intReturn = ER_NOERROR Or intReturn = ER_FILEEXISTS Then lblMessage.Text = "Part placed."
         Cursor.Current = Cursors.Default
         Sleep(1000)
     End Sub
@@ -414,13 +414,13 @@ Friend Class frmSELibrary
 
         intReturn = SEConnect()
 
-        If intReturn = 17 Then
+        If intReturn = ER_NOASSEMBLY Then
             MsgBox("This library must be run from the Assembly environment.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
 
-        If intReturn = 1 Then
+        If intReturn = ER_FATALERROR Then
             MsgBox("Solid Edge Assembly must be running and an assembly loaded. Please start Solid Edge and load an assembly.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Cursor.Current = Cursors.Default
             Exit Sub
@@ -428,7 +428,7 @@ Friend Class frmSELibrary
 
         GetSEVersion()
 
-        If intVersion < "102" Then
+        If intVersion < NEED_VERSION Then
             MsgBox("This part library requires at least Solid Edge version 102.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Exit Sub
         End If
@@ -442,8 +442,8 @@ Friend Class frmSELibrary
 
         lblMessage.Text = ""
 
-        If intReturn = 0 Or intReturn = 7 Then
-            If ReplacePart() = 0 Then
+        If intReturn = ER_NOERROR Or intReturn = ER_FILEEXISTS Then
+            If ReplacePart() = ER_NOERROR Then
                 lblMessage.Text = "Part replaced"
             End If
         End If
