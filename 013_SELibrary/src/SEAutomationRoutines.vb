@@ -356,7 +356,7 @@ EndError:
         End If
 
         objSelectSet.RemoveAll()
-        objApp.StartCommand(CType(32876, SolidEdgeFramework.SolidEdgeCommandConstants))
+        objApp.StartCommand(SolidEdgeCommandConstants.seRefreshViewCommand)
 
         'find part, then replace
         strTempNew = strGlobalPath & SECurrent.ChildName

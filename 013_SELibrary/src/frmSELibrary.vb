@@ -383,7 +383,7 @@ Friend Class frmSELibrary
 
                 ' Starts an interactive Solid Edge command so the user places the part. Under On
                 ' Error Resume Next a failure shows only in Err, hence the check below.
-                objApp.StartCommand(CType(32791, SolidEdgeFramework.SolidEdgeCommandConstants))
+                objApp.StartCommand(SolidEdgeFramework.SolidEdgeCommandConstants.seAssemblyPlacePartCommand)
                 Sleep(1000)
                 If Err.Number() <> 0 Then
                     MsgBox("The file: '" & strPartPath & "' could not be added. Please add the part manually.", MsgBoxStyle.Critical Or MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
