@@ -85,7 +85,7 @@ Module CheckRoutines
 			End If
 		Loop 
 		
-		FileClose(1)
+		FileClose(LO_OPEN)
 		
 		If bNewPart = 0 Or bPartType = 0 Or bPartClass = 0 Or bPartDrawing = 0 Or bPartTemplate = 0 Or bHeading = 0 Or bData = 0 Or bEndPart = 0 Then
 			CheckValidDat = ER_INVALIDDAT

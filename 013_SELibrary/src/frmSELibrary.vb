@@ -36,7 +36,7 @@ Friend Class frmSELibrary
                     strGlobalPath = strDataFile.Substring(0, strDataFile.Length() - 1 - intPos)
                     FileOpen(1, strINIFile, OpenMode.Output)
                     PrintLine(1, strGlobalPath)
-                    FileClose(1)
+                    FileClose(LO_OPEN)
                     Exit For
                 End If
             Next intPos
