@@ -139,10 +139,10 @@ Module CheckRoutines
 		' Collects the name after the last backslash in reverse, e.g. "C:\lib\ab.dat" gives
 		' "tad.ba"; order does not affect the character check.
 		For i = strFileName.Length - 1 To 0 Step - 1
-			If strFileName.Substring(CInt(i), 1) = "\" Then
+			If strFileName.Substring(i, 1) = "\" Then
 				Exit For
 			Else
-				strTemp = strTemp + strFileName.Substring(CInt(i), 1)
+				strTemp = strTemp + strFileName.Substring(i, 1)
 			End If
 		Next i
 		

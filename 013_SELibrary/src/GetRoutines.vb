@@ -116,7 +116,7 @@ Module GetRoutines
         ' starts type 1.
         If intCurrent = 1 Then
             intLastTypeID = intCurrent
-            intTotalTabs = (intLastTypeID)
+            intTotalTabs = intLastTypeID
             Exit Function
         End If
 
@@ -291,7 +291,7 @@ ErrorHandler:
                             End
                         Else
 
-                            nStatus = ArrayCount((strTest), ",")
+                            nStatus = ArrayCount(strTest, ",")
 
                             ' HEADING= must come before the DATA= lines of a part, since each row
                             ' is checked against the count it sets.

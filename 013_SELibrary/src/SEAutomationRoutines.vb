@@ -199,7 +199,7 @@ Module SEAutomationRoutines
         ' Index 0 of SECurrent.Variables and Sizes is not used, and the last entry is not applied.
         For k = 1 To UBound(SECurrent.Variables) - 1
             strResult = ConvertValues(SECurrent.Sizes(k))
-            dblResult = (CDbl(strResult))
+            dblResult = CDbl(strResult)
 
             ' A zero or negative size is reported and skipped, leaving the template value for that
             ' variable.
@@ -432,10 +432,10 @@ EndError:
 
             dblResult = intPoint + (intNumerator / intDiv)
             ' Up to seven decimals are kept and trailing zeros dropped.
-            ConvertValues = CStr(Format(dblResult, "0.#######"))
+            ConvertValues = Format(dblResult, "0.#######")
 
         Else
-            ConvertValues = CStr(Format((Val(strData))))
+            ConvertValues = Format(Val(strData))
 
         End If
 
