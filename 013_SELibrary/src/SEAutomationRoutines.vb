@@ -19,23 +19,23 @@ Module SEAutomationRoutines
         'values 16 and higher are supported in this library
 
         'variables used
-        Dim strString As String
+        Dim strVersion As String
 
         On Error Resume Next
 
-        strString = objApp.Version
+        strVersion = objApp.Version
 
         ' The major version is taken from the digits before the first dot, for example "19.00.1"
         ' gives 19 and "110.00" gives 110.
-        If strString.Substring(2, 1) = "." Then
-            intVersion = CShort(strString.Substring(0, 2))
+        If strVersion.Substring(2, 1) = "." Then
+            intVersion = CShort(strVersion.Substring(0, 2))
 
         End If
 
         ' Both checks run, so a three-digit major version overwrites nothing from the first check
         ' because its third character is not a dot.
-        If strString.Substring(3, 1) = "." Then
-            intVersion = CShort(strString.Substring(0, 3))
+        If strVersion.Substring(3, 1) = "." Then
+            intVersion = CShort(strVersion.Substring(0, 3))
 
         End If
 
@@ -98,7 +98,7 @@ Module SEAutomationRoutines
         'variables used
         Dim k As Short
         Dim strResult As String
-        Dim strString As String
+        Dim strChildFile As String
         Dim strFilename As String
         Dim dblResult As Double
 
@@ -111,7 +111,7 @@ Module SEAutomationRoutines
         SEBuildPart = ER_NOERROR
 
         strFilename = strGlobalPath & SECurrent.ParentName
-        strString = strGlobalPath & SECurrent.ChildName
+        strChildFile = strGlobalPath & SECurrent.ChildName
 
         ' CheckForFile result 5 means the template part is missing; result 12 on the child file
         ' stops with 7 and no message.
@@ -123,7 +123,7 @@ Module SEAutomationRoutines
 
         End If
 
-        If CheckForFile(strString) = ER_FILEFOUND Then
+        If CheckForFile(strChildFile) = ER_FILEFOUND Then
             SEBuildPart = ER_FILEEXISTS
             Err.Clear()
             GoTo EndRoutine
@@ -133,18 +133,18 @@ Module SEAutomationRoutines
         frmSELibrary.lblMessage.Text = "Creating the new part, please wait..."
         ' The template is copied and only the copy is opened, so the template file itself is never
         ' edited.
-        FileCopy(strFilename, strString)
+        FileCopy(strFilename, strChildFile)
         System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
-            MsgBox("The file: '" & strString & "' could not be created. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+            MsgBox("The file: '" & strChildFile & "' could not be created. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             SEBuildPart = ER_COPYFAIL
             Err.Clear()
             GoTo EndRoutine
 
         End If
 
-        objDoc = objApp.Documents.Open(strString)
+        objDoc = objApp.Documents.Open(strChildFile)
         System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
@@ -172,7 +172,7 @@ Module SEAutomationRoutines
 
         If objVariables.Count + 1 < UBound(SECurrent.Variables) Then
             ' The message offers only OK (it answers no question), so however it is closed the process ends.
-            If MsgBox("The file: '" & strString & "' has less variables than required. The part will not recompute properly. Please update the base part with the correct variables. Process ending.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager") <> MsgBoxResult.No Then
+            If MsgBox("The file: '" & strChildFile & "' has less variables than required. The part will not recompute properly. Please update the base part with the correct variables. Process ending.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager") <> MsgBoxResult.No Then
                 objApp.DelayCompute = False
                 objApp.ActiveDocument.Models(1).Recompute()
                 objApp.ActiveDocument.Close()
@@ -180,7 +180,7 @@ Module SEAutomationRoutines
                 objApp.ActiveDocument.Save()
                 SEBuildPart = ER_NOUPDATE
                 If Err.Number Then
-                    MsgBox("The file: '" & strString & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+                    MsgBox("The file: '" & strChildFile & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
                     SEBuildPart = ER_NOUPDATE
                     Err.Clear()
                     'At this point, the model will need to be deleted from the file system.
@@ -204,7 +204,7 @@ Module SEAutomationRoutines
             ' A zero or negative size is reported and skipped, leaving the template value for that
             ' variable.
             If dblResult <= 0 Then
-                MsgBox("The file: '" & strString & vbLf & "' has a dimension of " & Str(dblResult) & " can't be used. The model will not be dimensionally correct.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+                MsgBox("The file: '" & strChildFile & vbLf & "' has a dimension of " & Str(dblResult) & " can't be used. The model will not be dimensionally correct.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Else
                 objVar = objVariables.Query(SECurrent.Variables(k))
                 objVar.Item(1).Value = objApp.ActiveDocument.UnitsOfMeasure.ParseUnit(1, dblResult)
@@ -223,7 +223,7 @@ Module SEAutomationRoutines
         System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
-            MsgBox("The file: '" & strString & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+            MsgBox("The file: '" & strChildFile & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             SEBuildPart = ER_NOUPDATE
             Err.Clear()
             objApp.ActiveDocument.Close()
@@ -248,7 +248,7 @@ Module SEAutomationRoutines
         System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
-            MsgBox("The file: '" & strString & "' could not be updated with default properties, add manually.", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+            MsgBox("The file: '" & strChildFile & "' could not be updated with default properties, add manually.", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             SEBuildPart = ER_NOUPDATE
             Err.Clear()
 
@@ -385,10 +385,10 @@ EndError:
     Function ConvertValues(ByRef strData As String) As String
         ''this function will convert values from the fraction and decimal format
         'variables used
-        Dim intPoint As Double
+        Dim dblWhole As Double
         Dim intNumerator As Short
         Dim intDiv As Short
-        Dim intString As Short
+        Dim intSpace As Short
         Dim intSlash As Short
         Dim dblResult As Double
 
@@ -399,19 +399,19 @@ EndError:
         ' A space marks a whole number before a fraction and a slash marks the fraction, for
         ' example "1 3/4" gives 1 + 3/4 = 1.75 and "3/4" gives 0.75.
         If InStr(1, strData, "/") > 0 Or InStr(1, strData, " ") > 0 Then
-            intString = InStr(1, strData, " ")
+            intSpace = InStr(1, strData, " ")
 
-            If intString > 0 Then
+            If intSpace > 0 Then
                 'Parse out first numeric value, that will be a whole # in division
-                intPoint = Val(Mid(strData, 1, intString - 1))
+                dblWhole = Val(Mid(strData, 1, intSpace - 1))
 
             End If
 
             intSlash = InStr(1, strData, "/")
 
             If intSlash > 0 Then
-                ' With no space intString is 0, so the numerator is read from the first character.
-                intNumerator = Val(Mid(strData, intString + 1, intSlash - intString - 1))
+                ' With no space intSpace is 0, so the numerator is read from the first character.
+                intNumerator = Val(Mid(strData, intSpace + 1, intSlash - intSpace - 1))
                 intDiv = Val(Mid(strData, intSlash + 1, Len(strData) - intSlash))
 
                 If intDiv = 0 Then
@@ -430,7 +430,7 @@ EndError:
 
             End If
 
-            dblResult = intPoint + (intNumerator / intDiv)
+            dblResult = dblWhole + (intNumerator / intDiv)
             ' Up to seven decimals are kept and trailing zeros dropped.
             ConvertValues = Format(dblResult, "0.#######")
 
