@@ -116,7 +116,7 @@ Module GetRoutines
         ' starts type 1.
         If intCurrent = 1 Then
             intLastTypeID = intCurrent
-            intTotalTabs = (intLastTypeID)
+            intTotalTabs = intLastTypeID
             Exit Function
         End If
 
@@ -211,9 +211,9 @@ ErrorHandler:
                         ' compares against SEData(intParts).Type.
                         nTypeID = intParts + 1
                         nStatus = GetNextTypeID(nTypeID)
-                        ' GetNextTypeID returns 1 (ER_FATALERROR) on failure; raising sends
+                        ' GetNextTypeID returns ER_FATALERROR on failure; raising sends
                         ' control to the handler below.
-                        If nStatus = 1 Then Err.Raise(ER_FATALERROR)
+                        If nStatus = ER_FATALERROR Then Err.Raise(ER_FATALERROR)
                         SEData(intParts).TypeID = nTypeID
 
                     ElseIf strTest.IndexOf("PART_CLASS=") > -1 Then
@@ -291,7 +291,7 @@ ErrorHandler:
                             End
                         Else
 
-                            nStatus = ArrayCount((strTest), ",")
+                            nStatus = ArrayCount(strTest, ",")
 
                             ' HEADING= must come before the DATA= lines of a part, since each row
                             ' is checked against the count it sets.

@@ -19,23 +19,23 @@ Module SEAutomationRoutines
         'values 16 and higher are supported in this library
 
         'variables used
-        Dim strString As String
+        Dim strVersion As String
 
         On Error Resume Next
 
-        strString = objApp.Version
+        strVersion = objApp.Version
 
         ' The major version is taken from the digits before the first dot, for example "19.00.1"
         ' gives 19 and "110.00" gives 110.
-        If strString.Substring(2, 1) = "." Then
-            intVersion = CShort(strString.Substring(0, 2))
+        If strVersion.Substring(2, 1) = "." Then
+            intVersion = CShort(strVersion.Substring(0, 2))
 
         End If
 
         ' Both checks run, so a three-digit major version overwrites nothing from the first check
         ' because its third character is not a dot.
-        If strString.Substring(3, 1) = "." Then
-            intVersion = CShort(strString.Substring(0, 3))
+        If strVersion.Substring(3, 1) = "." Then
+            intVersion = CShort(strVersion.Substring(0, 3))
 
         End If
 
@@ -46,7 +46,7 @@ Module SEAutomationRoutines
         'this function will connect to an active session of Solid Edge
 
         On Error Resume Next
-        SEConnect = 0
+        SEConnect = ER_NOERROR
 
         ' GetObject with no path attaches only to an already running Solid Edge and does not start
         ' one; failure returns 1.
@@ -58,14 +58,14 @@ Module SEAutomationRoutines
         AddOrRemoveEventHandlers(True)
 
         If Err.Number Then
-            SEConnect = 1
+            SEConnect = ER_FATALERROR
             Exit Function
 
         End If
 
         ' Return 17 means Solid Edge is running but not in an assembly environment.
         If UCase(objApp.ActiveEnvironment) <> "ASSEMBLY" And UCase(objApp.ActiveEnvironment) <> "DMASSEMBLY" Then
-            SEConnect = 17
+            SEConnect = ER_NOASSEMBLY
 
         Else
 
@@ -98,7 +98,7 @@ Module SEAutomationRoutines
         'variables used
         Dim k As Short
         Dim strResult As String
-        Dim strString As String
+        Dim strChildFile As String
         Dim strFilename As String
         Dim dblResult As Double
 
@@ -108,23 +108,23 @@ Module SEAutomationRoutines
         Dim objVar As Object
 
         On Error Resume Next
-        SEBuildPart = 0
+        SEBuildPart = ER_NOERROR
 
         strFilename = strGlobalPath & SECurrent.ParentName
-        strString = strGlobalPath & SECurrent.ChildName
+        strChildFile = strGlobalPath & SECurrent.ChildName
 
         ' CheckForFile result 5 means the template part is missing; result 12 on the child file
         ' stops with 7 and no message.
-        If CheckForFile(strFilename) = 5 Then
+        If CheckForFile(strFilename) = ER_FILENOTFOUND Then
             MsgBox("The file: '" & strFilename & "' was not found. The file is require to continue.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            SEBuildPart = 6
+            SEBuildPart = ER_NOSOURCEFILE
             Err.Clear()
             GoTo EndRoutine
 
         End If
 
-        If CheckForFile(strString) = 12 Then
-            SEBuildPart = 7
+        If CheckForFile(strChildFile) = ER_FILEFOUND Then
+            SEBuildPart = ER_FILEEXISTS
             Err.Clear()
             GoTo EndRoutine
 
@@ -133,23 +133,23 @@ Module SEAutomationRoutines
         frmSELibrary.lblMessage.Text = "Creating the new part, please wait..."
         ' The template is copied and only the copy is opened, so the template file itself is never
         ' edited.
-        FileCopy(strFilename, strString)
+        FileCopy(strFilename, strChildFile)
         System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
-            MsgBox("The file: '" & strString & "' could not be created. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            SEBuildPart = 8
+            MsgBox("The file: '" & strChildFile & "' could not be created. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+            SEBuildPart = ER_COPYFAIL
             Err.Clear()
             GoTo EndRoutine
 
         End If
 
-        objDoc = objApp.Documents.Open(strString)
+        objDoc = objApp.Documents.Open(strChildFile)
         System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
             MsgBox("The file: '" & strFilename & "' could not be opened in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            SEBuildPart = 9
+            SEBuildPart = ER_NOOPEN
             Err.Clear()
             GoTo EndRoutine
 
@@ -172,7 +172,7 @@ Module SEAutomationRoutines
 
         If objVariables.Count + 1 < UBound(SECurrent.Variables) Then
             ' The message offers only OK (it answers no question), so however it is closed the process ends.
-            If MsgBox("The file: '" & strString & "' has less variables than required. The part will not recompute properly. Please update the base part with the correct variables. Process ending.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager") <> MsgBoxResult.No Then
+            If MsgBox("The file: '" & strChildFile & "' has less variables than required. The part will not recompute properly. Please update the base part with the correct variables. Process ending.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager") <> MsgBoxResult.No Then
                 objApp.DelayCompute = False
                 objApp.ActiveDocument.Models(1).Recompute()
                 objApp.ActiveDocument.Close()
@@ -180,7 +180,7 @@ Module SEAutomationRoutines
                 objApp.ActiveDocument.Save()
                 SEBuildPart = ER_NOUPDATE
                 If Err.Number Then
-                    MsgBox("The file: '" & strString & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+                    MsgBox("The file: '" & strChildFile & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
                     SEBuildPart = ER_NOUPDATE
                     Err.Clear()
                     'At this point, the model will need to be deleted from the file system.
@@ -199,12 +199,12 @@ Module SEAutomationRoutines
         ' Index 0 of SECurrent.Variables and Sizes is not used, and the last entry is not applied.
         For k = 1 To UBound(SECurrent.Variables) - 1
             strResult = ConvertValues(SECurrent.Sizes(k))
-            dblResult = (CDbl(strResult))
+            dblResult = CDbl(strResult)
 
             ' A zero or negative size is reported and skipped, leaving the template value for that
             ' variable.
             If dblResult <= 0 Then
-                MsgBox("The file: '" & strString & vbLf & "' has a dimension of " & Str(dblResult) & " can't be used. The model will not be dimensionally correct.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+                MsgBox("The file: '" & strChildFile & vbLf & "' has a dimension of " & Str(dblResult) & " can't be used. The model will not be dimensionally correct.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             Else
                 objVar = objVariables.Query(SECurrent.Variables(k))
                 objVar.Item(1).Value = objApp.ActiveDocument.UnitsOfMeasure.ParseUnit(1, dblResult)
@@ -223,7 +223,7 @@ Module SEAutomationRoutines
         System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
-            MsgBox("The file: '" & strString & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+            MsgBox("The file: '" & strChildFile & "' could not be updated in Solid Edge. Can't continue this process.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             SEBuildPart = ER_NOUPDATE
             Err.Clear()
             objApp.ActiveDocument.Close()
@@ -248,7 +248,7 @@ Module SEAutomationRoutines
         System.Windows.Forms.Application.DoEvents()
 
         If Err.Number Then
-            MsgBox("The file: '" & strString & "' could not be updated with default properties, add manually.", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
+            MsgBox("The file: '" & strChildFile & "' could not be updated with default properties, add manually.", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
             SEBuildPart = ER_NOUPDATE
             Err.Clear()
 
@@ -309,7 +309,7 @@ EndRoutine:
             For Each objTmp In objOccurrence.OccurrenceDocument.Occurrences
                 intResult = GetPartObject(objTmp, strExisting, strNew)
                 ' A replacement (18) or an error (1) inside the subassembly ends the search with its result.
-                If intResult <> 0 Then
+                If intResult <> ER_NOERROR Then
                     GetPartObject = intResult
                     Exit For
                 End If
@@ -320,7 +320,7 @@ EndRoutine:
             ' Returns 18 when this occurrence was replaced, 1 on any error and 0 otherwise.
             If objOccurrence.Name = strExisting Then
                 objOccurrence.Replace(strNew, False)
-                GetPartObject = 18
+                GetPartObject = ER_REPLACED
                 GoTo EndError
 
             End If
@@ -329,7 +329,7 @@ EndRoutine:
 
 EndError:
         If Err.Number Then
-            GetPartObject = 1
+            GetPartObject = ER_FATALERROR
 
         End If
     End Function
@@ -341,7 +341,7 @@ EndError:
         Dim objOcc As Object
 
         On Error Resume Next
-        ReplacePart = 0
+        ReplacePart = ER_NOERROR
 
         Dim objSelectSet As Object
         objSelectSet = objApp.ActiveDocument.SelectSet
@@ -350,13 +350,13 @@ EndError:
 
         If objSelectSet.Count <> 1 Then
             MsgBox("Please select a part to be replaced first.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-            ReplacePart = 1
+            ReplacePart = ER_FATALERROR
             Exit Function
 
         End If
 
         objSelectSet.RemoveAll()
-        objApp.StartCommand(CType(32876, SolidEdgeFramework.SolidEdgeCommandConstants))
+        objApp.StartCommand(SolidEdgeCommandConstants.seRefreshViewCommand)
 
         'find part, then replace
         strTempNew = strGlobalPath & SECurrent.ChildName
@@ -365,12 +365,12 @@ EndError:
 
         For Each objOcc In objDocument.Occurrences
             i = GetPartObject(objOcc, strTempExisting, strTempNew)
-            If i = 18 Then
+            If i = ER_REPLACED Then
                 Exit For
 
-            ElseIf i = 1 Then
+            ElseIf i = ER_FATALERROR Then
                 MsgBox("The file: '" & strTempNew & " could not be replaced. Process aborting.", MsgBoxStyle.Critical + MsgBoxStyle.SystemModal, "Solid Edge Library Manager")
-                ReplacePart = 1
+                ReplacePart = ER_FATALERROR
                 Exit For
 
             End If
@@ -378,17 +378,17 @@ EndError:
         Next objOcc
 
         If Err.Number Then
-            ReplacePart = 1
+            ReplacePart = ER_FATALERROR
 
         End If
     End Function
     Function ConvertValues(ByRef strData As String) As String
         ''this function will convert values from the fraction and decimal format
         'variables used
-        Dim intPoint As Double
+        Dim dblWhole As Double
         Dim intNumerator As Short
         Dim intDiv As Short
-        Dim intString As Short
+        Dim intSpace As Short
         Dim intSlash As Short
         Dim dblResult As Double
 
@@ -399,19 +399,19 @@ EndError:
         ' A space marks a whole number before a fraction and a slash marks the fraction, for
         ' example "1 3/4" gives 1 + 3/4 = 1.75 and "3/4" gives 0.75.
         If InStr(1, strData, "/") > 0 Or InStr(1, strData, " ") > 0 Then
-            intString = InStr(1, strData, " ")
+            intSpace = InStr(1, strData, " ")
 
-            If intString > 0 Then
+            If intSpace > 0 Then
                 'Parse out first numeric value, that will be a whole # in division
-                intPoint = Val(Mid(strData, 1, intString - 1))
+                dblWhole = Val(Mid(strData, 1, intSpace - 1))
 
             End If
 
             intSlash = InStr(1, strData, "/")
 
             If intSlash > 0 Then
-                ' With no space intString is 0, so the numerator is read from the first character.
-                intNumerator = Val(Mid(strData, intString + 1, intSlash - intString - 1))
+                ' With no space intSpace is 0, so the numerator is read from the first character.
+                intNumerator = Val(Mid(strData, intSpace + 1, intSlash - intSpace - 1))
                 intDiv = Val(Mid(strData, intSlash + 1, Len(strData) - intSlash))
 
                 If intDiv = 0 Then
@@ -430,12 +430,12 @@ EndError:
 
             End If
 
-            dblResult = intPoint + (intNumerator / intDiv)
+            dblResult = dblWhole + (intNumerator / intDiv)
             ' Up to seven decimals are kept and trailing zeros dropped.
-            ConvertValues = CStr(Format(dblResult, "0.#######"))
+            ConvertValues = Format(dblResult, "0.#######")
 
         Else
-            ConvertValues = CStr(Format((Val(strData))))
+            ConvertValues = Format(Val(strData))
 
         End If
 
