@@ -45,7 +45,7 @@ Public Class Form1
             GetSEPath()
             ' Find the current language id Ex. English = 0009 German = 0007 Chinese = 0804
             GetLanguageFolder()
-            Dim I As Integer
+            Dim hResourceFile As Integer
             Dim strFile As String
             Dim VersionMainOffice As Integer
 
@@ -58,11 +58,11 @@ Public Class Form1
             Else
                 strFile = strSEInstalledPath & "ResDLLs\0009\PreparePipingComponents.drx"
             End If
-            I = WinAPI.LoadResourceFile(strFile)
+            hResourceFile = WinAPI.LoadResourceFile(strFile)
             ' A zero handle means the resource file could not be loaded, and the program ends
             ' after the message.
-            If Not I = 0 Then
-                WinAPI.SetResourceHandle(I)
+            If Not hResourceFile = 0 Then
+                WinAPI.SetResourceHandle(hResourceFile)
                 'UI strings, titles, etc.
                 string1 = WinAPI.GetResourceString(1)
                 string2 = WinAPI.GetResourceString(2)
@@ -106,7 +106,7 @@ Public Class Form1
             End If
             ' This runs only after every GetResourceString call, because those calls read through
             ' the loaded handle.
-            WinAPI.FreeLibrary(I)
+            WinAPI.FreeLibrary(hResourceFile)
 
 
         Catch ex As Exception
