@@ -170,7 +170,7 @@ Public Class Form1
             objApp.DoIdle()
 
         Catch ex As Exception
-            MsgBox(string2 & " " & string1 & ":" & Err.Description.ToString)
+            MsgBox(string2 & " " & string1 & ":" & Err.Description)
             End
         End Try
 

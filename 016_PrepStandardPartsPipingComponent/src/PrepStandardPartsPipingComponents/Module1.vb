@@ -137,7 +137,7 @@ Module Module1
 
         Catch Exception As Exception
             ' Err.Description is also filled by the exception, so it holds this failure's text.
-            MsgBox(string2 + " " + string1 + ":" + Err.Description.ToString())
+            MsgBox(string2 + " " + string1 + ":" + Err.Description)
         End Try
 
     End Function
