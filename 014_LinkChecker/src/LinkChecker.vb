@@ -353,22 +353,22 @@ Public Class LinkChecker
     ''' </summary>
     Sub Process()
         Dim failedfiles As String
-        Dim failed_XO, Missing_link_closed As Boolean
-        Dim i, j, k As Int16
+        Dim WriteProtected, MissingLinkFound As Boolean
+        Dim i, WriteProtectedCount, k As Int16
         Dim MissingCount As Int16
         Dim attrib As Short
         Dim Link As Object
         Dim LinkCount As Int16
         Dim LinkFile As Object ' Revision Manager document object
-        Dim LinkedFileName As Object
+        Dim LinkedDocs As Object
         Dim RevisionManager As Object
-        Dim lockedFile As String
+        Dim LinkPath As String
         StopProcess = False
         failedfiles = ""
-        Missing_link_closed = False
-        failed_XO = False
+        MissingLinkFound = False
+        WriteProtected = False
         MissingCount = 0
-        j = 0
+        WriteProtectedCount = 0
         ' open four files to collect updates and error messages
         'file 1
         FileOpen(1, Path.GetTempPath & "\BatchResults.txt", OpenMode.Output)
@@ -423,33 +423,33 @@ Public Class LinkChecker
                 Case 0 ' ReadOnly bit clear (writable file).
                 Case Else ' ReadOnly bit set.
                     PrintLine(4, strFileNames(k))
-                    failed_XO = True
-                    j = j + 1
+                    WriteProtected = True
+                    WriteProtectedCount = WriteProtectedCount + 1
             End Select
-            LinkedFileName = LinkFile.LinkedDocuments
+            LinkedDocs = LinkFile.LinkedDocuments
             If Err.Number <> 0 Then
                 MsgBox(Err.Number & " - " & Err.Description)
                 Err.Clear()
                 ' As after a failed open: the previous file's links are not reported here.
-                failed_XO = False
+                WriteProtected = False
                 Continue For
             End If
-            LinkCount = LinkedFileName.Count
+            LinkCount = LinkedDocs.Count
             ' In the summary, missing links take precedence over write-protected. A file with no
             ' links is reported NOLINKS even if it was written to file 4.
             If LinkCount > 0 Then
                 ' The linked documents collection is indexed from 1.
                 For i = 1 To LinkCount
-                    Link = LinkedFileName(i)
-                    lockedFile = Link.FullName
-                    If FileExists(lockedFile) = False Then
-                        failedfiles = failedfiles & "     " & lockedFile & vbCrLf
-                        Missing_link_closed = True
+                    Link = LinkedDocs(i)
+                    LinkPath = Link.FullName
+                    If FileExists(LinkPath) = False Then
+                        failedfiles = failedfiles & "     " & LinkPath & vbCrLf
+                        MissingLinkFound = True
                     End If
                     Link = Nothing
-                    lockedFile = ""
+                    LinkPath = ""
                 Next i
-                If Missing_link_closed = True Then
+                If MissingLinkFound = True Then
                     ' File 2 gets the zero-based index and path, followed by the indented list of
                     ' missing link paths.
                     PrintLine(2, (k) & ";" & strFileNames(k))
@@ -457,7 +457,7 @@ Public Class LinkChecker
                     PrintLine(1, strFileNames(k) & "-MissingLinks")
                     PrintLine(3, strFileNames(k))
                     MissingCount = MissingCount + 1
-                ElseIf failed_XO = True Then
+                ElseIf WriteProtected = True Then
                     PrintLine(1, strFileNames(k) & "-WRITEPROTECTED")
                 Else
                     PrintLine(1, strFileNames(k) & "-OK")
@@ -468,19 +468,19 @@ Public Class LinkChecker
             End If
             ' The per-file flags and the missing list are reset so they do not carry over to the
             ' next file.
-            Missing_link_closed = False
-            failed_XO = False
+            MissingLinkFound = False
+            WriteProtected = False
             failedfiles = ""
             LinkCount = 0
         Next k
         Link = Nothing
-        LinkedFileName = Nothing
+        LinkedDocs = Nothing
 
         LinkFile = Nothing
         RevisionManager = Nothing
 
         PrintLine(1, "Total Docs with Missing Links = " & CStr(MissingCount))
-        PrintLine(1, "Total Docs write protected = " & CStr(j))
+        PrintLine(1, "Total Docs write protected = " & CStr(WriteProtectedCount))
 ' An abort jumps here, so the two total lines are not written.
 ExitFor:
         RevisionManager = Nothing
