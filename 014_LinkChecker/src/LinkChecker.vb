@@ -271,7 +271,7 @@ Public Class LinkChecker
     Public Sub ReadFileNamesFromDirectory(ByVal FilePath As String, ByRef intFileNameCount As Int16, ByRef strFileNames() As String)
         'Build an array of filenames from the directory selected
         Dim strDirectoryNames() As String = New String(0) {""}
-        Dim intDirectoryNameCount, intFileNameCount2 As Integer
+        Dim intDirectoryNameCount, intFolderFileCount As Integer
         Dim i As Int16
         Dim fullfilename As String
         intDirectoryNameCount = FileIO.FileSystem.GetDirectories(FilePath).Count
@@ -281,12 +281,12 @@ Public Class LinkChecker
                 strDirectoryNames(i) = FileIO.FileSystem.GetDirectories(FilePath)(i)
             Next i
         End If
-        intFileNameCount2 = FileIO.FileSystem.GetFiles(FilePath).Count
+        intFolderFileCount = FileIO.FileSystem.GetFiles(FilePath).Count
         ' The array grows by the folder's total file count, not only matching files, so there is
         ' always room for the matches. For example, index 4 plus 10 files gives an upper bound of
         ' 14. Preserve keeps names already stored.
-        ReDim Preserve strFileNames(0 To intFileNameCount + intFileNameCount2)
-        If intFileNameCount2 > 0 Then
+        ReDim Preserve strFileNames(0 To intFileNameCount + intFolderFileCount)
+        If intFolderFileCount > 0 Then
             For i = 0 To nFilters
                 For Each fullfilename In FileIO.FileSystem.GetFiles(FilePath, FileIO.SearchOption.SearchTopLevelOnly, Filters(i))
                     intFileNameCount = intFileNameCount + 1
