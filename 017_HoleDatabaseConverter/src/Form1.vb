@@ -1288,7 +1288,7 @@ Public Class Form1
                                  aColumn4 As ArrayList, aColumn5 As ArrayList,
                                  aColumn7 As ArrayList, aColumn8 As ArrayList,
                                  aColumn9 As ArrayList, aColumn10 As ArrayList,
-                                 aColumn11 As ArrayList, aColumn12 As ArrayList, aColumn13 As ArrayList, aColumn14 As ArrayList, aColumn15 As ArrayList, ByRef sFileName As String, nSheetName As Integer, ByRef bInchFile As Boolean, ByRef bMetricFile As Boolean, ByRef sMsg As String
+                                 aColumn11 As ArrayList, aColumn12 As ArrayList, aColumn13 As ArrayList, aColumn14 As ArrayList, aColumn15 As ArrayList, ByRef sFileName As String, nFooterRow As Integer, ByRef bInchFile As Boolean, ByRef bMetricFile As Boolean, ByRef sMsg As String
                                  )
 
         'Value type 0 = string and converts to a shared
