@@ -386,7 +386,7 @@ namespace SolidEdgeMovieRecorder
                     {
                         // Text that is not a number, is negative, or is above 4294967295 throws.
                         // The exception is caught, and the view keeps its bit rate.
-                        m_View.MovieBitRate = (uint)Convert.ToUInt32(BitRate);
+                        m_View.MovieBitRate = Convert.ToUInt32(BitRate);
                     }
                 }
                 catch { }
