@@ -61,7 +61,7 @@ namespace SolidEdgeMovieRecorder
         private void InitializeComponent()
         {
             components = new System.ComponentModel.Container();
-            var ComponentResourceManager = new System.ComponentModel.ComponentResourceManager(typeof(SEMovieRecorderForm));
+            var resources = new System.ComponentModel.ComponentResourceManager(typeof(SEMovieRecorderForm));
             FileNameTextBox = new TextBox();
             FileNameLabel = new Label();
             FormatComboBox = new ComboBox();
@@ -143,7 +143,7 @@ namespace SolidEdgeMovieRecorder
             //
             StartRecordingButton.FlatAppearance.BorderSize = 0;
             StartRecordingButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
-            StartRecordingButton.Image = (Image)ComponentResourceManager.GetObject("StartRecordingButton.Image");
+            StartRecordingButton.Image = (Image)resources.GetObject("StartRecordingButton.Image");
             StartRecordingButton.Location = new System.Drawing.Point(274, 12);
             StartRecordingButton.Name = "StartRecordingButton";
             StartRecordingButton.Size = new System.Drawing.Size(39, 41);
@@ -155,7 +155,7 @@ namespace SolidEdgeMovieRecorder
             //
             StopRecordingButton.FlatAppearance.BorderSize = 0;
             StopRecordingButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
-            StopRecordingButton.Image = (Image)ComponentResourceManager.GetObject("StopRecordingButton.Image");
+            StopRecordingButton.Image = (Image)resources.GetObject("StopRecordingButton.Image");
             StopRecordingButton.Location = new System.Drawing.Point(319, 12);
             StopRecordingButton.Name = "StopRecordingButton";
             StopRecordingButton.Size = new System.Drawing.Size(39, 41);
@@ -428,7 +428,7 @@ namespace SolidEdgeMovieRecorder
             Controls.Add(FileNameLabel);
             Controls.Add(FileNameTextBox);
             FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog;
-            Icon = (Icon)ComponentResourceManager.GetObject("$this.Icon");
+            Icon = (Icon)resources.GetObject("$this.Icon");
             MaximizeBox = false;
             Name = "SEMovieRecorderForm";
             Text = "Solid Edge Movie Recorder";
